@@ -22,23 +22,16 @@ Module modRegistry
         Const REG_SZ As Integer = 1
         Const ERROR_SUCCESS As Integer = 0
 
-        ' Creates the key if it is missing; it is then opened again below for the write.
-        r = RegCreateKey(lngHive, strKeyPath, lngKeyHandle)
-
-        If r <> ERROR_SUCCESS Then
-            Return r
-        End If
-
-        'Open that subkey
-        r = RegOpenKey(lngHive, strKeyPath, lngResult)
-
-        If r <> ERROR_SUCCESS Then
-            Return r
-
-        End If
-
-        'Write to the subkey
-        r = RegSetValueEx(lngResult, strEntry, 0, REG_SZ, strValue, Len(strValue))
+        ' Creates the key if it is missing, through the runtime's own registry.
+        Try
+            r = ERROR_SUCCESS
+            lngResult = lngKeyHandle
+            Using objKey As Microsoft.Win32.RegistryKey = IIf(lngHive = HKEY_CURRENT_USER, Microsoft.Win32.Registry.CurrentUser, Microsoft.Win32.Registry.LocalMachine).CreateSubKey(strKeyPath)
+                objKey.SetValue(strEntry, strValue, Microsoft.Win32.RegistryValueKind.String)
+            End Using
+        Catch ex As Exception
+            r = 5 ' ERROR_ACCESS_DENIED
+        End Try
         RegistryWrite = r
 
     End Function
@@ -56,16 +49,13 @@ Module modRegistry
         Const ERROR_SUCCESS As Integer = 0
 
         ' This always reads HKEY_LOCAL_MACHINE; lngHive is not used.
-        r = RegOpenKey(HKEY_LOCAL_MACHINE, strKeyPath, lngKeyHandle)
-
-        If r <> ERROR_SUCCESS Then
-            Return r
-        End If
-
-        r = RegQueryValueEx(lngKeyHandle, strEntry, 0, 0, "", lngSize)
-        rtn = New String(Chr(0), lngSize)
-
-        r = RegQueryValueEx(lngKeyHandle, strEntry, 0, 0, rtn, lngSize)
+        Using objKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(strKeyPath)
+            r = 2 ' ERROR_FILE_NOT_FOUND
+            If objKey IsNot Nothing AndAlso objKey.GetValue(strEntry) IsNot Nothing Then
+                r = ERROR_SUCCESS
+                rtn = CStr(objKey.GetValue(strEntry))
+            End If
+        End Using
 
         If r <> ERROR_SUCCESS Then
             Return r
