@@ -1,0 +1,158 @@
+' Stand-in for the Excel host program (Microsoft.Office.Interop.Excel): an in-process
+' application object that holds workbooks in memory. No Excel runs here; a workbook is a plain
+' XML file of sheets and cells (see Workbook.vb). Found by CreateObject("Excel.Application").
+Imports System.Runtime.InteropServices
+
+Namespace Microsoft.Office.Interop.Excel
+
+    Public Enum XlPageOrientation
+        xlPortrait = 1
+        xlLandscape = 2
+    End Enum
+
+    Public Enum XlSaveAsAccessMode
+        xlNoChange = 1
+        xlShared = 2
+        xlExclusive = 3
+    End Enum
+
+    Public Enum XlSheetVisibility
+        xlSheetHidden = 0
+        xlSheetVeryHidden = 2
+        xlSheetVisible = -1
+    End Enum
+
+    <ProgId("Excel.Application")> _
+    Public Class Application
+
+        ' Every instance that has not quit, so "dead" (invisible, left-over) ones can be found.
+        Private Shared mlstRunning As New List(Of Application)
+
+        Private mobjWorkbooks As Workbooks
+        Public Property Visible As Boolean
+        Public Property DisplayAlerts As Boolean = True
+        Public Property ScreenUpdating As Boolean = True
+
+        Public Sub New()
+            mobjWorkbooks = New Workbooks(Me)
+            SyncLock mlstRunning
+                mlstRunning.Add(Me)
+            End SyncLock
+        End Sub
+
+        Public ReadOnly Property Workbooks As Workbooks
+            Get
+                Return mobjWorkbooks
+            End Get
+        End Property
+
+        Public ReadOnly Property ActiveWorkbook As Workbook
+            Get
+                If mobjWorkbooks.Count = 0 Then Return Nothing
+                Return mobjWorkbooks(mobjWorkbooks.Count)
+            End Get
+        End Property
+
+        Public ReadOnly Property IsRunning As Boolean
+            Get
+                SyncLock mlstRunning
+                    Return mlstRunning.Contains(Me)
+                End SyncLock
+            End Get
+        End Property
+
+        ' Closes every workbook without saving and ends this instance.
+        Public Sub Quit()
+            mobjWorkbooks.CloseAll()
+            Visible = False
+            SyncLock mlstRunning
+                mlstRunning.Remove(Me)
+            End SyncLock
+        End Sub
+
+        ' The instances still running that nobody can see.
+        Public Shared Function GetRunningInstances(ByVal blnOnlyInvisible As Boolean) As List(Of Application)
+            SyncLock mlstRunning
+                Return mlstRunning.Where(Function(a) Not blnOnlyInvisible OrElse Not a.Visible).ToList()
+            End SyncLock
+        End Function
+
+    End Class
+
+    Public Class Workbooks
+        Implements IEnumerable
+
+        Private mobjApplication As Application
+        Private mlstBooks As New List(Of Workbook)
+
+        Friend Sub New(ByVal objApplication As Application)
+            mobjApplication = objApplication
+        End Sub
+
+        Public ReadOnly Property Application As Application
+            Get
+                Return mobjApplication
+            End Get
+        End Property
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return mlstBooks.Count
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(ByVal Index As Object) As Workbook
+            Get
+                If TypeOf Index Is String Then
+                    Return mlstBooks.FirstOrDefault(Function(b) String.Compare(b.Name, CStr(Index), True) = 0)
+                End If
+                Return mlstBooks(CInt(Index) - 1)
+            End Get
+        End Property
+
+        ' Loads a workbook file (or a .csv as one sheet); throws when it can't be read.
+        Public Function Open(ByVal Filename As String, Optional ByVal UpdateLinks As Object = Nothing, _
+                Optional ByVal [ReadOnly] As Object = Nothing) As Workbook
+            Dim wb As New Workbook(mobjApplication)
+            wb.LoadFromFile(Filename)
+            mlstBooks.Add(wb)
+            Return wb
+        End Function
+
+        ' A new workbook: a copy of Template when given, else the three empty default sheets.
+        Public Function Add(Optional ByVal Template As Object = Nothing) As Workbook
+            Dim wb As New Workbook(mobjApplication)
+            If Template IsNot Nothing AndAlso TypeOf Template Is String Then
+                wb.LoadFromFile(CStr(Template))
+                wb.ClearFileName("Book" & (mlstBooks.Count + 1).ToString)
+            Else
+                For i As Integer = 1 To 3
+                    wb.Worksheets.Add(After:=wb.Worksheets.Count).Name = "Sheet" & i.ToString
+                Next
+                wb.ClearFileName("Book" & (mlstBooks.Count + 1).ToString)
+            End If
+            mlstBooks.Add(wb)
+            Return wb
+        End Function
+
+        Public Sub Close()
+            CloseAll()
+        End Sub
+
+        Friend Sub CloseAll()
+            For Each wb As Workbook In mlstBooks.ToArray()
+                wb.Close(False)
+            Next
+        End Sub
+
+        Friend Sub Remove(ByVal wb As Workbook)
+            mlstBooks.Remove(wb)
+        End Sub
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return mlstBooks.ToArray().GetEnumerator()
+        End Function
+
+    End Class
+
+End Namespace
