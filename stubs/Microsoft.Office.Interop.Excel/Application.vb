@@ -115,6 +115,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Optional ByVal [ReadOnly] As Object = Nothing) As Workbook
             Dim wb As New Workbook(mobjApplication)
             wb.LoadFromFile(Filename)
+            wb.IsReadOnly = [ReadOnly] IsNot Nothing AndAlso CBool([ReadOnly])
             mlstBooks.Add(wb)
             Return wb
         End Function

@@ -89,12 +89,20 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
 
         Public Property Saved As Boolean
+        Friend IsReadOnly As Boolean
+
+        Public ReadOnly Property [ReadOnly] As Boolean
+            Get
+                Return IsReadOnly
+            End Get
+        End Property
 
         Public Sub Activate()
         End Sub
 
         Public Sub Save() Implements _Workbook.Save
             If mstrFullName = "" Then Throw New InvalidOperationException("The workbook '" & mstrName & "' has no file name yet; use SaveAs.")
+            If IsReadOnly Then Throw New IOException("'" & mstrName & "' is read-only; use SaveAs.")
             WriteToFile(mstrFullName)
         End Sub
 
@@ -182,6 +190,7 @@ Namespace Microsoft.Office.Interop.Excel
             mstrFullName = strFile
             mstrName = System.IO.Path.GetFileName(strFile)
             Saved = True
+            IsReadOnly = False
         End Sub
 
     End Class
