@@ -205,7 +205,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend Sub SetBold(ByVal blnBold As Boolean)
             Dim intR2 As Integer = mintR2, intC2 As Integer = mintC2
-            If CLng(mintR2 - mintR1 + 1) * (mintC2 - mintC1 + 1) > 100000 Then
+            If mintR2 = MaxRows OrElse mintC2 = MaxColumns Then
                 ' A whole row or column: only as far as the sheet is used.
                 Dim rngUsed As Range = mobjSheet.UsedRange
                 intR2 = Math.Min(mintR2, rngUsed.LastRow) : intC2 = Math.Min(mintC2, rngUsed.LastColumn)
