@@ -29,7 +29,7 @@ Namespace Microsoft.Office.Interop.Excel
         Private Shared mlstRunning As New List(Of Application)
 
         Private mobjWorkbooks As Workbooks
-        Public Property Visible As Boolean
+        Private mfrmWindow As ApplicationWindow
         Public Property DisplayAlerts As Boolean = True
         Public Property ScreenUpdating As Boolean = True
 
@@ -38,6 +38,26 @@ Namespace Microsoft.Office.Interop.Excel
             SyncLock mlstRunning
                 mlstRunning.Add(Me)
             End SyncLock
+        End Sub
+
+        ' Shows or hides the window of this Excel's workbooks.
+        Public Property Visible As Boolean
+            Get
+                Return mfrmWindow IsNot Nothing AndAlso mfrmWindow.Visible
+            End Get
+            Set(ByVal blnVisible As Boolean)
+                If blnVisible Then
+                    If mfrmWindow Is Nothing OrElse mfrmWindow.IsDisposed Then mfrmWindow = New ApplicationWindow(Me)
+                    mfrmWindow.ShowWorkbooks()
+                ElseIf mfrmWindow IsNot Nothing Then
+                    mfrmWindow.Hide()
+                End If
+            End Set
+        End Property
+
+        ' Brings the window up to date after workbooks open or close.
+        Friend Sub WorkbooksChanged()
+            If Visible Then mfrmWindow.ShowWorkbooks()
         End Sub
 
         Public ReadOnly Property Workbooks As Workbooks
@@ -63,8 +83,13 @@ Namespace Microsoft.Office.Interop.Excel
 
         ' Closes every workbook without saving and ends this instance.
         Public Sub Quit()
+            Dim frmWindow As ApplicationWindow = mfrmWindow
+            mfrmWindow = Nothing
+            If frmWindow IsNot Nothing AndAlso Not frmWindow.Quitting Then
+                frmWindow.Quitting = True
+                frmWindow.Close()
+            End If
             mobjWorkbooks.CloseAll()
-            Visible = False
             SyncLock mlstRunning
                 mlstRunning.Remove(Me)
             End SyncLock
@@ -117,6 +142,7 @@ Namespace Microsoft.Office.Interop.Excel
             wb.LoadFromFile(Filename)
             wb.IsReadOnly = [ReadOnly] IsNot Nothing AndAlso CBool([ReadOnly])
             mlstBooks.Add(wb)
+            mobjApplication.WorkbooksChanged()
             Return wb
         End Function
 
@@ -125,7 +151,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim wb As New Workbook(mobjApplication)
             If Template IsNot Nothing AndAlso TypeOf Template Is String Then
                 wb.LoadFromFile(CStr(Template))
-                wb.ClearFileName("Book" & (mlstBooks.Count + 1).ToString)
+                wb.ClearFileName(System.IO.Path.GetFileNameWithoutExtension(wb.Name) & "1")
             Else
                 For i As Integer = 1 To 3
                     wb.Worksheets.Add(After:=wb.Worksheets.Count).Name = "Sheet" & i.ToString
@@ -133,6 +159,7 @@ Namespace Microsoft.Office.Interop.Excel
                 wb.ClearFileName("Book" & (mlstBooks.Count + 1).ToString)
             End If
             mlstBooks.Add(wb)
+            mobjApplication.WorkbooksChanged()
             Return wb
         End Function
 
@@ -148,6 +175,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend Sub Remove(ByVal wb As Workbook)
             mlstBooks.Remove(wb)
+            mobjApplication.WorkbooksChanged()
         End Sub
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
