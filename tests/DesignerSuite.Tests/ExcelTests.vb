@@ -24,7 +24,7 @@ Public Class ExcelTests
         dt.Rows.Add("VB-7000.pdf", "VB-7213-0-4-2", 3, True, "VB-7000.PDF")
         dt.Rows.Add("MA-418.pdf", "MA-418-500", 1, False, "")
 
-        Dim wb As Excel.Workbook = DseReport.RunReport(Path.Combine(mstrApp, "Templates\PdfReportOnPartsDatabase.xls"), dt, True)
+        Dim wb As Excel.Workbook = DseReport.RunReport(Path.Combine(mstrApp, "Reports\PDF Report on Parts Database.xls"), dt, True)
         Dim strSaved As String = Path.Combine(Path.GetTempPath(), "PDF File List.xls")
         CType(wb, Excel._Workbook).SaveAs(strSaved, , , , , , Excel.XlSaveAsAccessMode.xlNoChange)
         CType(wb, Excel._Workbook).Application.Quit()
