@@ -111,6 +111,28 @@ Namespace Aldenor.Office
                 ws.Name = strName
             End Sub
 
+            ' The sheet as a table the way Jet's Excel driver reads [Name$]: the first used row
+            ' names the columns (F1, F2, ... where empty), the rows below are the records.
+            Public Shared Function GetWorksheetTable(ByVal ws As Excel.Worksheet) As DataTable
+                Dim dt As New DataTable(ws.Name & "$")
+                Dim rng As Excel.Range = ws.UsedRange
+                If rng.Value Is Nothing Then Return dt
+                For intCol As Integer = 1 To rng.Columns.Count
+                    Dim strName As String = rng.Cells(1, intCol).Text
+                    If strName = "" OrElse dt.Columns.Contains(strName) Then strName = "F" & intCol.ToString
+                    dt.Columns.Add(strName, GetType(Object))
+                Next
+                For intRow As Integer = 2 To rng.Rows.Count
+                    Dim dr As DataRow = dt.NewRow()
+                    For intCol As Integer = 1 To rng.Columns.Count
+                        Dim objValue As Object = rng.Cells(intRow, intCol).Value
+                        dr(intCol - 1) = If(objValue, DBNull.Value)
+                    Next
+                    dt.Rows.Add(dr)
+                Next
+                Return dt
+            End Function
+
         End Class
 
         Public Class Cell
