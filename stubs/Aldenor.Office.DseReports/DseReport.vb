@@ -12,7 +12,7 @@ Namespace Aldenor.Office.DseReports
 
     <Flags()> Public Enum DseReportFlags
         [Default] = 0
-        ' Excel redraws while the report is generated.
+        ' Excel redraws while the report is generated and stays in view.
         ScreenUpdateOn = 1
         ' Reads an ADO recordset on from its current record instead of from its first.
         UseCurrentValueList = 2
@@ -127,12 +127,14 @@ Namespace Aldenor.Office.DseReports
         ' Opens the template (in xlApp, or in a new hidden Excel when Nothing) as xlTemplate and
         ' reads its sections. Leaves xlTemplate Nothing when the file can't be opened.
         Public Function LoadTemplate(ByVal xlApp As Excel.Application) As String
-            If xlApp Is Nothing Then xlApp = New Excel.Application
+            Dim blnNewApp As Boolean = xlApp Is Nothing
+            If blnNewApp Then xlApp = New Excel.Application
             mdicSections.Clear()
             Try
                 xlTemplate = xlApp.Workbooks.Open(TemplateFileName, , True)
             Catch ex As Exception
                 xlTemplate = Nothing
+                If blnNewApp Then xlApp.Quit()
                 Return "Unable to open the report template '" & TemplateFileName & "': " & ex.Message
             End Try
             For Each ws As Excel.Worksheet In xlTemplate.Worksheets
@@ -198,6 +200,8 @@ Namespace Aldenor.Office.DseReports
             If (enmFlags And DseReportFlags.CloseWhenComplete) <> 0 Then
                 mxlReport.Close(False)
                 xlApp.Quit()
+            ElseIf (enmFlags And DseReportFlags.ScreenUpdateOn) <> 0 Then
+                xlApp.Visible = True
             End If
             Return mxlReport
         End Function
