@@ -66,21 +66,6 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public ReadOnly Property ActiveWorkbook As Workbook
-            Get
-                If mobjWorkbooks.Count = 0 Then Return Nothing
-                Return mobjWorkbooks(mobjWorkbooks.Count)
-            End Get
-        End Property
-
-        Public ReadOnly Property IsRunning As Boolean
-            Get
-                SyncLock mlstRunning
-                    Return mlstRunning.Contains(Me)
-                End SyncLock
-            End Get
-        End Property
-
         ' Closes every workbook without saving and ends this instance.
         Public Sub Quit()
             Dim frmWindow As ApplicationWindow = mfrmWindow
@@ -162,10 +147,6 @@ Namespace Microsoft.Office.Interop.Excel
             mobjApplication.WorkbooksChanged()
             Return wb
         End Function
-
-        Public Sub Close()
-            CloseAll()
-        End Sub
 
         Friend Sub CloseAll()
             For Each wb As Workbook In mlstBooks.ToArray()

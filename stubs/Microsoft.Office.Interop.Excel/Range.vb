@@ -3,7 +3,6 @@
 Namespace Microsoft.Office.Interop.Excel
 
     Public Class Range
-        Implements IEnumerable
 
         Friend Const MaxRows As Integer = 1048576
         Friend Const MaxColumns As Integer = 16384
@@ -22,18 +21,6 @@ Namespace Microsoft.Office.Interop.Excel
             mobjSheet = ws
             mintR1 = intR1 : mintC1 = intC1 : mintR2 = intR2 : mintC2 = intC2
         End Sub
-
-        Public ReadOnly Property Worksheet As Worksheet
-            Get
-                Return mobjSheet
-            End Get
-        End Property
-
-        Public ReadOnly Property Application As Application
-            Get
-                Return mobjSheet.Application
-            End Get
-        End Property
 
         Public ReadOnly Property Row As Integer
             Get
@@ -92,18 +79,6 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public ReadOnly Property EntireColumn As Range
-            Get
-                Return New Range(mobjSheet, 1, mintC1, MaxRows, mintC2).Columns
-            End Get
-        End Property
-
-        Public ReadOnly Property EntireRow As Range
-            Get
-                Return New Range(mobjSheet, mintR1, 1, mintR2, MaxColumns).Rows
-            End Get
-        End Property
-
         ' Item(row, column) counts from this range's top left cell (1, 1); Item(n) alone counts
         ' along rows (or picks the n-th row/column of Rows/Columns).
         Default Public ReadOnly Property Item(ByVal RowIndex As Object, Optional ByVal ColumnIndex As Object = Nothing) As Range
@@ -155,15 +130,6 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property Value2 As Object
-            Get
-                Return Value
-            End Get
-            Set(ByVal objValue As Object)
-                Value = objValue
-            End Set
-        End Property
-
         ' The top left cell's value as text.
         Public ReadOnly Property Text As String
             Get
@@ -199,10 +165,6 @@ Namespace Microsoft.Office.Interop.Excel
             Next
         End Sub
 
-        Public Sub ClearContents()
-            Value = Nothing
-        End Sub
-
         Friend Sub SetBold(ByVal blnBold As Boolean)
             Dim intR2 As Integer = mintR2, intC2 As Integer = mintC2
             If mintR2 = MaxRows OrElse mintC2 = MaxColumns Then
@@ -220,15 +182,6 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Function GetBold() As Boolean
             Dim objCell As CellData = mobjSheet.GetCell(mintR1, mintC1)
             Return objCell IsNot Nothing AndAlso objCell.Bold
-        End Function
-
-        ' The cells one by one, or the rows/columns of Rows/Columns.
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Dim lst As New List(Of Range)
-            For i As Integer = 1 To Count
-                lst.Add(Item(i))
-            Next
-            Return lst.GetEnumerator()
         End Function
 
     End Class

@@ -60,20 +60,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public ReadOnly Property Path As String
-            Get
-                If mstrFullName = "" Then Return ""
-                Return System.IO.Path.GetDirectoryName(mstrFullName)
-            End Get
-        End Property
-
         Public ReadOnly Property Worksheets As Sheets Implements _Workbook.Worksheets
-            Get
-                Return mobjSheets
-            End Get
-        End Property
-
-        Public ReadOnly Property Sheets As Sheets
             Get
                 Return mobjSheets
             End Get
@@ -90,15 +77,6 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Property Saved As Boolean
         Friend IsReadOnly As Boolean
-
-        Public ReadOnly Property [ReadOnly] As Boolean
-            Get
-                Return IsReadOnly
-            End Get
-        End Property
-
-        Public Sub Activate()
-        End Sub
 
         Public Sub Save() Implements _Workbook.Save
             If mstrFullName = "" Then Throw New InvalidOperationException("The workbook '" & mstrName & "' has no file name yet; use SaveAs.")

@@ -75,12 +75,6 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public ReadOnly Property Columns As Range
-            Get
-                Return Cells.Columns
-            End Get
-        End Property
-
         ' Range("A1"), Range("A1:C4") or Range(cell1, cell2).
         Public ReadOnly Property Range(ByVal Cell1 As Object, Optional ByVal Cell2 As Object = Nothing) As Range
             Get
