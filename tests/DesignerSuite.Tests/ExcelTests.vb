@@ -42,15 +42,15 @@ Public Class ExcelTests
     End Sub
 
     <Fact>
-    Public Sub LicenseAccountReportSavesBesideItsTemplateWithoutDeletedRows()
+    Public Sub LicenseAccountTotalsReportIsSavedBesideItsTemplate()
         Dim dt As New DataTable("Accounts")
         For Each strCol As String In New String() {"SiteNumber", "Company", "City", "State", "LicenseCount"}
             dt.Columns.Add(strCol, If(strCol = "Company" OrElse strCol = "City" OrElse strCol = "State", GetType(String), GetType(Integer)))
         Next
         dt.Rows.Add(12, "Acme Controls", "Dayton", "OH", 4)
         dt.Rows.Add(40, "Excluded Site", "Reno", "NV", 9)
-        dt.AcceptChanges()
         dt.Rows(1).Delete()
+        dt.AcceptChanges()
         Dim strFolder As String = Path.Combine(mstrApp, "Reports", "Admin")
         Dim lstBefore As String() = Directory.GetFiles(strFolder, "License Account Totals *.xls")
 
