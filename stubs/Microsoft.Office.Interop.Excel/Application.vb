@@ -141,6 +141,7 @@ Namespace Microsoft.Office.Interop.Excel
                 For i As Integer = 1 To 3
                     wb.Worksheets.Add(After:=wb.Worksheets.Count).Name = "Sheet" & i.ToString
                 Next
+                wb.mobjActiveSheet = Nothing
                 wb.ClearFileName("Book" & (mlstBooks.Count + 1).ToString)
             End If
             mlstBooks.Add(wb)

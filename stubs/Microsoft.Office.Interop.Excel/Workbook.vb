@@ -128,6 +128,7 @@ Namespace Microsoft.Office.Interop.Excel
             End If
             mstrFullName = strFile
             mstrName = System.IO.Path.GetFileName(strFile)
+            mobjActiveSheet = Nothing
             Saved = True
         End Sub
 
