@@ -1,0 +1,307 @@
+' Stand-in for the Visio host program's type library (Microsoft.Office.Interop.Visio): pages of a
+' drawing and the masters of a stencil. Drop copies a master's shape onto a page; Print appends a
+' line to the spool file (see Document.SpoolPrint).
+Imports System.Runtime.InteropServices
+Imports System.Xml.Linq
+
+Namespace Microsoft.Office.Interop.Visio
+
+    Public Class IVPage
+        Private mintID As Integer
+        Private mstrName As String
+        Private mshpsShapes As Shapes
+        Private mshpPageSheet As Shape
+        Friend OwnerDocument As Document
+
+        Friend Sub New(ByVal doc As Document, ByVal intID As Integer, ByVal strName As String)
+            OwnerDocument = doc
+            mintID = intID
+            mstrName = strName
+            mshpsShapes = New Shapes(CType(Me, Page))
+            mshpPageSheet = New Shape(doc, 0, "ThePage")
+        End Sub
+
+        Public ReadOnly Property ID() As Integer
+            Get
+                Return mintID
+            End Get
+        End Property
+
+        Public Property Name() As String
+            Get
+                Return mstrName
+            End Get
+            Set(ByVal value As String)
+                If String.IsNullOrEmpty(value) Then Throw New COMException("A page name can't be empty.")
+                mstrName = value
+            End Set
+        End Property
+
+        Public Property NameU() As String
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Public ReadOnly Property Index() As Short
+            Get
+                Return CShort(OwnerDocument.Pages.IndexOf(CType(Me, Page)) + 1)
+            End Get
+        End Property
+
+        Public ReadOnly Property Shapes() As Shapes
+            Get
+                Return mshpsShapes
+            End Get
+        End Property
+
+        ' The page's own cells (Prop., User., PageWidth, …).
+        Public ReadOnly Property PageSheet() As Shape
+            Get
+                Return mshpPageSheet
+            End Get
+        End Property
+
+        Public ReadOnly Property Document() As Document
+            Get
+                Return OwnerDocument
+            End Get
+        End Property
+
+        Public ReadOnly Property Application() As Application
+            Get
+                Return OwnerDocument.Application
+            End Get
+        End Property
+
+        ' Copies the master's shape (or a shape) onto the page with its pin at (x, y). A second
+        ' drop of the same master gets the name "<master>.<ID>", as Visio names them.
+        Public Function Drop(ByVal ObjectToDrop As Object, ByVal xPos As Double, ByVal yPos As Double) As Shape
+            Dim shpSource As Shape
+            Dim strMasterName As String = ""
+            If TypeOf ObjectToDrop Is Master Then
+                Dim mst As Master = CType(ObjectToDrop, Master)
+                shpSource = mst.Shape
+                strMasterName = mst.Name
+                If OwnerDocument.Masters.Find(mst.Name) Is Nothing Then
+                    Dim intMasterID As Integer = 1
+                    OwnerDocument.Masters.Add(New Master(OwnerDocument, shpSource.Clone(OwnerDocument, intMasterID)))
+                End If
+            ElseIf TypeOf ObjectToDrop Is Shape Then
+                shpSource = CType(ObjectToDrop, Shape)
+            Else
+                Throw New COMException("Only a master or a shape can be dropped.")
+            End If
+            Dim intNextID As Integer = mshpsShapes.MaxID() + 1
+            Dim shp As Shape = shpSource.Clone(OwnerDocument, intNextID)
+            If strMasterName <> "" Then shp.MasterName = strMasterName
+            For Each shpOther As Shape In mshpsShapes
+                If String.Equals(shpOther.Name, shp.Name, StringComparison.OrdinalIgnoreCase) Then
+                    shp.Name = shp.Name & "." & shp.ID
+                    Exit For
+                End If
+            Next
+            shp.Cells("PinX").ResultIU = xPos
+            shp.Cells("PinY").ResultIU = yPos
+            mshpsShapes.Add(shp)
+            Return shp
+        End Function
+
+        Public Sub Print()
+            OwnerDocument.SpoolPrint(CType(Me, Page))
+        End Sub
+
+        Friend Shared Function FromXml(ByVal doc As Document, ByVal x As XElement) As Page
+            Dim pg As New Page(doc, CInt(If(CStr(x.Attribute("ID")), "0")), If(CStr(x.Attribute("Name")), ""))
+            For Each xc As XElement In x.Elements("Cell")
+                pg.PageSheet.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
+            Next
+            For Each xs As XElement In x.Elements("Shape")
+                pg.Shapes.Add(Shape.FromXml(doc, xs))
+            Next
+            Return pg
+        End Function
+
+        Friend Function ToXml() As XElement
+            Dim x As New XElement("Page", New XAttribute("ID", mintID), New XAttribute("Name", mstrName))
+            For Each c As Cell In mshpPageSheet.CellList
+                x.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
+            Next
+            For Each shp As Shape In mshpsShapes
+                x.Add(shp.ToXml())
+            Next
+            Return x
+        End Function
+
+    End Class
+
+    Public Class Page
+        Inherits IVPage
+
+        Friend Sub New(ByVal doc As Document, ByVal intID As Integer, ByVal strName As String)
+            MyBase.New(doc, intID, strName)
+        End Sub
+    End Class
+
+    Public Class Pages
+        Implements IEnumerable
+
+        Private mlstPages As New List(Of Page)
+        Private mdocDocument As Document
+
+        Friend Sub New(ByVal doc As Document)
+            mdocDocument = doc
+        End Sub
+
+        Public ReadOnly Property Count() As Short
+            Get
+                Return CShort(mlstPages.Count)
+            End Get
+        End Property
+
+        ' By 1-based index or by name.
+        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Page
+            Get
+                If TypeOf NameOrIndex Is String Then
+                    For Each pg As Page In mlstPages
+                        If String.Equals(pg.Name, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) Then Return pg
+                    Next
+                    Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
+                End If
+                Dim intIndex As Integer = CInt(NameOrIndex)
+                If intIndex < 1 OrElse intIndex > mlstPages.Count Then Throw New COMException("Invalid page index " & intIndex & ".")
+                Return mlstPages(intIndex - 1)
+            End Get
+        End Property
+
+        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Page
+            Get
+                Return Item(NameUOrIndex)
+            End Get
+        End Property
+
+        Public ReadOnly Property ItemFromID(ByVal nID As Integer) As Page
+            Get
+                For Each pg As Page In mlstPages
+                    If pg.ID = nID Then Return pg
+                Next
+                Throw New COMException("Invalid page ID " & nID & ".")
+            End Get
+        End Property
+
+        ' A new last page "Page-<n>", shown in the document's window.
+        Public Function Add() As Page
+            Dim intID As Integer = 0
+            For Each pgOld As Page In mlstPages
+                intID = Math.Max(intID, pgOld.ID + 1)
+            Next
+            Dim pg As New Page(mdocDocument, intID, "Page-" & (mlstPages.Count + 1))
+            Append(pg)
+            If mdocDocument.Window IsNot Nothing Then mdocDocument.Window.Page = pg
+            Return pg
+        End Function
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return mlstPages.GetEnumerator()
+        End Function
+
+        Friend Sub Append(ByVal pg As Page)
+            mlstPages.Add(pg)
+        End Sub
+
+        Friend Function IndexOf(ByVal pg As Page) As Integer
+            Return mlstPages.IndexOf(pg)
+        End Function
+
+    End Class
+
+    Public Class Master
+        Private mdocDocument As Document
+        Private mshpShape As Shape
+
+        Friend Sub New(ByVal doc As Document, ByVal shp As Shape)
+            mdocDocument = doc
+            mshpShape = shp
+        End Sub
+
+        Public Property Name() As String
+            Get
+                Return mshpShape.Name
+            End Get
+            Set(ByVal value As String)
+                mshpShape.Name = value
+            End Set
+        End Property
+
+        Public ReadOnly Property NameU() As String
+            Get
+                Return mshpShape.Name
+            End Get
+        End Property
+
+        Public ReadOnly Property Document() As Document
+            Get
+                Return mdocDocument
+            End Get
+        End Property
+
+        Friend ReadOnly Property Shape() As Shape
+            Get
+                Return mshpShape
+            End Get
+        End Property
+
+    End Class
+
+    Public Class Masters
+        Implements IEnumerable
+
+        Private mlstMasters As New List(Of Master)
+
+        Public ReadOnly Property Count() As Short
+            Get
+                Return CShort(mlstMasters.Count)
+            End Get
+        End Property
+
+        ' By 1-based index or by name.
+        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Master
+            Get
+                If TypeOf NameOrIndex Is String Then
+                    Dim mst As Master = Find(CStr(NameOrIndex))
+                    If mst Is Nothing Then Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
+                    Return mst
+                End If
+                Dim intIndex As Integer = CInt(NameOrIndex)
+                If intIndex < 1 OrElse intIndex > mlstMasters.Count Then Throw New COMException("Invalid master index " & intIndex & ".")
+                Return mlstMasters(intIndex - 1)
+            End Get
+        End Property
+
+        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Master
+            Get
+                Return Item(NameUOrIndex)
+            End Get
+        End Property
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return mlstMasters.GetEnumerator()
+        End Function
+
+        Friend Function Find(ByVal strName As String) As Master
+            For Each mst As Master In mlstMasters
+                If String.Equals(mst.Name, strName, StringComparison.OrdinalIgnoreCase) Then Return mst
+            Next
+            Return Nothing
+        End Function
+
+        Friend Sub Add(ByVal mst As Master)
+            mlstMasters.Add(mst)
+        End Sub
+
+    End Class
+
+End Namespace
