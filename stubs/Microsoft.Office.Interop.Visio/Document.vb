@@ -2,6 +2,7 @@
 ' stencil or template. Its file (.vsd/.vss/.vst) is a small XML file:
 '   <VisioDocument>
 '     <DocumentProperties><Summary Name="Title">…</Summary><Custom Name="…">…</Custom></DocumentProperties>
+'     <Cell N="User.…" F="…"/>   (the document sheet's cells)
 '     <Masters><Shape …/></Masters>
 '     <Pages><Page ID="0" Name="Page-1"><Cell N="…" F="…"/><Shape ID="1" Name="Sheet.1" Master="…" Text="…">
 '       <Cell N="Prop.B1" F="&quot;text&quot;"/><Shape …/></Shape></Page></Pages>
@@ -21,6 +22,7 @@ Namespace Microsoft.Office.Interop.Visio
         Private mpgsPages As Pages
         Private mmstsMasters As New Masters
         Private mxProperties As XElement
+        Private mshpDocumentSheet As Shape
         Friend OwnerApplication As Application
         Friend Window As Window
 
@@ -29,6 +31,7 @@ Namespace Microsoft.Office.Interop.Visio
             mstrName = strName
             mpgsPages = New Pages(CType(Me, Document))
             mxProperties = New XElement("DocumentProperties")
+            mshpDocumentSheet = New Shape(CType(Me, Document), 0, "TheDoc")
         End Sub
 
         Public ReadOnly Property FullName() As String
@@ -65,6 +68,13 @@ Namespace Microsoft.Office.Interop.Visio
         Public ReadOnly Property Masters() As Masters
             Get
                 Return mmstsMasters
+            End Get
+        End Property
+
+        ' The document's own cells (User., Prop., …).
+        Public ReadOnly Property DocumentSheet() As Shape
+            Get
+                Return mshpDocumentSheet
             End Get
         End Property
 
@@ -176,6 +186,9 @@ Namespace Microsoft.Office.Interop.Visio
 
         Friend Sub ReadXml(ByVal xRoot As XElement)
             If xRoot.Element("DocumentProperties") IsNot Nothing Then mxProperties = New XElement(xRoot.Element("DocumentProperties"))
+            For Each xc As XElement In xRoot.Elements("Cell")
+                mshpDocumentSheet.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
+            Next
             If xRoot.Element("Masters") IsNot Nothing Then
                 For Each xs As XElement In xRoot.Element("Masters").Elements("Shape")
                     mmstsMasters.Add(New Master(CType(Me, Document), Shape.FromXml(CType(Me, Document), xs)))
@@ -197,7 +210,12 @@ Namespace Microsoft.Office.Interop.Visio
             For Each pg As Page In mpgsPages
                 xPages.Add(pg.ToXml())
             Next
-            Dim xdoc As New XDocument(New XElement("VisioDocument", New XElement(mxProperties), xMasters, xPages))
+            Dim xRoot As New XElement("VisioDocument", New XElement(mxProperties))
+            For Each c As Cell In mshpDocumentSheet.CellList
+                xRoot.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
+            Next
+            xRoot.Add(xMasters, xPages)
+            Dim xdoc As New XDocument(xRoot)
             xdoc.Save(strFileName)
         End Sub
 

@@ -5,12 +5,6 @@ Imports System.Xml.Linq
 
 Namespace Microsoft.Office.Interop.Visio
 
-    Public Enum VisSectionIndices
-        visSectionTab = 5
-        visSectionUser = 242
-        visSectionProp = 243
-    End Enum
-
     Public Class Shape
         Private mintID As Integer
         Private mstrName As String

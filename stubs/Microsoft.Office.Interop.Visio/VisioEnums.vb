@@ -26,4 +26,21 @@ Namespace Microsoft.Office.Interop.Visio
         visWSMinimized = 4
     End Enum
 
+    Public Enum VisSectionIndices
+        visSectionTab = 5
+        visSectionUser = 242
+        visSectionProp = 243
+    End Enum
+
+    Public Enum VisUnitCodes
+        visNumber = 32
+        visInches = 65
+        visNoCast = 252
+    End Enum
+
+    Public Enum VisExistsFlags
+        visExistsAnywhere = 0
+        visExistsLocally = 1
+    End Enum
+
 End Namespace
