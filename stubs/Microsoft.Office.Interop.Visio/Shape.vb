@@ -91,13 +91,13 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        ' Cells with a section prefix (Prop., User., …) exist only when the shape has them; the
-        ' plain geometry cells (Height, PinX, …) always exist.
+        ' Prop. and User. cells exist only when the shape has those rows; the built-in cells
+        ' (Height, PinX, Char.Size, …) always exist, with formula 0 until set.
         Public ReadOnly Property Cells(ByVal localeSpecificCellName As String) As Cell
             Get
                 Dim c As Cell = Nothing
                 If mcolCells.TryGetValue(localeSpecificCellName, c) Then Return c
-                If localeSpecificCellName.Contains(".") Then
+                If IsRowCell(localeSpecificCellName) Then
                     Throw New COMException("Unexpected end of file. Cell '" & localeSpecificCellName & "' not found on shape '" & mstrName & "'.")
                 End If
                 Return AddCell(localeSpecificCellName, "0")
@@ -121,7 +121,7 @@ Namespace Microsoft.Office.Interop.Visio
 
         Public ReadOnly Property CellExists(ByVal localeSpecificCellName As String, ByVal fExistsLocally As Short) As Short
             Get
-                If mcolCells.ContainsKey(localeSpecificCellName) Then Return -1
+                If mcolCells.ContainsKey(localeSpecificCellName) OrElse Not IsRowCell(localeSpecificCellName) Then Return -1
                 Return 0
             End Get
         End Property
@@ -152,6 +152,10 @@ Namespace Microsoft.Office.Interop.Visio
         Public Sub Delete()
             If ParentShapes IsNot Nothing Then ParentShapes.Remove(Me)
         End Sub
+
+        Private Shared Function IsRowCell(ByVal strName As String) As Boolean
+            Return strName.StartsWith("Prop.", StringComparison.OrdinalIgnoreCase) OrElse strName.StartsWith("User.", StringComparison.OrdinalIgnoreCase)
+        End Function
 
         Friend ReadOnly Property CellList() As List(Of Cell)
             Get
