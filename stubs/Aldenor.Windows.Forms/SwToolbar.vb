@@ -1,0 +1,41 @@
+' Stand-in for the maker's Aldenor.Windows.Forms.SwToolbar helpers (library not available), written from the program's calls.
+Namespace Aldenor.Windows.Forms
+    Public Class SwToolbar
+        ' Adds a button whose image is the program's embedded resource strImageName.
+        Public Shared Function AddButton(ByVal tbr As ToolBar, ByVal style As ToolBarButtonStyle, ByVal objTag As Object, _
+                                         ByVal strImageName As String, ByVal strToolTipText As String, ByVal blnEnabled As Boolean) As ToolBarButton
+            Dim btn As New ToolBarButton
+            btn.Style = style
+            btn.Tag = objTag
+            btn.ToolTipText = strToolTipText
+            btn.Enabled = blnEnabled
+            Dim strError As String = ""
+            Dim img As Image = Aldenor.IO.SwImage.LoadImageFromAssembly(strImageName, strError)
+            If img IsNot Nothing Then
+                If tbr.ImageList Is Nothing Then tbr.ImageList = New ImageList
+                tbr.ImageList.Images.Add(strImageName, img)
+                btn.ImageIndex = tbr.ImageList.Images.Count - 1
+            End If
+            tbr.Buttons.Add(btn)
+            Return btn
+        End Function
+
+        Public Shared Function AddSeparator(ByVal tbr As ToolBar) As ToolBarButton
+            Dim btn As New ToolBarButton
+            btn.Style = ToolBarButtonStyle.Separator
+            tbr.Buttons.Add(btn)
+            Return btn
+        End Function
+
+        ' Finds the button by its Tag; a value of another type than the Tags is taken as the button's image index.
+        Public Shared Function GetButton(ByVal tbr As ToolBar, ByVal objTagOrImageIndex As Object) As ToolBarButton
+            For Each btn As ToolBarButton In tbr.Buttons
+                If btn.Tag IsNot Nothing AndAlso btn.Tag.Equals(objTagOrImageIndex) Then Return btn
+            Next
+            For Each btn As ToolBarButton In tbr.Buttons
+                If btn.Style <> ToolBarButtonStyle.Separator AndAlso btn.ImageIndex = CInt(objTagOrImageIndex) Then Return btn
+            Next
+            Return Nothing
+        End Function
+    End Class
+End Namespace
