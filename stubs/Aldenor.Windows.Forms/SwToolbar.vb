@@ -35,7 +35,8 @@ Namespace Aldenor.Windows.Forms
             For Each btn As ToolBarButton In tbr.Buttons
                 If btn.Style <> ToolBarButtonStyle.Separator AndAlso btn.ImageIndex = CInt(objTagOrImageIndex) Then Return btn
             Next
-            Return Nothing
+            ' A button this toolbar does not have: a detached one, so enabling it changes nothing on screen.
+            Return New ToolBarButton
         End Function
     End Class
 End Namespace

@@ -41,7 +41,8 @@ Namespace Aldenor.IO
         End Function
     End Class
 
-    ' The caption / name box / browse button layout both browsers share.
+    ' The caption / name box / browse button layout both browsers share; a change the user makes (browse or
+    ' typing, when allowed) raises the browser's change event.
     Public MustInherit Class BrowserBase
         Inherits UserControl
 
@@ -81,10 +82,11 @@ Namespace Aldenor.IO
         ' Returns the chosen name, or Nothing when the dialog is cancelled.
         Protected MustOverride Function Browse(ByVal strCurrent As String) As String
 
+        ' Setting the name in code raises no change event; the callers refresh on their own after it.
         Protected Sub SetName(ByVal strName As String)
             If strName Is Nothing Then strName = ""
             mtxtName.Text = strName
-            CheckNameChanged()
+            mstrLastName = strName
         End Sub
 
         Private Sub CheckNameChanged()
@@ -95,7 +97,9 @@ Namespace Aldenor.IO
 
         Private Sub mbtnBrowse_Click(ByVal sender As Object, ByVal e As EventArgs)
             Dim strName As String = Browse(mtxtName.Text)
-            If strName IsNot Nothing Then SetName(strName)
+            If strName Is Nothing Then Exit Sub
+            mtxtName.Text = strName
+            CheckNameChanged()
         End Sub
 
         Private Sub mtxtName_Validated(ByVal sender As Object, ByVal e As EventArgs)
