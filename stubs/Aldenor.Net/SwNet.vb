@@ -10,8 +10,12 @@ Namespace Aldenor.Net
 
         Public Const DEFAULT_DOWNLOAD_SERVER_ROOT As String = "http://127.0.0.1:8765/"
 
+        ' The setting is read from the program's .config file afresh on each request, so a change
+        ' counts at once.
         Public Shared Function DownloadServerRoot() As String
-            Dim strRoot As String = ConfigurationManager.AppSettings("DownloadServerRoot")
+            Dim strRoot As String = Nothing
+            Dim objSetting As KeyValueConfigurationElement = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings("DownloadServerRoot")
+            If objSetting IsNot Nothing Then strRoot = objSetting.Value
             If String.IsNullOrEmpty(strRoot) Then strRoot = DEFAULT_DOWNLOAD_SERVER_ROOT
             If Not strRoot.EndsWith("/") Then strRoot &= "/"
             Return strRoot
