@@ -286,7 +286,7 @@ Partial Public Class frmCheckForDatabaseUpdates
         MessageBox.Show("The new version of the database was downloaded " & _
                         "successfully.  Depending on your settings, you may need to update the Discount Multipliers or use the Database Manager to reinstall custom parts.", _
                         "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.None)
-        DialogResult = Windows.Forms.DialogResult.OK
+        DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
 
     End Sub

@@ -97,7 +97,7 @@ Public Class frmFolderProperties
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Hide()
 
     End Sub
@@ -175,7 +175,7 @@ Public Class frmFolderProperties
         End If
 
         'Set the dialog result and hide the form
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
 
     End Sub

@@ -134,7 +134,7 @@ Partial Public Class frmOptions
 		Dim frmTag As New frmOptionsAddEditSoftwareTag
 		' The dialog's fields can still be read after ShowDialog returns because the form has
 		' not been disposed yet.
-		If (frmTag.ShowDialog = Windows.Forms.DialogResult.OK) Then
+		If (frmTag.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
 			'Add to database
 			SoftwareTagInsertIntoDatabase(frmTag)
 
@@ -159,7 +159,7 @@ Partial Public Class frmOptions
 
 			Dim frmTag As New frmOptionsAddEditSoftwareTag
 			frmTag.InitializeToEdit(selected)
-			If (frmTag.ShowDialog = Windows.Forms.DialogResult.OK) Then
+			If (frmTag.ShowDialog = System.Windows.Forms.DialogResult.OK) Then
 				'Delete old row from database
 				Dim sql As String = "DELETE FROM tblSoftwareTags WHERE strPtType = " & StrSql(selected.Text) & _
 					" AND strSoftware = " & StrSql(selected.SubItems(1).Text)

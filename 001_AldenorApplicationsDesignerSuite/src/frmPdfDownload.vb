@@ -198,7 +198,7 @@ Public Class frmPdfDownload
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
 
         ' During a download, Cancel only raises Abort. The loop stops before the next file, and
         ' files already downloaded are kept.
@@ -268,7 +268,7 @@ Public Class frmPdfDownload
                                     MessageBoxIcon.Error)
                     ' The first failed file stops the remaining downloads and marks the result as
                     ' Abort rather than Cancel.
-                    Me.DialogResult = Windows.Forms.DialogResult.Abort
+                    Me.DialogResult = System.Windows.Forms.DialogResult.Abort
                     GoTo DownloadFinished
                 End If
 

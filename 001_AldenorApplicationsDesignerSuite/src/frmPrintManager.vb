@@ -336,7 +336,7 @@ Public Class frmPrintManager
     frmRange.PageEnd = mintPageNumberMax
     frmRange.ShowDialog()
     ' The range values are read before the dialog is disposed.
-    If frmRange.DialogResult = Windows.Forms.DialogResult.OK Then
+    If frmRange.DialogResult = System.Windows.Forms.DialogResult.OK Then
       SelectPageNodes(tvPrintManager_Root, frmRange.PageStart, frmRange.PageEnd)
     End If
     frmRange.Close()

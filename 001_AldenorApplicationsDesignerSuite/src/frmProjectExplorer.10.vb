@@ -600,10 +600,10 @@ RenameNonSubFolderXIT:
                 FileWatcher = New System.IO.FileSystemWatcher
                 FileWatcher.Path = strFolderName
                 FileWatcher.NotifyFilter = _
-                    IO.NotifyFilters.LastWrite Or _
-                    IO.NotifyFilters.LastAccess Or _
-                    IO.NotifyFilters.FileName Or _
-                    IO.NotifyFilters.Attributes
+                    System.IO.NotifyFilters.LastWrite Or _
+                    System.IO.NotifyFilters.LastAccess Or _
+                    System.IO.NotifyFilters.FileName Or _
+                    System.IO.NotifyFilters.Attributes
 
                 'Add event handlers.
                 AddHandler FileWatcher.Created, AddressOf FileWatcher_EventHandler

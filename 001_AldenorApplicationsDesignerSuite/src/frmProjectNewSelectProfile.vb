@@ -70,7 +70,7 @@ Partial Public Class frmProjectNewSelectProfile
 
         ' A double-click is not a button press, so the OK result is set here to end the dialog as
         ' Create Project would.
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
         btnCreateProject_Click(sender, e)
     End Sub

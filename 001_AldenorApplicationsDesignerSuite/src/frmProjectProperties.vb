@@ -44,7 +44,7 @@ Private Sub frmProjectProperties_Load(ByVal eventSender As System.Object, ByVal 
 End Sub
 
 Private Sub btnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click
-    Me.DialogResult = Windows.Forms.DialogResult.Cancel
+    Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
     ' Hiding rather than closing keeps the instance usable, so the caller can still read
     ' DialogResult and FolderTypesHaveChanged.
     Me.Hide()
@@ -71,7 +71,7 @@ Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As S
 
     ' OK is set only after both saves finish, so an exception in either leaves the dialog open
     ' with no result.
-    Me.DialogResult = Windows.Forms.DialogResult.OK
+    Me.DialogResult = System.Windows.Forms.DialogResult.OK
     Me.Hide()
 End Sub
 

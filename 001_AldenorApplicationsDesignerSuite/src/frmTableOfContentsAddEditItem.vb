@@ -52,19 +52,19 @@ Public Class frmTableOfContentsAddEditItem
 #Region " Event Handlers "
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Hide()
     End Sub
 
     Private Sub btnAddUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddUpdate.Click
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         ' Abort, rather than OK, tells the caller to delete the entry instead of adding or
         ' updating it. Cancel means no change.
-        Me.DialogResult = Windows.Forms.DialogResult.Abort
+        Me.DialogResult = System.Windows.Forms.DialogResult.Abort
         Me.Hide()
     End Sub
 

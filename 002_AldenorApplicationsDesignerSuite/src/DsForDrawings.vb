@@ -246,7 +246,7 @@ Imports Aldenor.IO.SwFile
         ElseIf intShapeCount > 1 Then
           ' Ungroup clone types group a multiple selection without asking first.
           If Not strCloneType.StartsWith("Ungroup") Then
-            If MessageBox.Show("There are multiple shapes selected.  Do you want to group these together to make a single Smart Clone Shape?", "Designer Suite 2005", MessageBoxButtons.OKCancel, MessageBoxIcon.None) = Windows.Forms.DialogResult.Cancel Then
+            If MessageBox.Show("There are multiple shapes selected.  Do you want to group these together to make a single Smart Clone Shape?", "Designer Suite 2005", MessageBoxButtons.OKCancel, MessageBoxIcon.None) = System.Windows.Forms.DialogResult.Cancel Then
               GoTo ExitCallDs5
             End If
           End If

@@ -39,7 +39,7 @@ Namespace Aldenor.Office
 
         Public Sub OpenFile(ByVal strFileName As String, ByVal blnReadOnly As Boolean)
             mxdoc = LoadProperties(strFileName)
-            If mxdoc Is Nothing Then Throw New IO.IOException("'" & strFileName & "' has no document properties")
+            If mxdoc Is Nothing Then Throw New System.IO.IOException("'" & strFileName & "' has no document properties")
             mstrFileName = strFileName
             mblnReadOnly = blnReadOnly
             mobjSummary = New SwOleSummaryProperties(mxdoc.Root.Element("DocumentProperties"))
@@ -65,7 +65,7 @@ Namespace Aldenor.Office
 
         ' The file as XML when its root has a DocumentProperties element, else Nothing.
         Private Shared Function LoadProperties(ByVal strFileName As String) As XDocument
-            If String.IsNullOrEmpty(strFileName) OrElse Not IO.File.Exists(strFileName) Then Return Nothing
+            If String.IsNullOrEmpty(strFileName) OrElse Not System.IO.File.Exists(strFileName) Then Return Nothing
             Try
                 Dim xdoc As XDocument = XDocument.Load(strFileName)
                 If xdoc.Root.Element("DocumentProperties") Is Nothing Then Return Nothing

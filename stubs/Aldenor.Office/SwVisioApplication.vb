@@ -59,7 +59,7 @@ Namespace Aldenor.Office
         ' and shows the page with the given ID.
         Public Function OpenDrawingPage(ByVal strFileName As String, ByVal intPageID As Integer, ByVal intFlags As Integer) As Visio.Page
             mstrErrorMessage = ""
-            Dim strFull As String = IO.Path.GetFullPath(strFileName)
+            Dim strFull As String = System.IO.Path.GetFullPath(strFileName)
             If mdocPageDocument IsNot Nothing AndAlso Not String.Equals(mdocPageDocument.FullName, strFull, StringComparison.OrdinalIgnoreCase) Then
                 If Not CloseDocument(mdocPageDocument) Then Return Nothing
             End If
@@ -83,9 +83,9 @@ Namespace Aldenor.Office
         Public Function OpenStencil(ByVal strFileName As String) As Visio.Document
             mstrErrorMessage = ""
             Dim strPath As String = strFileName
-            If Not IO.File.Exists(strPath) Then
-                For Each strFolder As String In New String() {IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Stencils"), AppDomain.CurrentDomain.BaseDirectory}
-                    If IO.File.Exists(IO.Path.Combine(strFolder, strFileName)) Then strPath = IO.Path.Combine(strFolder, strFileName) : Exit For
+            If Not System.IO.File.Exists(strPath) Then
+                For Each strFolder As String In New String() {System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Stencils"), AppDomain.CurrentDomain.BaseDirectory}
+                    If System.IO.File.Exists(System.IO.Path.Combine(strFolder, strFileName)) Then strPath = System.IO.Path.Combine(strFolder, strFileName) : Exit For
                 Next
             End If
             Try

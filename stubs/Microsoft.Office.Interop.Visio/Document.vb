@@ -49,7 +49,7 @@ Namespace Microsoft.Office.Interop.Visio
         Public ReadOnly Property Path() As String
             Get
                 If mstrFullName = "" Then Return ""
-                Return IO.Path.GetDirectoryName(mstrFullName) & IO.Path.DirectorySeparatorChar
+                Return System.IO.Path.GetDirectoryName(mstrFullName) & System.IO.Path.DirectorySeparatorChar
             End Get
         End Property
 
@@ -128,8 +128,8 @@ Namespace Microsoft.Office.Interop.Visio
 
         Public Function SaveAs(ByVal FileName As String) As Short
             WriteFile(FileName)
-            mstrFullName = IO.Path.GetFullPath(FileName)
-            mstrName = IO.Path.GetFileName(FileName)
+            mstrFullName = System.IO.Path.GetFullPath(FileName)
+            mstrName = System.IO.Path.GetFileName(FileName)
             mblnReadOnly = False
             Return 0
         End Function
@@ -145,10 +145,10 @@ Namespace Microsoft.Office.Interop.Visio
         End Sub
 
         Friend Sub SpoolPrint(ByVal pg As Page)
-            Dim strTemp As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Temp")
-            IO.Directory.CreateDirectory(strTemp)
+            Dim strTemp As String = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Temp")
+            System.IO.Directory.CreateDirectory(strTemp)
             Dim strPrinter As String = If(mstrPrinter = "", "(default printer)", mstrPrinter)
-            IO.File.AppendAllText(IO.Path.Combine(strTemp, "print-spool.txt"), _
+            System.IO.File.AppendAllText(System.IO.Path.Combine(strTemp, "print-spool.txt"), _
                 If(mstrFullName = "", mstrName, mstrFullName) & vbTab & pg.Name & vbTab & strPrinter & Environment.NewLine)
         End Sub
 
@@ -168,8 +168,8 @@ Namespace Microsoft.Office.Interop.Visio
 
         ' Reads a stand-in drawing file into a document of app (Nothing for a viewer).
         Friend Shared Function Load(ByVal app As Application, ByVal strFileName As String, ByVal blnReadOnly As Boolean) As Document
-            Dim strFull As String = IO.Path.GetFullPath(strFileName)
-            If Not IO.File.Exists(strFull) Then Throw New COMException("File not found: '" & strFileName & "'.")
+            Dim strFull As String = System.IO.Path.GetFullPath(strFileName)
+            If Not System.IO.File.Exists(strFull) Then Throw New COMException("File not found: '" & strFileName & "'.")
             Dim xRoot As XElement
             Try
                 xRoot = XDocument.Load(strFull).Root
@@ -177,7 +177,7 @@ Namespace Microsoft.Office.Interop.Visio
                 Throw New COMException("'" & strFileName & "' is not a drawing file: " & ex.Message)
             End Try
             If xRoot.Name.LocalName <> "VisioDocument" Then Throw New COMException("'" & strFileName & "' is not a drawing file.")
-            Dim doc As New Document(app, IO.Path.GetFileName(strFull))
+            Dim doc As New Document(app, System.IO.Path.GetFileName(strFull))
             doc.mstrFullName = strFull
             doc.mblnReadOnly = blnReadOnly
             doc.ReadXml(xRoot)
@@ -269,7 +269,7 @@ Namespace Microsoft.Office.Interop.Visio
         ' A stencil opened docked (visOpenDocked) or hidden does not take the active window. A
         ' document already open is returned as it is.
         Public Function OpenEx(ByVal FileName As String, ByVal Flags As Short) As Document
-            Dim strFull As String = IO.Path.GetFullPath(FileName)
+            Dim strFull As String = System.IO.Path.GetFullPath(FileName)
             For Each docOpen As Document In mlstDocuments
                 If String.Equals(docOpen.FullName, strFull, StringComparison.OrdinalIgnoreCase) Then Return docOpen
             Next
@@ -293,7 +293,7 @@ Namespace Microsoft.Office.Interop.Visio
                 doc.Pages.Append(New Page(doc, 0, "Page-1"))
             Else
                 Document.Load(Nothing, FileName, True)
-                doc.ReadXml(XDocument.Load(IO.Path.GetFullPath(FileName)).Root)
+                doc.ReadXml(XDocument.Load(System.IO.Path.GetFullPath(FileName)).Root)
             End If
             Append(doc, True)
             Return doc
