@@ -292,8 +292,8 @@ Namespace Aldenor.IO
                     Dim strErr As String = p.StandardError.ReadToEnd().Trim()
                     Return "No program could " & strVerb & " the PDF file (" & strUnixCommand & " exit code " & p.ExitCode & If(strErr = "", "", ": " & strErr) & ")."
                 End Using
-            Catch ex As Exception
-                Return "No program could " & strVerb & " the PDF file: " & ex.Message
+            Catch ex As ComponentModel.Win32Exception
+                Return "No program could " & strVerb & " the PDF file ('" & If(psi.UseShellExecute, strSpec, strUnixCommand) & "' could not be started)."
             End Try
         End Function
 

@@ -85,7 +85,7 @@ Namespace Aldenor.IO
             Dim intLine As Integer = FindEntry(lstLines, strSection, strKey, intSectionEnd)
             Dim strLine As String = strKey & "=" & If(strValue, "")
             If intLine >= 0 Then
-                lstLines(intLine) = strLine
+                lstLines(intLine) = lstLines(intLine).Substring(0, lstLines(intLine).IndexOf("="c) + 1) & If(strValue, "")
             ElseIf intSectionEnd >= 0 Then
                 lstLines.Insert(intSectionEnd, strLine)
             Else
