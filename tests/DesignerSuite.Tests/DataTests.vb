@@ -80,6 +80,16 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub SqlServerCatalogOpensItsStandIn()
+        ' frmDatabaseValidation.7: the TAC catalog, by connection string, without contacting the server.
+        Dim swDbDs As New SwDbConnection(SwDbNetProvider.ApplicationSqlConnection, "Data Source=dbserver.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=<user id>;Password=<password>;")
+        Dim strError As String = Nothing
+        Dim dt As DataTable = swDbDs.ExecuteDataTable("SELECT DISTINCT Category FROM PartsDs ORDER BY Category", "Categories", strError)
+        Assert.Equal("", strError)
+        Assert.Equal(New String() {"Actuators", "Sensors", "Valves"}, dt.Rows.Cast(Of DataRow).Select(Function(r) SwDataRow.GetStringValue(r, "Category")).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub FailuresComeBackAsText()
         Dim strError As String = Nothing
         Assert.Null(New SwDbConnection(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Db\NoSuch.mdb")).Open(strError))
