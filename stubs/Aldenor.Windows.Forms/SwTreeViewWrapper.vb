@@ -211,7 +211,7 @@ Namespace Aldenor.Windows.Forms
         ' Removes tn, after asking strConfirmPrompt (when given) as a Yes/No question. Returns True when deleted.
         Public Function DeleteNode(ByVal tn As TreeNode, Optional ByVal strConfirmPrompt As String = "") As Boolean
             If tn Is Nothing Then Return False
-            If strConfirmPrompt <> "" AndAlso MessageBox.Show(strConfirmPrompt, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return False
+            If strConfirmPrompt <> "" AndAlso MessageBox.Show(strConfirmPrompt, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> System.Windows.Forms.DialogResult.Yes Then Return False
             If mtnClipboard IsNot Nothing AndAlso TreeNodeIsDescendant(mtnClipboard, tn) Then mtnClipboard = Nothing
             tn.Remove()
             RaiseUpdateControls()
