@@ -70,13 +70,13 @@ Namespace Aldenor.Net
             Next
             If strBestFile Is Nothing Then Return Nothing
 
-            Dim objInfo As Object = New Aldenor.IO.SwFileInfo()
+            Dim objInfo As New Aldenor.IO.SwFileInfo()
             objInfo.FileName = strBestFile
             Try
                 Dim objRequest As HttpWebRequest = SwNet.CreateRequest(FolderUrl & strBestRemoteFile, Nothing, Nothing, intTimeout)
                 objRequest.Method = "HEAD"
                 Using objResponse As HttpWebResponse = CType(objRequest.GetResponse(), HttpWebResponse)
-                    objInfo.FileSize = CInt(objResponse.ContentLength)
+                    objInfo.FileSize = objResponse.ContentLength
                     objInfo.LastModifiedDate = objResponse.LastModified
                 End Using
             Catch ex As Exception
