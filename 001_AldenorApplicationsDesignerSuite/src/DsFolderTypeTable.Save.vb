@@ -1,0 +1,28 @@
+Option Strict On
+Option Explicit On
+
+Imports Aldenor.Data
+
+Partial Public Class DsFolderTypeTable
+
+    Private Sub SaveRow(ByVal dr As DataRow, ByVal blnInsert As Boolean, ByRef strError As String)
+        strError = ""
+        If mconnDatabase Is Nothing Then Exit Sub
+        Dim strSql As String
+        If blnInsert Then
+            strSql = "INSERT INTO tblFolderTypes (strDescription, strFilter, fSearch, strIconClosed, strIconClosedFaded, " & _
+                "strIconOpen, strIconOpenFaded, strCode) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)"
+        Else
+            strSql = "UPDATE tblFolderTypes SET strDescription = @p0, strFilter = @p1, fSearch = @p2, strIconClosed = @p3, " & _
+                "strIconClosedFaded = @p4, strIconOpen = @p5, strIconOpenFaded = @p6 WHERE strCode = @p7"
+        End If
+        Dim aobjValues() As Object = {dr("strDescription"), dr("strFilter"), dr("fSearch"), dr("strIconClosed"), _
+            dr("strIconClosedFaded"), dr("strIconOpen"), dr("strIconOpenFaded"), dr("strCode")}
+        Dim blnWasOpen As Boolean
+        Dim cmd As SwDbCommand = mconnDatabase.Open(blnWasOpen, strError)
+        If cmd Is Nothing Then Exit Sub
+        cmd.ExecuteNonQuery(strSql, aobjValues, strError)
+        mconnDatabase.Close(blnWasOpen)
+    End Sub
+
+End Class
