@@ -10,14 +10,14 @@ Partial Public Class DsFolderTypeTable
         If mconnDatabase Is Nothing Then Exit Sub
         Dim strSql As String
         If blnInsert Then
-            strSql = "INSERT INTO tblFolderTypes (strDescription, strFilter, fSearch, strIconClosed, strIconClosedFaded, " & _
-                "strIconOpen, strIconOpenFaded, strCode) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)"
+            strSql = "INSERT INTO tblFolderTypes (strDescription, strFilter, fSearch, strIconPath1, strIconPath2, " & _
+                "strIconPath3, strIconPath4, strCode) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)"
         Else
-            strSql = "UPDATE tblFolderTypes SET strDescription = @p0, strFilter = @p1, fSearch = @p2, strIconClosed = @p3, " & _
-                "strIconClosedFaded = @p4, strIconOpen = @p5, strIconOpenFaded = @p6 WHERE strCode = @p7"
+            strSql = "UPDATE tblFolderTypes SET strDescription = @p0, strFilter = @p1, fSearch = @p2, strIconPath1 = @p3, " & _
+                "strIconPath2 = @p4, strIconPath3 = @p5, strIconPath4 = @p6 WHERE strCode = @p7"
         End If
-        Dim aobjValues() As Object = {dr("strDescription"), dr("strFilter"), dr("fSearch"), dr("strIconClosed"), _
-            dr("strIconClosedFaded"), dr("strIconOpen"), dr("strIconOpenFaded"), dr("strCode")}
+        Dim aobjValues() As Object = {dr("strDescription"), dr("strFilter"), dr("fSearch"), dr("strIconPath1"), _
+            dr("strIconPath2"), dr("strIconPath3"), dr("strIconPath4"), dr("strCode")}
         Dim blnWasOpen As Boolean
         Dim cmd As SwDbCommand = mconnDatabase.Open(blnWasOpen, strError)
         If cmd Is Nothing Then Exit Sub

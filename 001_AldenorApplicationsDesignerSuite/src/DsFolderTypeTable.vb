@@ -29,7 +29,7 @@ Partial Public Class DsFolderTypeTable
         TreeSelected = 3
     End Enum
 
-    Private Shared ReadOnly mastrIconColumns() As String = {"", "strIconClosed", "strIconClosedFaded", "strIconOpen", "strIconOpenFaded"}
+    Private Shared ReadOnly mastrIconColumns() As String = {"", "strIconPath1", "strIconPath2", "strIconPath3", "strIconPath4"}
     Private Const mcstrDefaultFolderType As String = "00"
 
     Public dtFolderTypes As DataTable

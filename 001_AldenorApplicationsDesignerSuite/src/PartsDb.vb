@@ -4,7 +4,7 @@ Option Explicit On
 Imports Aldenor.Data
 
 ''' <summary>
-''' The parts database file: its recorded version (table DatabaseVersion, column VersionNumber) and
+''' The parts database file: its recorded version (table tblDatabaseVersion, column Version) and
 ''' the databases (manufacturer sets) it holds.
 ''' </summary>
 Public Class PartsDb
@@ -36,7 +36,7 @@ Public Class PartsDb
         Dim objVersion As Object = Nothing
         Dim cmd As SwDbCommand = conn.Open(strError)
         If Not cmd Is Nothing Then
-            objVersion = cmd.ExecuteScalar("SELECT Max(VersionNumber) FROM DatabaseVersion", strError)
+            objVersion = cmd.ExecuteScalar("SELECT Max(Version) FROM tblDatabaseVersion", strError)
             cmd.CloseConnection()
         End If
         If strError <> "" Then

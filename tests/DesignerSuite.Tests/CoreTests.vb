@@ -1,0 +1,87 @@
+Imports Aldenor.Applications.DesignerSuite
+Imports Aldenor.Data
+Imports System.Windows.Forms
+
+Public Class CoreTests
+
+    Private Shared Function AppPath() As String
+        Return Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash()
+    End Function
+
+    <Fact>
+    Public Sub ProfileFolderNodesShowTheIconsOfTheDefaultProfilesFolderTypes()
+        Dim strError As String = ""
+        Dim iml As New ImageList
+        Dim tbl As DsFolderTypeTable = DsProject.LoadFolderTypeTable( _
+            New SwDbConnection(AppPath() & "Profiles\Default Profile.mdb"), strError, iml)
+        Assert.Equal("", strError)
+        Dim tnRoot As New ProfileEditorTreeNode(Nothing, "Default Profile", "00", tbl)
+        Dim tnDrawings As New ProfileEditorTreeNode(tnRoot, "Drawings", "01", tbl)
+
+        Assert.Equal(DsFolderTypeTable.mcstrFolderTypeImagePrefix & "01_1", iml.Images.Keys(tnDrawings.ImageIndex))
+        Assert.Equal(DsFolderTypeTable.mcstrFolderTypeImagePrefix & "01_3", iml.Images.Keys(tnDrawings.SelectedImageIndex))
+        Assert.Equal("*.vsd", tbl.GetFileNameFilter("01"))
+        Assert.Equal(tbl.GetFileNameFilter("00"), tbl.GetFileNameFilter("98"))
+    End Sub
+
+    <Fact>
+    Public Sub ProjectTreeNodesMapTypeCodedFolderNamesToPathsAndBack()
+        DsGlobals.Current = New DsGlobals(True)
+        DsGlobals.Current.Project.Ds2FileFullPath = "C:\Jobs\Plant\Plant.ds2"
+        Dim tnRoot As New ProjectTreeNode(Nothing, "Plant", False)
+        Dim tnMisc As New ProjectTreeNode(tnRoot, "Misc", True)
+        Dim tnPlans As New ProjectTreeNode(tnRoot, "01Plans", True)
+        Dim tnMech As New ProjectTreeNode(tnPlans, "02Mechanical", True)
+
+        Assert.Equal("Mechanical", tnMech.Text)
+        Assert.Equal("02", tnMech.FolderType)
+        Assert.False(tnMisc.HasFolderTypePrefix)
+        Assert.Equal("C:\Jobs\Plant\01Plans\02Mechanical", tnMech.FolderActualFullPath)
+        Assert.Same(tnMech, tnRoot.FindRelativeActualChildPath(tnMech.FolderActualRelativePath))
+        Assert.Null(tnRoot.FindRelativeActualChildPath("\01Plans\03Electrical"))
+        tnRoot.ResortChildrenOnFolderActualName()
+        Assert.Same(tnPlans, tnRoot.Nodes(0))
+    End Sub
+
+    <Fact>
+    Public Sub PartsDbRefusesAVersionBelowTheMinimumWithTheReason()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "PartsVersion5.mdb")
+        File.WriteAllBytes(strFile, New Byte() {})
+        Dim conn As New SwDbConnection(strFile)
+        conn.ExecuteNonQuery("CREATE TABLE tblDatabaseVersion (Version INT)", "")
+        conn.ExecuteNonQuery("INSERT INTO tblDatabaseVersion VALUES (5)", "")
+        conn.ExecuteNonQuery("CREATE TABLE DatabaseNames (DatabaseName TEXT)", "")
+        conn.ExecuteNonQuery("INSERT INTO DatabaseNames VALUES ('BELIMO')", "")
+        Dim strReason As String = ""
+
+        Dim pdb As New PartsDb(strFile)
+        Assert.False(pdb.ValidateVersion(6, strReason))
+        Assert.Contains("version 5", strReason)
+        Assert.True(pdb.ValidateVersion(5, strReason))
+        Assert.True(pdb.IncludesDatabaseName("Belimo"))
+        Assert.False(pdb.IncludesDatabaseName("TAC"))
+    End Sub
+
+    <Fact>
+    Public Sub ApplicationPathsComeFromTheIniKeysTheOptionsDialogWrites()
+        Dim strIni As String = AppPath() & DsGlobals.DsApplication.INI_FILE_NAME
+        Try
+            With New DsGlobals(True).Application.IniFile
+                .WriteEntry("application", "ProjectPath", "C:\Jobs\")
+                .WriteEntry("database", "Parts", "C:\Db\Other Parts.mdb")
+            End With
+            Dim g As New DsGlobals(True)
+            Assert.Equal("C:\Jobs\", g.Application.DefaultProjectsPath)
+            Assert.Equal("C:\Db\Other Parts.mdb", g.Application.PartsDb.FileName)
+            Assert.Equal(AppPath() & "Library\", g.Application.LibraryPath)
+        Finally
+            File.Delete(strIni)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FolderCodesAreRemovedFromFoldersButNotFromTheFileName()
+        Assert.Equal("\Plans\Mechanical\01 Cover.vsd", DsProject.RemoveFolderCodesFromFilePath("\01Plans\02Mechanical\01 Cover.vsd"))
+    End Sub
+
+End Class
