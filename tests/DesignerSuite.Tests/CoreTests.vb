@@ -9,17 +9,17 @@ Public Class CoreTests
     End Function
 
     <Fact>
-    Public Sub ProfileFolderNodesShowTheIconsOfTheDefaultProfilesFolderTypes()
+    Public Sub FolderTypesOfTheDefaultProfileGiveIconsAndFiltersWithType00ForUnknownCodes()
         Dim strError As String = ""
         Dim iml As New ImageList
         Dim tbl As DsFolderTypeTable = DsProject.LoadFolderTypeTable( _
             New SwDbConnection(AppPath() & "Profiles\Default Profile.mdb"), strError, iml)
         Assert.Equal("", strError)
-        Dim tnRoot As New ProfileEditorTreeNode(Nothing, "Default Profile", "00", tbl)
-        Dim tnDrawings As New ProfileEditorTreeNode(tnRoot, "Drawings", "01", tbl)
 
-        Assert.Equal(DsFolderTypeTable.mcstrFolderTypeImagePrefix & "01_1", iml.Images.Keys(tnDrawings.ImageIndex))
-        Assert.Equal(DsFolderTypeTable.mcstrFolderTypeImagePrefix & "01_3", iml.Images.Keys(tnDrawings.SelectedImageIndex))
+        Assert.Equal(DsFolderTypeTable.mcstrFolderTypeImagePrefix & "01_3", _
+            iml.Images.Keys(tbl.GetImageIndex("01", DsFolderTypeTable.FolderImageType.TreeSelected)))
+        Assert.Equal(tbl.GetImageIndex("00", DsFolderTypeTable.FolderImageType.Closed), _
+            tbl.GetImageIndex("", DsFolderTypeTable.FolderImageType.Closed))
         Assert.Equal("*.vsd", tbl.GetFileNameFilter("01"))
         Assert.Equal(tbl.GetFileNameFilter("00"), tbl.GetFileNameFilter("98"))
     End Sub
