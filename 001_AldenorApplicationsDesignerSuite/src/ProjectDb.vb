@@ -1,4 +1,5 @@
 Imports Visio = Microsoft.Office.Interop.Visio
+Imports System.IO
 Imports Aldenor.Data
 Imports Aldenor.IO
 
