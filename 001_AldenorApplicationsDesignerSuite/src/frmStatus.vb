@@ -1,0 +1,67 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Windows.Forms
+
+Namespace Global
+
+    ''' <summary>
+    ''' A progress form shown while a long job runs: title, heading, text and a progress bar the
+    ''' job moves. With StatusAllowAbort, Abort closes it.
+    ''' </summary>
+    Partial Public Class frmStatus
+
+        Dim mvarStatusAllowAbort As Boolean = True
+
+        Public Sub New()
+            MyBase.New()
+
+            InitializeComponent()
+        End Sub
+
+        Public Property StatusTitle() As String
+            Get
+                StatusTitle = Me.Text
+            End Get
+            Set(ByVal Value As String)
+                Me.Text = Value
+            End Set
+        End Property
+
+        Public Property StatusHeading() As String
+            Get
+                StatusHeading = lblHeading.Text
+            End Get
+            Set(ByVal Value As String)
+                lblHeading.Text = Value
+                lblHeading.Refresh()
+            End Set
+        End Property
+
+        Public Property StatusText() As String
+            Get
+                StatusText = lblText.Text
+            End Get
+            Set(ByVal Value As String)
+                lblText.Text = Value
+                lblText.Refresh()
+            End Set
+        End Property
+
+        Public Property StatusAllowAbort() As Boolean
+            Get
+                StatusAllowAbort = mvarStatusAllowAbort
+            End Get
+            Set(ByVal Value As Boolean)
+                mvarStatusAllowAbort = Value
+                cmdAbort.Visible = Value
+            End Set
+        End Property
+
+        Private Sub cmdAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAbort.Click
+            Me.Close()
+        End Sub
+
+    End Class
+
+End Namespace
