@@ -179,4 +179,62 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' A stand-in drawing carrying document properties, as the System Library's drawings do.
+    Private Shared Function MakeDrawing(ByVal strFile As String, ByVal strTitle As String, ByVal strCode As String) As String
+        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
+        File.WriteAllText(strFile, "<VisioDocument><DocumentProperties><Summary Name=""Title"">" & strTitle & _
+            "</Summary><Custom Name=""Ds.System.PropertyCodeString"">" & strCode & "</Custom></DocumentProperties><Pages/></VisioDocument>")
+        Return strFile
+    End Function
+
+    ' J26 then J24: the system properties chosen are written to the drawing, and the properties
+    ' pane, re-initialized for the file, shows them.
+    <Fact>
+    Public Sub SystemPropertiesAreSavedAndShownInThePane()
+        Dim strFile As String = MakeDrawing(Path.Combine(Path.GetTempPath(), "DlgProps", "AHU-1.vsd"), "AHU-1", "")
+        Dim g As New DsGlobals(True)
+        Using frm As New frmDsSystemProperties
+            frm.Initialize(g, strFile, 1)
+            frm.Show()
+            frm.cbxCategory.SelectedIndex = 1
+            Dim cbxFan As ComboBox = frm.pnlProperties.Controls.OfType(Of ComboBox)().First()
+            cbxFan.SelectedIndex = 2
+            frm.txtTitle.Text = "Air Handler 1"
+            frm.btnOK.PerformClick()
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+        End Using
+        Assert.Equal("01SR", Aldenor.Office.SwOleFileProperties.GetCustomPropertyValueString(strFile, "Ds.System.PropertyCodeString"))
+        Using frmPane As New frmDsSystemProperties
+            frmPane.Initialize(g, strFile, 1)
+            Dim rtb As New RichTextBox
+            rtb.Rtf = frmPane.GetPropertiesForRtfDisplay()
+            Assert.Contains("Title: Air Handler 1", rtb.Text)
+            Assert.Contains("System: Air Handlers", rtb.Text)
+            Assert.Contains("Fan: Supply and return", rtb.Text)
+        End Using
+    End Sub
+
+    ' J19: the library list narrows to the chosen category, and the drawing picked is the file the
+    ' main window copies into the folder.
+    <Fact>
+    Public Sub LibrarySelectListsTheCategorysSystems()
+        Dim strLibrary As String = Path.Combine(Path.GetTempPath(), "DlgLibrary")
+        If Directory.Exists(strLibrary) Then Directory.Delete(strLibrary, True)
+        MakeDrawing(Path.Combine(strLibrary, "AHU.vsd"), "Air Handler", "01SRHW")
+        Dim strPump As String = MakeDrawing(Path.Combine(strLibrary, "Pump.vsd"), "Condenser Pump", "02L")
+        Dim g As New DsGlobals(True)
+        g.Application.LibraryPath = strLibrary
+        Using frm As New frmLibrarySystemSelect
+            frm.Initialize(g)
+            frm.Show()
+            Assert.Equal(2, frm.lvSystems.Items.Count)
+            frm.cbxCategory.SelectedIndex = 2
+            Assert.Equal(New String() {"Condenser Pump"}, frm.lvSystems.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            frm.lvSystems.Items(0).Selected = True
+            Assert.True(frm.btnOK.Enabled)
+            Assert.Contains("Size: Large", frm.rtbProperties.Text)
+            Assert.Equal(strPump, frm.SelectedFile)
+        End Using
+    End Sub
+
 End Class
