@@ -3,7 +3,7 @@ Namespace Aldenor.IO
 
     Public Class SwFileInfo
         Public Property FileName As String = String.Empty
-        Public Property FileSize As Long
+        Public Property FileSize As Integer
         Public Property LastModifiedDate As Date
     End Class
 
