@@ -1,5 +1,7 @@
 ' Stands in for the maker's Aldenor.IO.SwDirectory folder helpers (written from the program's callers).
 ' Functions that return String give "" on success or the error text.
+Imports System.Text.RegularExpressions
+
 Namespace Aldenor.IO
 
     Public Class SwDirectory
@@ -59,12 +61,25 @@ Namespace Aldenor.IO
             Next
         End Sub
 
-        ' Full paths of the folder's files matching strPattern, sorted by name; Nothing when the folder is missing.
+        ' Full paths of the folder's files matching strPattern, sorted by name; Nothing when the
+        ' folder is missing. The pattern may list several, as in "*.doc;*.rtf"; names match without
+        ' case and "*.*" takes every file, as on Windows.
         Public Shared Function DirectoryGetFiles(ByVal strPath As String, ByVal strPattern As String) As String()
             If Not DirectoryExists(strPath) Then Return Nothing
-            Dim vstrFiles As String() = System.IO.Directory.GetFiles(SwFile.NativePath(strPath), strPattern)
-            Array.Sort(vstrFiles, StringComparer.OrdinalIgnoreCase)
-            Return vstrFiles
+            Dim lstPatterns As New List(Of Regex)
+            For Each strOne As String In If(strPattern, "*").Split(";"c)
+                strOne = strOne.Trim()
+                If strOne = "" Then Continue For
+                If strOne = "*.*" Then strOne = "*"
+                lstPatterns.Add(New Regex("^" & Regex.Escape(strOne).Replace("\*", ".*").Replace("\?", ".") & "$", RegexOptions.IgnoreCase))
+            Next
+            Dim lstFiles As New List(Of String)
+            For Each strFile As String In System.IO.Directory.GetFiles(SwFile.NativePath(strPath))
+                Dim strName As String = System.IO.Path.GetFileName(strFile)
+                If lstPatterns.Exists(Function(re) re.IsMatch(strName)) Then lstFiles.Add(strFile)
+            Next
+            lstFiles.Sort(StringComparer.OrdinalIgnoreCase)
+            Return lstFiles.ToArray()
         End Function
 
         ' Whether strName can be the name of a folder (as Windows allows); strReason says why not.
