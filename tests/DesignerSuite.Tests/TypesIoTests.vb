@@ -1,9 +1,11 @@
 Imports System.Windows.Forms
 Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.IO
+Imports Excel = Microsoft.Office.Interop.Excel
 
 ' Profile choice of J11 (new project) and J15 (profile editor, New): the dialogs list the
 ' Profiles\*.mdb files by name, and the name chosen leads back to the profile's file.
+' J51: the licence account report's "expires after" filter, a Jet date literal from StrSqlDate.
 Public Class TypesIoTests
 
     Private Shared Function MakeProfilesFolder() As String
@@ -45,6 +47,32 @@ Public Class TypesIoTests
             Assert.True(SwFile.FileExists(strFolderSpec & "New Profile.mdb"))
         End Using
         Directory.Delete(strFolder, True)
+    End Sub
+
+    <Fact>
+    Public Sub LicenseAccountsReportKeepsOnlyKeysExpiringAfterTheChosenDate()
+        Dim strApp As String = SwFile.ApplicationPathWithTrailingSlash()
+        Dim strFolder As String = strApp & "Reports/Admin"
+        Dim lstBefore As String() = Directory.GetFiles(strFolder, "License Accounts *.xls")
+        Using frm As New frmToolsLicenseAccountReports
+            frm.Show()
+            frm.fnbLicenseDatabase.FileName = strApp & "Db/DS2002 Licenses.mdb"
+            frm.chkExcludeFenratraAndOtherExceptions.Checked = False
+            frm.dtpExpiresAfter.Value = New Date(2027, 4, 1)
+            frm.dtpExpiresAfter.Checked = True
+            frm.btnRunReport.PerformClick()
+        End Using
+        Dim strSaved As String = Directory.GetFiles(strFolder, "License Accounts *.xls").Except(lstBefore).Single()
+        Dim ws As Excel.Worksheet = New Excel.Application().Workbooks.Open(strSaved).Worksheets(1)
+        Dim lstValues As New List(Of String)
+        For intRow As Integer = 1 To 20
+            For intCol As Integer = 1 To 20
+                lstValues.Add(CStr(ws.Cells(intRow, intCol).Value))
+            Next
+        Next
+        File.Delete(strSaved)
+        Assert.Contains("Northwind Controls", lstValues)
+        Assert.DoesNotContain("FENRATRA", lstValues)
     End Sub
 
 End Class
