@@ -75,6 +75,8 @@ Namespace Aldenor.Data
                         SwJetSqlite.ConnectionStringValue(mstrConnectionString, "Initial Catalog") & """ requested by the login. The login failed.")
                 End If
                 mcn = SwJetSqlite.OpenFile(strCatalogFile)
+            ElseIf SwExcelWorkbookTables.IsWorkbook(mstrFileName) Then
+                mcn = SwExcelWorkbookTables.Open(mstrFileName)
             Else
                 mcn = SwJetSqlite.OpenFile(mstrFileName)
             End If

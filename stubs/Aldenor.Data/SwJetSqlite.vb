@@ -64,7 +64,17 @@ Namespace Aldenor.Data
             If Not File.Exists(strLocal) Then
                 Throw New FileNotFoundException("Could not find file '" & strFile & "'.", strFile)
             End If
-            Dim cn As New SqliteConnection("Data Source=" & strLocal & ";Version=3;")
+            Return OpenConnection("Data Source=" & strLocal & ";Version=3;")
+        End Function
+
+        ''' <summary>An empty database in memory (the tables of an Excel workbook).</summary>
+        Friend Shared Function OpenMemory() As SqliteConnection
+            RegisterFunctions()
+            Return OpenConnection("Data Source=:memory:;Version=3;")
+        End Function
+
+        Private Shared Function OpenConnection(ByVal strConnection As String) As SqliteConnection
+            Dim cn As New SqliteConnection(strConnection)
             cn.Open()
             Using cmd As SqliteCommand = cn.CreateCommand()
                 ' Columns of a SELECT * over a join are named Table.Column; ToDataTable shortens the unique ones.

@@ -90,6 +90,25 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub WorkbookSheetReadsAsTable()
+        ' frmDatabaseValidation.3: the obsolete-parts workbook read through Jet's Excel driver.
+        Dim xl As New Microsoft.Office.Interop.Excel.Application
+        Dim wb As Microsoft.Office.Interop.Excel.Workbook = xl.Workbooks.Add()
+        Dim ws As Microsoft.Office.Interop.Excel.Worksheet = wb.Worksheets(1)
+        ws.Name = "Obsolete"
+        ws.Cells(1, 1).Value = "MfgPartNumber" : ws.Cells(1, 2).Value = "PartType"
+        ws.Cells(2, 1).Value = "MA-418" : ws.Cells(2, 2).Value = "actuator"
+        ws.Cells(3, 1).Value = "B215" : ws.Cells(3, 2).Value = "Body"
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".xls")
+        wb.SaveAs(strFile)
+        xl.Quit()
+        Dim strError As String = Nothing
+        Dim dt As DataTable = New SwDbConnection(strFile).ExecuteDataTable("SELECT MfgPartNumber FROM [Obsolete$] WHERE MfgPartNumber <> '' AND PartType = 'Actuator'", "Actuators", strError)
+        Assert.Equal("", strError)
+        Assert.Equal("MA-418", SwDataRow.GetStringValue(dt.Rows.Cast(Of DataRow).Single(), "MfgPartNumber"))
+    End Sub
+
+    <Fact>
     Public Sub FailuresComeBackAsText()
         Dim strError As String = Nothing
         Assert.Null(New SwDbConnection(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Db\NoSuch.mdb")).Open(strError))
