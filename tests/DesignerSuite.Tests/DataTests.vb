@@ -1,5 +1,7 @@
 Imports System.Data
 Imports Aldenor.Data
+Imports Aldenor.Applications.DesignerSuite
+Imports Mono.Data.Sqlite
 
 ' The Jet SQL of the first commit's callers, run unchanged on the shipped databases (SQLite underneath).
 Public Class DataTests
@@ -109,6 +111,48 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub FenratraTopPartsAreValidatedAgainstPartsAndMaxExport()
+        ' J49: the top-parts workbook, a parts database (its qryParts views) and MaxExport.mdb.
+        Dim strDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+        Directory.CreateDirectory(strDir)
+        Dim xl As New Microsoft.Office.Interop.Excel.Application
+        Dim wb As Microsoft.Office.Interop.Excel.Workbook = xl.Workbooks.Add()
+        Dim ws As Microsoft.Office.Interop.Excel.Worksheet = wb.Worksheets(1)
+        ws.Name = "FENRATRA Top Parts"
+        Dim astrCells()() As String = {New String() {"MfgID", "MfgPartNumber", "VendorPrice", "IsNewPart"}, New String() {"TAC", "MA-418", "67.5", "x"}}
+        For intRow As Integer = 0 To 1
+            For intCol As Integer = 0 To 3
+                ws.Cells(intRow + 1, intCol + 1).Value = astrCells(intRow)(intCol)
+            Next
+        Next
+        wb.SaveAs(Path.Combine(strDir, "Top.xls"))
+        xl.Quit()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Db", "Parts.mdb"), Path.Combine(strDir, "FENRATRA Parts.mdb"))
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(strDir, "MaxExport.mdb"))
+            cn.Open()
+            Using cmd As SqliteCommand = cn.CreateCommand()
+                cmd.CommandText = "CREATE TABLE MaxInventory (INV_ITEM_NO TEXT, UNIT_COST DOUBLE); INSERT INTO MaxInventory VALUES ('MA-418', 60)"
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+
+        Dim frm As New frmFenratraTopPartsUtilities
+        frm.Show()
+        frm.fnbFenratraTopPartsXls.FileName = Path.Combine(strDir, "Top.xls")
+        frm.fnbDsPartsDatabase.FileName = Path.Combine(strDir, "FENRATRA Parts.mdb")
+        frm.fnbMaxExport.FileName = Path.Combine(strDir, "MaxExport.mdb")
+        frm.fnbOutputCsv.FileName = Path.Combine(strDir, "Validate.csv")
+        frm.fnbSoccCsv.FileName = Path.Combine(strDir, "SoccImport.csv")
+        Using New MessageBoxCloser()
+            frm.btnValidate.PerformClick()
+        End Using
+        frm.Close()
+
+        Assert.Contains("MA-418,X,TAC,TAC,150,0.5,75,7.5,X,60,7.5,", File.ReadAllText(Path.Combine(strDir, "Validate.csv")))
+        Assert.StartsWith("MA-418, TAC,TAC,3,", File.ReadAllText(Path.Combine(strDir, "SoccImport.csv")))
+    End Sub
+
+    <Fact>
     Public Sub FailuresComeBackAsText()
         Dim strError As String = Nothing
         Assert.Null(New SwDbConnection(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Db\NoSuch.mdb")).Open(strError))
@@ -117,4 +161,25 @@ Public Class DataTests
         Assert.True(strError.Contains("NoSuchTable"), strError)
     End Sub
 
+End Class
+
+' Closes the message boxes a handler shows at its end, so a test can run the handler through.
+Friend Class MessageBoxCloser
+    Implements IDisposable
+
+    Private WithEvents mtmr As New System.Windows.Forms.Timer With {.Interval = 200}
+
+    Public Sub New()
+        mtmr.Start()
+    End Sub
+
+    Private Sub mtmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr.Tick
+        For Each frm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+            If frm.GetType().Name.Contains("MessageBox") Then frm.Close()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mtmr.Dispose()
+    End Sub
 End Class
