@@ -16,12 +16,11 @@ Partial Public Class DsFolderTypeTable
             strSql = "UPDATE tblFolderTypes SET strDescription = @p0, strFilter = @p1, fSearch = @p2, strIconPath1 = @p3, " & _
                 "strIconPath2 = @p4, strIconPath3 = @p5, strIconPath4 = @p6 WHERE strCode = @p7"
         End If
-        Dim aobjValues() As Object = {dr("strDescription"), dr("strFilter"), dr("fSearch"), dr("strIconPath1"), _
-            dr("strIconPath2"), dr("strIconPath3"), dr("strIconPath4"), dr("strCode")}
         Dim blnWasOpen As Boolean
         Dim cmd As SwDbCommand = mconnDatabase.Open(blnWasOpen, strError)
         If cmd Is Nothing Then Exit Sub
-        cmd.ExecuteNonQuery(strSql, aobjValues, strError)
+        cmd.ExecuteNonQuery(strSql, strError, dr("strDescription"), dr("strFilter"), dr("fSearch"), dr("strIconPath1"), _
+            dr("strIconPath2"), dr("strIconPath3"), dr("strIconPath4"), dr("strCode"))
         mconnDatabase.Close(blnWasOpen)
     End Sub
 
