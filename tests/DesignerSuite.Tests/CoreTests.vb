@@ -80,6 +80,19 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub AStudioLaunchFileGivesTheProjectFileAndItsFixedFolders()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "Plant.dslaunch")
+        File.WriteAllText(strFile, "<DsLaunch Ds2File=""C:\Jobs\Plant\Plant.ds2""><Folder Name=""Plant"" Path=""C:\Jobs\Plant"">" & _
+            "<Folder Name=""01Plans"" Path=""D:\Shared\Plans"" /></Folder></DsLaunch>")
+        Dim dsl As New DsLauncher
+        Assert.Equal("", dsl.Initialize(strFile))
+        Assert.Equal("C:\Jobs\Plant\Plant.ds2", dsl.Ds2FileFullPath)
+        Assert.Equal("D:\Shared\Plans", dsl.RootFolder().ChildFolders(0).FullPath)
+        File.WriteAllText(strFile, "<DsLaunch />")
+        Assert.NotEqual("", New DsLauncher().Initialize(strFile))
+    End Sub
+
+    <Fact>
     Public Sub FolderCodesAreRemovedFromFoldersButNotFromTheFileName()
         Assert.Equal("\Plans\Mechanical\01 Cover.vsd", DsProject.RemoveFolderCodesFromFilePath("\01Plans\02Mechanical\01 Cover.vsd"))
     End Sub
