@@ -197,9 +197,9 @@ Partial Public Class DsGlobals
         Public Function GetTemplateFileName(ByVal strKey As String, ByVal blnRelative As Boolean) As String
             Dim strDefault As String
             Select Case strKey.ToLower
-                Case "blankdrawing" : strDefault = "Templates\Drawings\Blank Drawing.vsd"
-                Case "toc" : strDefault = "Templates\Drawings\Table of Contents.vsd"
-                Case "valvedetails" : strDefault = "Templates\Drawings\Valve Legend.vsd"
+                Case "blankdrawing" : strDefault = "Templates\Drawings\BlankDrawing.vst"
+                Case "toc" : strDefault = "Templates\Drawings\TOC.vst"
+                Case "valvedetails" : strDefault = "Templates\Drawings\ValveDetails.vst"
                 Case "valvewizard" : strDefault = "Templates\Schedules\Valve Schedule.xls"
                 Case "dampers" : strDefault = "Templates\Schedules\Damper Schedule.xls"
                 Case "airflow" : strDefault = "Templates\Schedules\Air Flow Schedule.xls"
