@@ -93,6 +93,24 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub StartupBringsAMissingPartPropertiesDatabaseUpToDate()
+        Dim strApp As String = Path.Combine(Path.GetTempPath(), "DsApp" & Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(strApp & "Db")
+        Try
+            Aldenor.IO.SwFile.ApplicationPathSet(strApp)
+            Dim objPartProps As New PartPropsDb(New DsGlobals(True))
+            Assert.Equal("", objPartProps.LastError)
+            Dim strError As String = ""
+            Assert.NotNull(New SwDbConnection(DsGlobals.GetPartPropsDbFileName()).ExecuteDataTable( _
+                "SELECT CategoryName, PropertyName, PropertyValueDisplayText FROM tblSystemLibraryCategories, " & _
+                "tblSystemLibraryProperties, tblSystemLibraryPropertyValues", "x", strError))
+        Finally
+            Aldenor.IO.SwFile.ApplicationPathSet(Nothing)
+            Directory.Delete(strApp, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FolderCodesAreRemovedFromFoldersButNotFromTheFileName()
         Assert.Equal("\Plans\Mechanical\01 Cover.vsd", DsProject.RemoveFolderCodesFromFilePath("\01Plans\02Mechanical\01 Cover.vsd"))
     End Sub
