@@ -80,6 +80,37 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub AStudioLaunchFileGivesTheProjectFileAndItsFixedFolders()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "Plant.dslaunch")
+        File.WriteAllText(strFile, "<DsLaunch Ds2File=""C:\Jobs\Plant\Plant.ds2""><Folder Name=""Plant"" Path=""C:\Jobs\Plant"">" & _
+            "<Folder Name=""01Plans"" Path=""D:\Shared\Plans"" /></Folder></DsLaunch>")
+        Dim dsl As New DsLauncher
+        Assert.Equal("", dsl.Initialize(strFile))
+        Assert.Equal("C:\Jobs\Plant\Plant.ds2", dsl.Ds2FileFullPath)
+        Assert.Equal("D:\Shared\Plans", dsl.RootFolder().ChildFolders(0).FullPath)
+        File.WriteAllText(strFile, "<DsLaunch />")
+        Assert.NotEqual("", New DsLauncher().Initialize(strFile))
+    End Sub
+
+    <Fact>
+    Public Sub StartupBringsAMissingPartPropertiesDatabaseUpToDate()
+        Dim strApp As String = Path.Combine(Path.GetTempPath(), "DsApp" & Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(strApp & "Db")
+        Try
+            Aldenor.IO.SwFile.ApplicationPathSet(strApp)
+            Dim objPartProps As New PartPropsDb(New DsGlobals(True))
+            Assert.Equal("", objPartProps.LastError)
+            Dim strError As String = ""
+            Assert.NotNull(New SwDbConnection(DsGlobals.GetPartPropsDbFileName()).ExecuteDataTable( _
+                "SELECT CategoryName, PropertyName, PropertyValueDisplayText FROM tblSystemLibraryCategories, " & _
+                "tblSystemLibraryProperties, tblSystemLibraryPropertyValues", "x", strError))
+        Finally
+            Aldenor.IO.SwFile.ApplicationPathSet(Nothing)
+            Directory.Delete(strApp, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FolderCodesAreRemovedFromFoldersButNotFromTheFileName()
         Assert.Equal("\Plans\Mechanical\01 Cover.vsd", DsProject.RemoveFolderCodesFromFilePath("\01Plans\02Mechanical\01 Cover.vsd"))
     End Sub
