@@ -812,9 +812,11 @@ End Class
 Public Class ProjectDbSnapshotFolder
 
   Private mstrPhysicalPath As String
+  Private mstrComparePath As String
 
   Public Sub New(ByVal strPhysicalPath As String)
-    mstrPhysicalPath = Normalize(If(strPhysicalPath, "")).TrimEnd("\"c)
+    mstrPhysicalPath = If(strPhysicalPath, "").TrimEnd("\"c, "/"c)
+    mstrComparePath = Normalize(mstrPhysicalPath)
   End Sub
 
   Public ReadOnly Property PhysicalPath() As String
@@ -835,8 +837,8 @@ Public Class ProjectDbSnapshotFolder
   ''' <summary>"" when strPhysicalPath is not inside the project folder.</summary>
   Public Function MapPhysicalFilePathToRelativeFilePath(ByVal strPhysicalPath As String) As String
     Dim strPath As String = Normalize(If(strPhysicalPath, ""))
-    If strPath.StartsWith(mstrPhysicalPath & "\", StringComparison.OrdinalIgnoreCase) Then
-      Return strPath.Substring(mstrPhysicalPath.Length + 1)
+    If strPath.StartsWith(mstrComparePath & "\", StringComparison.OrdinalIgnoreCase) Then
+      Return strPath.Substring(mstrComparePath.Length + 1)
     End If
     Return String.Empty
   End Function
