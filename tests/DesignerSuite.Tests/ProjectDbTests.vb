@@ -1,0 +1,145 @@
+Imports System.Data
+Imports Aldenor.Applications.DesignerSuite
+Imports Visio = Microsoft.Office.Interop.Visio
+
+Public Class ProjectDbTests
+
+    ' A project folder with two stand-in drawings in its "01Plans" folder: AHU-1.vsd has two
+    ' titled pages, a controller with two points and a valve; Boiler.vsd has a pump in the
+    ' "Boiler Plant" system, subsystem "Pumps", and an untitled page.
+    Private Shared Function MakeProject(ByVal strName As String) As String
+        Dim strRoot As String = Path.Combine(Path.GetTempPath(), strName)
+        If Directory.Exists(strRoot) Then Directory.Delete(strRoot, True)
+        Directory.CreateDirectory(Path.Combine(strRoot, "01Plans"))
+        WriteDrawing(Path.Combine(strRoot, "01Plans", "AHU-1.vsd"), _
+            Page(0, "Controls", TitleBlock("1", "AHU-1") & Part(2, "MNL-800", "C1", "", "", "<Cell N=""Prop.PointName1"" F=""&quot;S-LK&quot;""/><Cell N=""Prop.PointIoType1"" F=""&quot;AI&quot;""/><Cell N=""Prop.PointName2"" F=""&quot;DO-1&quot;""/>")) & _
+            Page(1, "Valves", TitleBlock("2", "AHU-1") & Part(2, "VB-7213", "V1", "", "", "")))
+        WriteDrawing(Path.Combine(strRoot, "01Plans", "Boiler.vsd"), _
+            Page(0, "Pumps", Part(1, "PMP-1", "P1", "Boiler Plant", "Pumps", "")))
+        Return strRoot
+    End Function
+
+    Private Shared Function Page(ByVal intID As Integer, ByVal strName As String, ByVal strShapes As String) As String
+        Return "<Page ID=""" & intID & """ Name=""" & strName & """>" & strShapes & "</Page>"
+    End Function
+
+    Private Shared Function TitleBlock(ByVal strPageNumber As String, ByVal strSystem As String) As String
+        Return "<Shape ID=""1"" Name=""Title Block""><Cell N=""Prop.B1"" F=""&quot;" & strPageNumber & "&quot;""/>" & _
+            "<Cell N=""Prop.B22"" F=""&quot;" & strSystem & "&quot;""/><Cell N=""Prop.B22.Format"" F=""&quot;&quot;""/>" & _
+            "<Cell N=""Prop.B9"" F=""&quot;Plant&quot;""/></Shape>"
+    End Function
+
+    Private Shared Function Part(ByVal intID As Integer, ByVal strPartNumber As String, ByVal strBomTag As String, _
+            ByVal strSystem As String, ByVal strSubSystem As String, ByVal strCells As String) As String
+        Return "<Shape ID=""" & intID & """ Name=""Part""><Cell N=""Prop.PartNumber"" F=""&quot;" & strPartNumber & "&quot;""/>" & _
+            "<Cell N=""Prop.BomTag"" F=""&quot;" & strBomTag & "&quot;""/><Cell N=""Prop.System"" F=""&quot;" & strSystem & "&quot;""/>" & _
+            "<Cell N=""Prop.System.Format"" F=""&quot;&quot;""/><Cell N=""Prop.SubSystem"" F=""&quot;" & strSubSystem & "&quot;""/>" & _
+            strCells & "</Shape>"
+    End Function
+
+    Private Shared Sub WriteDrawing(ByVal strFile As String, ByVal strPages As String)
+        File.WriteAllText(strFile, "<VisioDocument><DocumentProperties/><Masters/><Pages>" & strPages & "</Pages></VisioDocument>")
+    End Sub
+
+    Private Shared Function NewDb(ByVal strRoot As String) As ProjectDb
+        Return New ProjectDb(Path.Combine(strRoot, "Project Database.mdb"), strRoot, Nothing, "", True)
+    End Function
+
+    Private Shared Function Rows(ByVal db As ProjectDb, ByVal strSql As String) As DataRowCollection
+        Dim strError As String = ""
+        Dim dt As DataTable = db.ExecuteDataTable(strSql, strError)
+        Assert.Equal("", strError)
+        Return dt.Rows
+    End Function
+
+    ' J57: the scan creates the database and fills files, pages, systems, parts and points; a
+    ' rescan keeps the Site Manager's area of a system and marks a deleted drawing not found.
+    <Fact>
+    Public Sub ScanFillsTheTablesAndARescanKeepsSiteManagerSettings()
+        Dim strRoot As String = MakeProject("PdbScanProject")
+        Dim db As ProjectDb = NewDb(strRoot)
+        Dim blnAborted As Boolean
+
+        Assert.Equal("", db.ScanVsdFiles(Nothing, False, blnAborted, Nothing))
+
+        Assert.Equal(2, Rows(db, "SELECT * FROM VsdFiles WHERE IsFileFound = 1").Count)
+        Dim drPage As DataRow = Rows(db, "SELECT * FROM VsdPages WHERE PageName = 'Valves'")(0)
+        Assert.Equal("2", drPage("PageNumber"))
+        Assert.Equal("Plant", drPage("ProjectName"))
+        Dim listSystems As New List(Of String)
+        For Each dr As DataRow In Rows(db, ProjectDb.qryVsdSystems_Extended())
+            listSystems.Add(dr("System").ToString & "/" & dr("SubSystem").ToString & "@" & dr("FileName").ToString)
+        Next
+        Assert.Equal({"AHU-1/@01Plans\AHU-1.vsd", "Boiler Plant/@01Plans\Boiler.vsd", "Boiler Plant/Pumps@01Plans\Boiler.vsd"}, listSystems.ToArray)
+        Dim drDevice As DataRow = Rows(db, ProjectDb.qryVsdDevices_GetDevicePartList())(0)
+        Assert.Equal("MNL-800", drDevice("PartNumber"))
+        Assert.Equal(2, Rows(db, "SELECT * FROM qryVsdDevicePoints WHERE VsdPartID = " & drDevice("VsdPartID").ToString).Count)
+
+        Assert.Equal("", db.ExecuteNonQuery("UPDATE VsdSystems SET VsdAreaID = 7 WHERE System = 'AHU-1'"))
+        File.SetLastWriteTime(Path.Combine(strRoot, "01Plans", "AHU-1.vsd"), Now.AddMinutes(1))
+        File.Delete(Path.Combine(strRoot, "01Plans", "Boiler.vsd"))
+        Assert.Equal("", NewDb(strRoot).ScanVsdFiles(Nothing, False, blnAborted, Nothing))
+        Assert.Equal(7, CInt(Rows(db, "SELECT VsdAreaID FROM VsdSystems WHERE System = 'AHU-1'")(0)(0)))
+        Assert.Equal(0, CInt(Rows(db, "SELECT IsFileFound FROM VsdFiles WHERE FileName LIKE '%Boiler.vsd'")(0)(0)))
+    End Sub
+
+    ' J60/J62 on the database side: the drawing's record is found from its open document, the page
+    ' scan time is stored, and the system list is pushed into the drawing's system fields.
+    <Fact>
+    Public Sub OpenDrawingIsFoundTimestampedAndGetsItsSystemList()
+        Dim strRoot As String = MakeProject("PdbOnLoadProject")
+        Dim db As ProjectDb = NewDb(strRoot)
+        Dim visApp As New Visio.Application
+        Dim visDoc As Visio.Document = visApp.Documents.Open(Path.Combine(strRoot, "01Plans", "Boiler.vsd"))
+        Dim strError As String = ""
+        Assert.Equal("", db.ScanVsdFile(visDoc))
+
+        Dim pdbFile As ProjectDbVsdFile = db.FindVsdFile(visDoc, strError)
+        Assert.Equal("", strError)
+        Assert.Equal("", db.UpdateVsdPageScanTimestamp(pdbFile.FileID, #3/4/2026 10:30:00 AM#))
+        Dim tbl As ProjectDbVsdFileTable = db.LoadAndSynchVsdFileTable(strError)
+        Dim pdbFound As ProjectDbVsdFile = tbl.FindByFileNameFullPath(db.SnapshotTreeRoot, visDoc.FullName, strError)
+        Assert.Equal(#3/4/2026 10:30:00 AM#, pdbFound.TSPagesLastScanned)
+        Assert.Equal(2, tbl.Count)
+
+        Assert.Equal("", db.UpdateSystemListToVsd(visDoc, pdbFound.FileID))
+        Assert.Equal("Boiler Plant", visDoc.Pages(1).Shapes(1).Cells("Prop.System.Format").ResultStr(""))
+        visApp.Quit()
+    End Sub
+
+    ' J22: renaming a folder moves the relative names of the files under it, and only those.
+    <Fact>
+    Public Sub RenamingAFolderRenamesOnlyTheFilesUnderIt()
+        Dim strRoot As String = MakeProject("PdbRenameProject")
+        Dim db As ProjectDb = NewDb(strRoot)
+        Dim blnAborted As Boolean
+        Assert.Equal("", db.ScanVsdFiles(Nothing, False, blnAborted, Nothing))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdFiles (FileName) VALUES ('01Plans2\X.vsd')"))
+
+        Assert.Equal("", db.RenameFolderInVsdFileTable(strRoot & "\01Plans", strRoot & "\02Drawings", strRoot))
+
+        Dim listNames As New List(Of String)
+        For Each dr As DataRow In Rows(db, "SELECT FileName FROM VsdFiles ORDER BY FileName")
+            listNames.Add(dr(0).ToString)
+        Next
+        Assert.Equal({"01Plans2\X.vsd", "02Drawings\AHU-1.vsd", "02Drawings\Boiler.vsd"}, listNames.ToArray)
+    End Sub
+
+    ' An older project database (VsdParts without the parts-database columns) is brought up to
+    ' the current schema when it is opened.
+    <Fact>
+    Public Sub AnOlderDatabaseGainsTheMissingColumns()
+        Dim strRoot As String = MakeProject("PdbUpgradeProject")
+        Dim db As ProjectDb = NewDb(strRoot)
+        Assert.Equal("", db.ExecuteNonQuery("CREATE TABLE VsdParts (VsdPartID INTEGER PRIMARY KEY, PartNumber TEXT)"))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdParts (PartNumber) VALUES ('VB-7213')"))
+
+        Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
+
+        Dim dr As DataRow = Rows(db, "SELECT * FROM VsdParts WHERE PartNumber = 'VB-7213'")(0)
+        Assert.Equal(1L, CLng(dr("ShowOnBom")))
+        Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
+        Assert.NotEqual("", NewDb(strRoot).EnsureDatabaseIsCurrent(4.0))
+    End Sub
+
+End Class
