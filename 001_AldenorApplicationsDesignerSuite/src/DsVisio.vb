@@ -217,7 +217,7 @@ Public Class DsVisioDrawing
   Public Shared Function OpenDrawing(ByVal strFileName As String, ByVal intFlags As DsVisioOpenFlags, ByVal objGlobals As DsGlobals) As String
     Try
       SetStencilPath(objGlobals.Application.ApplicationPath & "Stencils", True)
-      Dim visApp As Visio.Application = CType(CreateObject("Visio.Application"), Visio.Application)
+      Dim visApp As New Visio.Application
       visApp.Visible = True
       If (intFlags And DsVisioOpenFlags.ReadOnly) <> 0 Then
         visApp.Documents.OpenEx(strFileName, 2)

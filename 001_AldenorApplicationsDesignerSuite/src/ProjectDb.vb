@@ -107,7 +107,7 @@ Public Class ProjectDb
   End Sub
 
   Public Function DbCompact() As String
-    Return ExecuteNonQuery("VACUUM")
+    Return Released(ExecuteNonQuery("VACUUM"))
   End Function
 
   ''' <summary>
@@ -124,7 +124,7 @@ Public Class ProjectDb
       If strError = "" Then strError = ExecuteNonQuery("DELETE FROM VsdAreas")
       If strError = "" Then strError = ExecuteNonQuery("DELETE FROM VsdFiles")
     End If
-    Return strError
+    Return Released(strError)
   End Function
 
   ''' <summary>
@@ -200,6 +200,15 @@ Public Class ProjectDb
       mcnOwn.Open()
     End If
     Return mcnOwn
+  End Function
+
+  ''' <summary>Closes the own connection unless DbOpen holds the database open; hands value on.</summary>
+  Private Function Released(ByVal value As Object) As Object
+    If mcmdDb Is Nothing AndAlso mcnOwn IsNot Nothing Then
+      mcnOwn.Close()
+      mcnOwn = Nothing
+    End If
+    Return value
   End Function
 
   Private Function CreateCommand(ByVal strSql As String, ByVal aobjValues() As Object) As IDbCommand
@@ -382,8 +391,8 @@ Public Class ProjectDb
     If tblFolderTypeTable IsNot Nothing Then mtblFolderTypeTable = tblFolderTypeTable
     mlistFilesToScan = New List(Of String())
     strError = SynchVsdFileTable(blnForce, mlistFilesToScan)
-    If strError <> "" OrElse mlistFilesToScan.Count = 0 Then Return strError
-    If frmParent Is Nothing Then Return ScanFilesCallback(Nothing)
+    If strError <> "" OrElse mlistFilesToScan.Count = 0 Then Return Released(strError)
+    If frmParent Is Nothing Then Return Released(ScanFilesCallback(Nothing))
 
     Dim frmStatus As New frmVisioFileStatus
     frmStatus.Text = "Scanning Project Drawings"
@@ -392,7 +401,7 @@ Public Class ProjectDb
     blnAborted = frmStatus.Canceled
     strError = frmStatus.ErrorMessage
     frmStatus.Dispose()
-    Return If(strError, String.Empty)
+    Return Released(If(strError, String.Empty))
   End Function
 
   Private Function ScanFilesCallback(ByVal frmStatus As frmVisioFileStatus) As String
@@ -415,7 +424,7 @@ Public Class ProjectDb
         strError = "Unable to open '" & astrFile(1) & "': " & ex.Message
         Exit For
       End Try
-      strError = ScanVsdFile(visDoc, False, frmStatus, astrFile(1), CInt(astrFile(0)), False)
+      strError = ScanDocument(visDoc, False, frmStatus, astrFile(1), CInt(astrFile(0)), False)
       visDoc.Close()
       If strError <> "" Then Exit For
     Next
@@ -507,6 +516,11 @@ Public Class ProjectDb
   Public Function ScanVsdFile(ByVal visDoc As Visio.Document, Optional ByVal blnSetPagesScanned As Boolean = False, _
       Optional ByVal frmStatus As frmVisioFileStatus = Nothing, Optional ByVal strRelativeFileName As String = Nothing, _
       Optional ByVal intFileID As Integer = -1, Optional ByVal blnOnlyIfModified As Boolean = False) As String
+    Return Released(ScanDocument(visDoc, blnSetPagesScanned, frmStatus, strRelativeFileName, intFileID, blnOnlyIfModified))
+  End Function
+
+  Private Function ScanDocument(ByVal visDoc As Visio.Document, ByVal blnSetPagesScanned As Boolean, ByVal frmStatus As frmVisioFileStatus, _
+      ByVal strRelativeFileName As String, ByVal intFileID As Integer, ByVal blnOnlyIfModified As Boolean) As String
     Dim strError As String = EnsureDatabaseIsCurrent(DatabaseVersion)
     If strError <> "" Then Return strError
     If strRelativeFileName Is Nothing Then strRelativeFileName = mobjSnapshotTreeRoot.MapPhysicalFilePathToRelativeFilePath(visDoc.FullName)
@@ -650,27 +664,27 @@ Public Class ProjectDb
   ''' <summary>Brings VsdFiles up to date with the project folder (no drawing is opened) and loads it.</summary>
   Public Function LoadAndSynchVsdFileTable(ByRef strError As String) As ProjectDbVsdFileTable
     strError = SynchVsdFileTable(False, New List(Of String()))
-    If strError <> "" Then Return Nothing
+    If strError <> "" Then Return Released(Nothing)
     Dim tbl As New ProjectDbVsdFileTable(mstrProjectDbFileName)
     strError = tbl.LoadFromDatabase("SELECT * FROM VsdFiles ORDER BY DisplayOrder", ProjectDbVsdFileTable.LoadFromDatabaseFlags.ClearTable)
-    Return tbl
+    Return Released(tbl)
   End Function
 
   Public Function FindVsdFile(ByVal visDoc As Visio.Document, ByRef strError As String) As ProjectDbVsdFile
     strError = EnsureDatabaseIsCurrent(DatabaseVersion)
-    If strError <> "" Then Return Nothing
+    If strError <> "" Then Return Released(Nothing)
     Dim strRelative As String = mobjSnapshotTreeRoot.MapPhysicalFilePathToRelativeFilePath(visDoc.FullName)
     Dim dt As DataTable = ExecuteDataTable("SELECT * FROM VsdFiles WHERE FileName = @p0", strError, strRelative)
-    If dt Is Nothing Then Return Nothing
+    If dt Is Nothing Then Return Released(Nothing)
     If strRelative = "" OrElse dt.Rows.Count = 0 Then
       strError = "'" & visDoc.FullName & "' is not in the project database"
-      Return Nothing
+      Return Released(Nothing)
     End If
-    Return New ProjectDbVsdFile(dt.Rows(0))
+    Return Released(New ProjectDbVsdFile(dt.Rows(0)))
   End Function
 
   Public Function UpdateVsdPageScanTimestamp(ByVal intFileID As Integer, ByVal dtTimestamp As Date) As String
-    Return ExecuteNonQuery("UPDATE VsdFiles SET TSPagesLastScanned = @p0 WHERE FileID = @p1", dtTimestamp, intFileID)
+    Return Released(ExecuteNonQuery("UPDATE VsdFiles SET TSPagesLastScanned = @p0 WHERE FileID = @p1", dtTimestamp, intFileID))
   End Function
 
   ''' <summary>
@@ -680,7 +694,7 @@ Public Class ProjectDb
   Public Function UpdateSystemListToVsd(ByVal visDoc As Visio.Document, ByVal intFileID As Integer) As String
     Dim strError As String = String.Empty
     Dim dt As DataTable = ExecuteDataTable("SELECT DISTINCT System FROM VsdSystems WHERE VsdFileID = @p0 ORDER BY System", strError, intFileID)
-    If dt Is Nothing Then Return strError
+    If dt Is Nothing Then Return Released(strError)
     Dim listSystems As New List(Of String)
     For Each dr As DataRow In dt.Rows
       listSystems.Add(CStr(dr("System")))
@@ -697,15 +711,15 @@ Public Class ProjectDb
         Next
       Next
     Catch ex As Exception
-      Return "Unable to update the system list of '" & visDoc.Name & "': " & ex.Message
+      Return Released("Unable to update the system list of '" & visDoc.Name & "': " & ex.Message)
     End Try
-    Return String.Empty
+    Return Released(String.Empty)
   End Function
 
   Public Function RenameFileInVsdFileTable(ByVal strOldFullPath As String, ByVal strNewFullPath As String, ByVal strProjectRootPath As String) As String
     Dim objRoot As New ProjectDbSnapshotFolder(strProjectRootPath)
-    Return ExecuteNonQuery("UPDATE VsdFiles SET FileName = @p0 WHERE FileName = @p1", _
-      objRoot.MapPhysicalFilePathToRelativeFilePath(strNewFullPath), objRoot.MapPhysicalFilePathToRelativeFilePath(strOldFullPath))
+    Return Released(ExecuteNonQuery("UPDATE VsdFiles SET FileName = @p0 WHERE FileName = @p1", _
+      objRoot.MapPhysicalFilePathToRelativeFilePath(strNewFullPath), objRoot.MapPhysicalFilePathToRelativeFilePath(strOldFullPath)))
   End Function
 
   Public Function RenameFolderInVsdFileTable(ByVal strOldFullPath As String, ByVal strNewFullPath As String, ByVal strProjectRootPath As String) As String
@@ -714,15 +728,15 @@ Public Class ProjectDb
     Dim strNew As String = objRoot.MapPhysicalFilePathToRelativeFilePath(strNewFullPath) & "\"
     Dim strError As String = String.Empty
     Dim dt As DataTable = ExecuteDataTable("SELECT FileID, FileName FROM VsdFiles", strError)
-    If dt Is Nothing Then Return strError
+    If dt Is Nothing Then Return Released(strError)
     For Each dr As DataRow In dt.Rows
       Dim strFileName As String = CStr(dr("FileName"))
       If strFileName.StartsWith(strOld, StringComparison.OrdinalIgnoreCase) Then
         strError = ExecuteNonQuery("UPDATE VsdFiles SET FileName = @p0 WHERE FileID = @p1", strNew & strFileName.Substring(strOld.Length), dr("FileID"))
-        If strError <> "" Then Return strError
+        If strError <> "" Then Return Released(strError)
       End If
     Next
-    Return String.Empty
+    Return Released(String.Empty)
   End Function
 
 #End Region
@@ -737,13 +751,13 @@ Public Class ProjectDb
   Public Function UpdateVsdPartsFromPartsDatabase(ByVal intSkip As Integer, ByVal intMaxCount As Integer, ByVal pbStatus As ProgressBar) As String
     Dim strError As String = EnsureDatabaseIsCurrent(DatabaseVersion)
     If strError = "" Then strError = UpdatePartRows(0, intSkip, intMaxCount, pbStatus, True)
-    Return strError
+    Return Released(strError)
   End Function
 
   Public Function UpdateInvensysVendorAndMfgName() As String
     Dim strError As String = ExecuteNonQuery("UPDATE VsdParts SET Vendor = REPLACE(Vendor, @p0, @p1) WHERE Vendor LIKE '%' || @p0 || '%'", "Invensys", "TAC")
     If strError = "" Then strError = ExecuteNonQuery("UPDATE VsdParts SET Mfg = REPLACE(Mfg, @p0, @p1) WHERE Mfg LIKE '%' || @p0 || '%'", "Invensys", "TAC")
-    Return strError
+    Return Released(strError)
   End Function
 
   Private Function LoadPartsDatabase(ByRef strError As String) As Boolean
