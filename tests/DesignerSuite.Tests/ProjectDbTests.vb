@@ -13,7 +13,7 @@ Public Class ProjectDbTests
         Directory.CreateDirectory(Path.Combine(strRoot, "01Plans"))
         WriteDrawing(Path.Combine(strRoot, "01Plans", "AHU-1.vsd"), _
             Page(0, "Controls", TitleBlock("1", "AHU-1") & Part(2, "MNL-800", "C1", "", "", "<Cell N=""Prop.PointName1"" F=""&quot;S-LK&quot;""/><Cell N=""Prop.PointIoType1"" F=""&quot;AI&quot;""/><Cell N=""Prop.PointName2"" F=""&quot;DO-1&quot;""/>")) & _
-            Page(1, "Valves", TitleBlock("2", "AHU-1") & Part(2, "VB-7213", "V1", "", "", "")))
+            Page(1, "Valves", TitleBlock("2", "AHU-1") & Part(2, "VB-7213-0-4-04", "V1", "", "", "")))
         WriteDrawing(Path.Combine(strRoot, "01Plans", "Boiler.vsd"), _
             Page(0, "Pumps", Part(1, "PMP-1", "P1", "Boiler Plant", "Pumps", "")))
         Return strRoot
@@ -123,6 +123,27 @@ Public Class ProjectDbTests
             listNames.Add(dr(0).ToString)
         Next
         Assert.Equal({"01Plans2\X.vsd", "02Drawings\AHU-1.vsd", "02Drawings\Boiler.vsd"}, listNames.ToArray)
+    End Sub
+
+    ' J37: the price update takes descriptions, list prices and PDF names from the parts database
+    ' for the parts it lists, and marks the others as not found there.
+    <Fact>
+    Public Sub PriceUpdateTakesPartFieldsFromThePartsDatabase()
+        Dim strRoot As String = MakeProject("PdbPriceProject")
+        Dim blnAborted As Boolean
+        Assert.Equal("", NewDb(strRoot).ScanVsdFiles(Nothing, False, blnAborted, Nothing))
+        Dim db As New ProjectDb(Path.Combine(strRoot, "Project Database.mdb"), strRoot, Nothing, _
+            Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash() & "Db\Parts.mdb", True)
+        Dim pb As New System.Windows.Forms.ProgressBar
+
+        Assert.Equal("", db.UpdateVsdPartsFromPartsDatabase(0, -1, pb))
+
+        Dim drValve As DataRow = Rows(db, "SELECT * FROM VsdParts WHERE PartNumber = 'VB-7213-0-4-04'")(0)
+        Assert.Equal("Valve body, 3/4 in., 2-way, NPT, Cv 4.0", drValve("Description"))
+        Assert.Equal(210.0, CDbl(drValve("ListPrice")))
+        Assert.Equal("F-27292.pdf", drValve("PDF"))
+        Assert.Equal(0L, CLng(Rows(db, "SELECT IsInPartsDatabase FROM VsdParts WHERE PartNumber = 'PMP-1'")(0)(0)))
+        Assert.Equal(pb.Maximum, pb.Value)
     End Sub
 
     ' An older project database (VsdParts without the parts-database columns) is brought up to
