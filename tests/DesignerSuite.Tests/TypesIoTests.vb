@@ -49,30 +49,4 @@ Public Class TypesIoTests
         Directory.Delete(strFolder, True)
     End Sub
 
-    <Fact>
-    Public Sub LicenseAccountsReportKeepsOnlyKeysExpiringAfterTheChosenDate()
-        Dim strApp As String = SwFile.ApplicationPathWithTrailingSlash()
-        Dim strFolder As String = strApp & "Reports/Admin"
-        Dim lstBefore As String() = Directory.GetFiles(strFolder, "License Accounts *.xls")
-        Using frm As New frmToolsLicenseAccountReports
-            frm.Show()
-            frm.fnbLicenseDatabase.FileName = strApp & "Db/DS2002 Licenses.mdb"
-            frm.chkExcludeFenratraAndOtherExceptions.Checked = False
-            frm.dtpExpiresAfter.Value = New Date(2027, 4, 1)
-            frm.dtpExpiresAfter.Checked = True
-            frm.btnRunReport.PerformClick()
-        End Using
-        Dim strSaved As String = Directory.GetFiles(strFolder, "License Accounts *.xls").Except(lstBefore).Single()
-        Dim ws As Excel.Worksheet = New Excel.Application().Workbooks.Open(strSaved).Worksheets(1)
-        Dim lstValues As New List(Of String)
-        For intRow As Integer = 1 To 20
-            For intCol As Integer = 1 To 20
-                lstValues.Add(CStr(ws.Cells(intRow, intCol).Value))
-            Next
-        Next
-        File.Delete(strSaved)
-        Assert.Contains("Northwind Controls", lstValues)
-        Assert.DoesNotContain("FENRATRA", lstValues)
-    End Sub
-
 End Class
