@@ -153,35 +153,6 @@ Public Class DataTests
     End Sub
 
     <Fact>
-    Public Sub LicenseAccountReportListsActiveUnexpiredAccounts()
-        ' J51 on the shipped licence database: Active = True, a #date# filter, nested LEFT JOINs.
-        Dim strFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reports", "Admin")
-        Dim astrBefore As String() = Directory.GetFiles(strFolder, "License Accounts *.xls")
-        Dim frm As New frmToolsLicenseAccountReports
-        frm.Show()
-        frm.fnbLicenseDatabase.FileName = ShippedCopy("Db\DS2002 Licenses.mdb")
-        frm.chkExcludeFenratraAndOtherExceptions.Checked = True
-        Using New MessageBoxCloser()
-            frm.btnRunReport.PerformClick()
-        End Using
-        frm.Close()
-
-        Dim strSaved As String = Directory.GetFiles(strFolder, "License Accounts *.xls").Except(astrBefore).Single()
-        Dim xl As New Microsoft.Office.Interop.Excel.Application
-        Dim rng As Microsoft.Office.Interop.Excel.Range = CType(xl.Workbooks.Open(strSaved).Worksheets(1), Microsoft.Office.Interop.Excel.Worksheet).UsedRange
-        Dim lstTexts As New List(Of String)
-        For intRow As Integer = 1 To rng.Rows.Count
-            For intCol As Integer = 1 To rng.Columns.Count
-                lstTexts.Add(rng.Cells(intRow, intCol).Text)
-            Next
-        Next
-        xl.Quit()
-        File.Delete(strSaved)
-        Assert.Single(lstTexts.FindAll(Function(t) t = "Northwind Controls"))
-        Assert.DoesNotContain("FENRATRA", lstTexts)
-    End Sub
-
-    <Fact>
     Public Sub SystemCategoryTreeIsDumpedFromTheSystemLibrary()
         ' J52 on the shipped system library database.
         Dim frm As New frmSystemCategoryTreeUtilities

@@ -7,6 +7,6 @@ INSERT INTO Sites VALUES (12, 'Northwind Controls', 'Dayton', 'OH', '45402', '93
 CREATE TABLE Users (UserNumber INT PRIMARY KEY, FirstName TEXT COLLATE NOCASE, LastName TEXT COLLATE NOCASE, Email TEXT COLLATE NOCASE);
 INSERT INTO Users VALUES (1, 'Dana', 'Ruiz', 'dana@northwind.example'), (2, 'Lee', 'Park', 'lee@fenratra.example');
 CREATE TABLE LicenseKeys (seq INT PRIMARY KEY, ExpiryDate DATETIME, UserNumber INT);
-INSERT INTO LicenseKeys VALUES (100, '2099-06-30 00:00:00', 1), (101, '2099-03-31 00:00:00', 2), (102, '2020-01-31 00:00:00', 1);
+INSERT INTO LicenseKeys VALUES (100, '2027-06-30 00:00:00', 1), (101, '2027-03-31 00:00:00', 2), (102, '2020-01-31 00:00:00', 1);
 CREATE TABLE LicenseAccts (AcctNumber INT PRIMARY KEY, SiteNumber INT, CurrentSeq INT, Active BIT, AccessFlags TEXT);
 INSERT INTO LicenseAccts VALUES (5001, 12, 100, 1, '000000010000000000000001'), (5002, 40, 101, 1, '1'), (5003, 12, 0, 0, '1'), (5004, 12, 102, 1, '1');
