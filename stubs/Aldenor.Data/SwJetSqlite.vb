@@ -15,24 +15,20 @@ Namespace Aldenor.Data
         ''' <summary>Turns a path as the code spells it (backslashes, any case) into one this machine opens.</summary>
         Friend Shared Function LocalPath(ByVal strPath As String) As String
             If Path.DirectorySeparatorChar = "\"c OrElse strPath Is Nothing Then Return strPath
-            Dim strLocal As String = strPath.Replace("\"c, "/"c)
-            If File.Exists(strLocal) OrElse Directory.Exists(strLocal) Then Return strLocal
-            ' Find each part without regard to case, as the Windows file system does.
-            Dim strParts() As String = strLocal.Split("/"c)
-            Dim strFound As String = If(strLocal.StartsWith("/"), "/", "")
-            For intPart As Integer = 0 To strParts.Length - 1
-                If strParts(intPart) = "" Then Continue For
-                Dim strNext As String = Path.Combine(If(strFound = "", ".", strFound), strParts(intPart))
-                If Not File.Exists(strNext) AndAlso Not Directory.Exists(strNext) AndAlso Directory.Exists(If(strFound = "", ".", strFound)) Then
-                    For Each strEntry As String In Directory.GetFileSystemEntries(If(strFound = "", ".", strFound))
-                        If String.Compare(Path.GetFileName(strEntry), strParts(intPart), True) = 0 Then
-                            strNext = Path.Combine(If(strFound = "", ".", strFound), Path.GetFileName(strEntry))
-                            Exit For
-                        End If
-                    Next
+            ' Each part is matched to the name on disk, exactly or else without regard to case, as on Windows.
+            Dim strFound As String = If(strPath.StartsWith("/") OrElse strPath.StartsWith("\"), "/", "")
+            For Each strPart As String In strPath.Replace("\"c, "/"c).Split("/"c)
+                If strPart = "" Then Continue For
+                Dim strDir As String = If(strFound = "", ".", strFound)
+                Dim strName As String = strPart
+                If Directory.Exists(strDir) Then
+                    Dim astrNames() As String = Directory.GetFileSystemEntries(strDir).Select(Function(e) Path.GetFileName(e)).ToArray()
+                    If Not astrNames.Contains(strPart) Then
+                        Dim strMatch As String = astrNames.FirstOrDefault(Function(n) String.Compare(n, strPart, True) = 0)
+                        If strMatch IsNot Nothing Then strName = strMatch
+                    End If
                 End If
-                strFound = If(strFound = "", strParts(intPart), strNext)
-                If strFound.StartsWith("./") Then strFound = strFound.Substring(2)
+                strFound = If(strFound = "", strName, If(strFound.EndsWith("/"), strFound & strName, strFound & "/" & strName))
             Next
             Return strFound
         End Function
@@ -64,7 +60,7 @@ Namespace Aldenor.Data
             If Not File.Exists(strLocal) Then
                 Throw New FileNotFoundException("Could not find file '" & strFile & "'.", strFile)
             End If
-            Return OpenConnection("Data Source=" & strLocal & ";Version=3;")
+            Return OpenConnection("Data Source=" & strLocal & ";Version=3;FailIfMissing=True;")
         End Function
 
         ''' <summary>An empty database in memory (the tables of an Excel workbook).</summary>
