@@ -1,0 +1,48 @@
+Imports Aldenor.Data
+Imports Visio = Microsoft.Office.Interop.Visio
+
+''' <summary>
+''' Properties of a device mounted in a control panel: its tag, system, the panel it sits in and
+''' whether it shows on the bill of materials, kept in the shape's Prop.BomTag, Prop.System,
+''' Prop.PanelName and Prop.ShowOnBom cells.
+''' </summary>
+Public Class DsUcPanelDeviceForm
+
+  Public Const PanelNameCellName As String = "Prop.PanelName"
+
+  Private mdsShape As DsShape
+
+  Public Sub Initialize(ByVal visShape As Visio.Shape, ByVal objGlobals As DsGlobals)
+    mdsShape = New DsShape(visShape)
+    LoadSystemChoices(objGlobals)
+    txtBomTag.Text = mdsShape.GetCellStringValue(DsCellNames.Part.BomTag)
+    cbxSystem.Text = mdsShape.GetCellStringValue(DsCellNames.Part.System)
+    txtPanelName.Text = mdsShape.GetCellStringValue(PanelNameCellName)
+    Dim strShowOnBom As String = mdsShape.GetCellStringValue(DsCellNames.Part.ShowOnBom).Trim.ToUpper
+    chkShowOnBom.Checked = Not (strShowOnBom = "0" OrElse strShowOnBom = "FALSE" OrElse strShowOnBom = "NO")
+  End Sub
+
+  ''' <summary>
+  ''' The project's systems (from the project database) as the choices for the shape's system.
+  ''' </summary>
+  Private Sub LoadSystemChoices(ByVal objGlobals As DsGlobals)
+    Dim strError As String = String.Empty
+    Dim cmd As SwDbCommand = objGlobals.GetProjectDbCommand(strError)
+    If cmd Is Nothing Then Exit Sub
+    Dim dt As DataTable = cmd.ExecuteDataTable("SELECT DISTINCT System FROM VsdSystems ORDER BY System", "Systems", strError)
+    cmd.CloseConnection()
+    If dt Is Nothing Then Exit Sub
+    For Each dr As DataRow In dt.Rows
+      cbxSystem.Items.Add(SwDataRow.GetStringValue(dr, "System", "", ""))
+    Next
+  End Sub
+
+  Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+    mdsShape.SetCellStringValue(DsCellNames.Part.BomTag, txtBomTag.Text.Trim)
+    mdsShape.SetCellStringValue(DsCellNames.Part.System, cbxSystem.Text.Trim)
+    mdsShape.SetCellStringValue(PanelNameCellName, txtPanelName.Text.Trim)
+    mdsShape.SetCellStringValue(DsCellNames.Part.ShowOnBom, IIf(chkShowOnBom.Checked, "TRUE", "FALSE").ToString)
+    Me.DialogResult = DialogResult.OK
+  End Sub
+
+End Class
