@@ -27,6 +27,7 @@ INSERT INTO Parts VALUES
   ('TAC', 'MA-418', 150.0, 'Actuator, 2-position, 24 Vac, spring return', 'ACT 24V 2POS SR', 'TAC', 'B', 'ACT', 'F-26642.pdf', '', 'F-26642-I.pdf', '', 'TAC'),
   ('TAC', 'VF-7213-418-4-04', 360.0, 'Valve assembly, 3/4 in. with MA-418', '3/4" W/MA-418 CV=4', 'TAC', 'A', 'VA2W', 'F-27292.pdf', '', '', '', 'TAC'),
   ('TAC', 'TS-5711-850', 48.0, 'Temperature sensor, duct, 10k thermistor', 'DUCT TEMP SENSOR', 'TAC', 'B', 'SENS', 'F-25512.pdf', '', '', '', 'TAC'),
+  ('TAC', 'TS-5721-850', 96.0, 'Temperature and humidity sensor, duct', 'DUCT TEMP/RH SENSOR', 'TAC', 'B', 'SENS', 'F-25514.pdf', '', '', '', 'TAC'),
   ('BEL', 'B215', 180.0, 'Characterized valve body, 1/2 in., Cv 4.7', '1/2" CCV CV=4.7', 'BEL', 'A', 'VB2W', 'B215.pdf', 'B215-S.pdf', '', '', 'BELIMO'),
   ('BEL', 'LF24-SR', 195.0, 'Actuator, modulating, 2-10 V, spring return', 'ACT 24V MOD SR', 'BEL', 'A', 'ACT', 'LF24-SR.pdf', '', '', 'LF24-SR-O.pdf', 'BELIMO'),
   ('BEL', 'B215+LF24-SR', 375.0, 'Valve assembly, 1/2 in. with LF24-SR', '1/2" W/LF24-SR CV=4.7', 'BEL', 'A', 'VA2W', 'B215.pdf', '', '', '', 'BELIMO');
@@ -39,7 +40,7 @@ CREATE TABLE Parts_ValveBodies (
 INSERT INTO Parts_ValveBodies VALUES
   ('TAC', 'VB-7213-0-4-04', 'TAC', 4, 0, 1, 1, 1, 4.0, 1, 1, 0, 1, 1),
   ('TAC', 'VB-7213-0-4-06', 'TAC', 5, 0, 1, 1, 1, 6.3, 1, 1, 0, 1, 1),
-  ('BEL', 'B215', 'BELIMO', 3, 0, 1, 2, 1, 4.7, 1, 1, 1, 2, 1);
+  ('BEL', 'B215', 'BELIMO', 2, 0, 1, 2, 1, 4.7, 1, 1, 1, 2, 1);
 
 CREATE TABLE Parts_Actuators (
   MfgID TEXT COLLATE NOCASE, MfgPartNumber TEXT COLLATE NOCASE, DatabaseName TEXT COLLATE NOCASE,
@@ -79,11 +80,13 @@ INSERT INTO Parts_Sensors (MfgPartNumber, NumberOfTerminals, NumberOfIoPoints, C
 
 -- Property names and the display text of their coded values (ActuatorType, ...).
 CREATE TABLE PartProperties (PropertyID INT PRIMARY KEY, PropertyName TEXT COLLATE NOCASE);
-INSERT INTO PartProperties VALUES (1, 'ActuatorType'), (2, 'ActuatorSubType'), (3, 'ActuatorSignal'), (4, 'ActuatorSignalSubType');
+INSERT INTO PartProperties VALUES (1, 'ActuatorType'), (2, 'ActuatorSubType'), (3, 'ActuatorSignal'), (4, 'ActuatorSignalSubType'), (5, 'ValveBodySize');
 CREATE TABLE PartPropertyValues (PropertyID INT, PropertyValue INT, PropertyDisplayText TEXT COLLATE NOCASE);
 INSERT INTO PartPropertyValues VALUES
   (1, 1, 'Electric'), (1, 2, 'Electronic'), (2, 1, 'Two Position'), (2, 2, 'Modulating'),
-  (3, 1, 'Floating'), (3, 2, 'Proportional'), (4, 1, 'Vac'), (4, 2, 'Vdc');
+  (3, 1, 'Floating'), (3, 2, 'Proportional'), (4, 1, 'Vac'), (4, 2, 'Vdc'),
+  (5, 1, '3/8"'), (5, 2, '1/2"'), (5, 3, '5/8"'), (5, 4, '3/4"'), (5, 5, '1"'), (5, 6, '1-1/4"'), (5, 7, '1-1/2"'), (5, 8, '2"'),
+  (5, 9, '2-1/2"'), (5, 10, '3"'), (5, 11, '3-1/2"'), (5, 12, '4"'), (5, 13, '5"'), (5, 14, '6"'), (5, 15, '8"'), (5, 16, '10"');
 
 CREATE VIEW qryPropertyValuesByName AS
   SELECT PartProperties.PropertyName AS PropertyName, PartPropertyValues.PropertyValue AS PropertyValue,
