@@ -11,11 +11,9 @@ Public Class frmDsSmartClone
   Private Const mcdblGap As Double = 0.25
 
   Private mvisShape As Visio.Shape
-  Private mobjGlobals As DsGlobals
 
   Public Function Initialize(ByVal visShape As Visio.Shape, ByVal objGlobals As DsGlobals, ByVal strCloneType As String) As String
     mvisShape = visShape
-    mobjGlobals = objGlobals
     If strCloneType = "Generic" Then
       cbxDirection.Items.AddRange(New Object() {"Right", "Left", "Up", "Down"})
       cbxDirection.SelectedIndex = 0

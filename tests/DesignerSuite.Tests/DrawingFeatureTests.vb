@@ -228,4 +228,36 @@ Public Class DrawingFeatureTests
         Assert.Equal(2, SensorTransmitterV4.SectionTerminalCount(1, 1, {0, 2}, {"", "AI"}, False))
         Assert.Equal(2, SensorTransmitterV4.SectionTerminalCount(1, 1, {0, 0}, {"", "AI"}, True))
     End Sub
+
+    ' J36: the Reporting Engine's BOM report gets one line per part drawn in the report's drawings
+    ' with its quantity; a shape kept off the BOM is not counted.
+    <Fact>
+    Public Sub BomReportLinesCountEachPartOnTheBom()
+        Dim strRoot As String = Path.Combine(Path.GetTempPath(), "DrawingFeatureTests Bom")
+        If Directory.Exists(strRoot) Then Directory.Delete(strRoot, True)
+        Directory.CreateDirectory(Path.Combine(strRoot, "01Plans"))
+        Dim strPart As String = "<Shape ID=""{0}"" Name=""Part""><Cell N=""Prop.PartNumber"" F=""&quot;{1}&quot;""/><Cell N=""Prop.Mfg"" F=""&quot;TAC&quot;""/><Cell N=""Prop.ShowOnBom"" F=""&quot;{2}&quot;""/></Shape>"
+        File.WriteAllText(Path.Combine(strRoot, "01Plans", "AHU-1.vsd"), "<VisioDocument><Masters/><Pages><Page ID=""0"" Name=""Controls"">" & _
+            String.Format(strPart, 1, "MA-418", "TRUE") & String.Format(strPart, 2, "MA-418", "TRUE") & _
+            String.Format(strPart, 3, "LF24-SR", "TRUE") & String.Format(strPart, 4, "TS-5711-850", "FALSE") & "</Page></Pages></VisioDocument>")
+        Dim db As New ProjectDb(Path.Combine(strRoot, "Project Database.mdb"), strRoot, Nothing, "", True)
+        Assert.Equal("", db.ScanVsdFiles(Nothing, False, False, Nothing))
+        Assert.Equal("", db.ExecuteNonQuery("UPDATE VsdFiles SET IsDsreInReport = 1"))
+        Dim g As New DsGlobals(True)
+        g.Project.Ds2FileFullPath = strRoot & "\Plant.ds2"
+        g.Project.IsProjectOpen = True
+
+        Dim frm As New frmBillOfMaterials
+        Assert.Equal("", frm.Initialize(g))
+        Dim dseRpt As New Aldenor.Office.DseReports.DseReport
+        dseRpt.TemplateFileName = AppPath() & "Reports\Bill of Materials.xls"
+        AddHandler dseRpt.OnDetailSectionGenerate, Sub(sender, e)
+                                                       frm.GenerateBomReportLines(CType(sender, Aldenor.Office.DseReports.DseReport))
+                                                       e.WasHandled = True
+                                                   End Sub
+        Dim xlSheet As Excel.Worksheet = dseRpt.RunReport(Aldenor.Office.DseReports.DseReportFlags.Default).ActiveSheet
+
+        Assert.Equal({"LF24-SR", "1", "MA-418", "2", ""}, {xlSheet.Cells(8, 1).Text, xlSheet.Cells(8, 2).Text, _
+            xlSheet.Cells(9, 1).Text, xlSheet.Cells(9, 2).Text, xlSheet.Cells(10, 1).Text})
+    End Sub
 End Class
