@@ -1,10 +1,10 @@
 Imports Visio = Microsoft.Office.Interop.Visio
 
 ''' <summary>
-''' A sensor or transmitter shape: up to three I/O points, each a section of terminals, then
-''' optional communication terminals. DrawShape writes the terminal texts into the shape's
-''' Prop.T1 to Prop.T20 cells, the text keys into Prop.C1 to Prop.C13 and the mounting location
-''' into Prop.MountingLocation.
+''' A sensor or transmitter shape: up to three I/O points, each a section of terminals, then the
+''' two differential terminals and the communication terminals when shown. DrawShape writes the
+''' terminal texts into the shape's Prop.T1 to Prop.T20 cells, the text keys into Prop.C1 to
+''' Prop.C13 and the mounting location into Prop.MountingLocation.
 ''' </summary>
 Public Class SensorTransmitterV4
 
@@ -137,8 +137,6 @@ Public Class SensorTransmitterV4
           strText = "PWR"
         ElseIf intTerminal = intCount Then
           strText = "COM"
-        ElseIf ShowDifferentialTerminals AndAlso intTerminal <= 2 AndAlso mastrDifferentialTerminalText(intTerminal) <> "" Then
-          strText = mastrDifferentialTerminalText(intTerminal)
         Else
           strText = strPoint
         End If
@@ -150,6 +148,10 @@ Public Class SensorTransmitterV4
         listTerminals.Add(strText)
       Next
     Next
+    If ShowDifferentialTerminals Then
+      listTerminals.Add(mastrDifferentialTerminalText(1) & "")
+      listTerminals.Add(mastrDifferentialTerminalText(2) & "")
+    End If
     If ShowCommunicationTerminals Then
       listTerminals.AddRange(New String() {"COM+", "COM-", "SHLD"})
     End If

@@ -216,13 +216,16 @@ Public Class DrawingFeatureTests
         objSensor.IoType(2) = "DO"
         objSensor.RelayConfiguration(2) = 2
         objSensor.ShowCommunicationTerminals = True
+        objSensor.ShowDifferentialTerminals = True
+        objSensor.DifferentialTerminalText(1) = "LOW"
+        objSensor.DifferentialTerminalText(2) = "HIGH"
         objSensor.CText(1) = "[C1]"
         objSensor.MountingLocation = SensorTransmitterV4.MountingLocations.Immersion
         Dim visShape As Visio.Shape = visApp.ActivePage.Shapes.ItemFromID(1)
         objSensor.DrawShape(visShape)
 
-        Assert.Equal({"PWR", "AI1", "COM", "DO2 NC", "COM", "COM+", "COM-", "SHLD", ""}, _
-            Enumerable.Range(1, 9).Select(Function(i) Cell(visShape, "Prop.T" & i)).ToArray())
+        Assert.Equal({"PWR", "AI1", "COM", "DO2 NC", "COM", "LOW", "HIGH", "COM+", "COM-", "SHLD", ""}, _
+            Enumerable.Range(1, 11).Select(Function(i) Cell(visShape, "Prop.T" & i)).ToArray())
         Assert.Equal("[C1]", Cell(visShape, "Prop.C1"))
         Assert.Equal("Immersion", Cell(visShape, "Prop.MountingLocation"))
         Assert.Equal(2, SensorTransmitterV4.SectionTerminalCount(1, 1, {0, 2}, {"", "AI"}, False))
