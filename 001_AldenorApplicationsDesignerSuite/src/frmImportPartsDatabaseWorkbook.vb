@@ -63,18 +63,17 @@ Public Class frmImportPartsDatabaseWorkbook
       frm.pbStatus.Value = intRow - 1
       Application.DoEvents()
 
-      Dim strValues As String = String.Empty
+      Dim objValues(listColumns.Count - 1) As Object
       For intIndex As Integer = 0 To listColumns.Count - 1
         Dim objValue As Object = xlSheet.Cells(intRow, dictColumns(listColumns(intIndex))).Value
-        Dim blnLast As Boolean = intIndex = listColumns.Count - 1
         If TypeOf objValue Is Double Then
-          strValues &= SwString.StrSqlParam(CDbl(objValue), blnLast)
+          objValues(intIndex) = CDbl(objValue)
         Else
-          strValues &= SwString.StrSqlParam(CStr(xlSheet.Cells(intRow, dictColumns(listColumns(intIndex))).Text).Trim, blnLast)
+          objValues(intIndex) = CStr(xlSheet.Cells(intRow, dictColumns(listColumns(intIndex))).Text).Trim
         End If
       Next
-      cmd.ExecuteNonQuery("DELETE FROM Parts WHERE MfgID = " & SwString.StrSql(strMfgID) & " AND MfgPartNumber = " & SwString.StrSql(strMfgPartNumber), strError)
-      If strError = "" Then cmd.ExecuteNonQuery("INSERT INTO Parts (" & String.Join(", ", listColumns.ToArray) & ") VALUES (" & strValues & ")", strError)
+      cmd.ExecuteNonQuery("DELETE FROM Parts WHERE MfgID = ? AND MfgPartNumber = ?", strError, strMfgID, strMfgPartNumber)
+      If strError = "" Then cmd.ExecuteNonQuery("INSERT INTO Parts (" & String.Join(", ", listColumns.ToArray) & ") VALUES (" & String.Join(", ", Enumerable.Repeat("?", listColumns.Count)) & ")", strError, objValues)
       If strError <> "" Then
         strError = "Unable to import part '" & strMfgPartNumber & "': " & strError
         Exit For

@@ -41,11 +41,15 @@ Namespace Aldenor.Data
             End Try
         End Function
 
-        ''' <summary>Rows affected, or -1 on failure.</summary>
-        Public Function ExecuteNonQuery(ByVal strSql As String, ByRef strError As String) As Integer
+        ''' <summary>Rows affected, or -1 on failure. Values given are bound, in order, to the SQL's ? marks.</summary>
+        Public Function ExecuteNonQuery(ByVal strSql As String, ByRef strError As String, ByVal ParamArray objValues() As Object) As Integer
             strError = ""
             Try
                 Using cmd As SqliteCommand = SwJetSqlite.CreateCommand(mconn.SqliteConnection, strSql)
+                    For Each objValue As Object In objValues
+                        If TypeOf objValue Is Date Then objValue = SwJetSqlite.SqliteDate(CDate(objValue))
+                        cmd.Parameters.Add(New SqliteParameter With {.Value = If(objValue, DBNull.Value)})
+                    Next
                     Return cmd.ExecuteNonQuery()
                 End Using
             Catch ex As Exception
