@@ -69,6 +69,16 @@ Public Class PartsTests
         frm.Close()
     End Sub
 
+    ' The splash screen's Cancel, pressed while the valve finder reads, stops it and closes the splash.
+    <Fact>
+    Public Sub SplashCancelStopsTheValveFinder()
+        Dim frmSplash As New frmDsPartFindValveSplashScreen
+        frmSplash.Show()
+        frmSplash.BeginInvoke(New MethodInvoker(AddressOf frmSplash.btnCancel.PerformClick))
+        Assert.Equal("Canceled.", New frmDsPartFindValve().Initialize(New DsGlobals(False), False))
+        Assert.True(frmSplash.IsDisposed)
+    End Sub
+
     ' J34 (and J25): the valve schedule manager, opened as mnuToolsValveSchedule_Click does, lists
     ' the valves drawn in the project and writes them into a new schedule made from the template,
     ' which then opens as a schedule.
