@@ -9,7 +9,7 @@ Imports Aldenor.IO
 ''' and four icons, read from tblFolderTypes. The icons are loaded into the image list passed in,
 ''' keyed by mcstrFolderTypeImagePrefix, the code and the FolderImageType.
 ''' </summary>
-Partial Public Class DsFolderTypeTable
+Public Class DsFolderTypeTable
 
     Public Const qryLoadTableFromProfile As String = "SELECT * FROM tblFolderTypes ORDER BY strCode"
     Public Const mcstrFolderTypeImagePrefix As String = "FolderType"
@@ -152,9 +152,25 @@ Partial Public Class DsFolderTypeTable
     End Sub
 
     ''' <summary>
-    ''' Writes the row to tblFolderTypes of the database the table was read from (DsFolderTypeTable.Save.vb).
+    ''' Writes the row to tblFolderTypes of the database the table was read from.
     ''' </summary>
-    Partial Private Sub SaveRow(ByVal dr As DataRow, ByVal blnInsert As Boolean, ByRef strError As String)
+    Private Sub SaveRow(ByVal dr As DataRow, ByVal blnInsert As Boolean, ByRef strError As String)
+        strError = ""
+        If mconnDatabase Is Nothing Then Exit Sub
+        Dim strSql As String
+        If blnInsert Then
+            strSql = "INSERT INTO tblFolderTypes (strDescription, strFilter, fSearch, strIconPath1, strIconPath2, " & _
+                "strIconPath3, strIconPath4, strCode) VALUES (?, ?, ?, ?, ?, ?, ?, ?)"
+        Else
+            strSql = "UPDATE tblFolderTypes SET strDescription = ?, strFilter = ?, fSearch = ?, strIconPath1 = ?, " & _
+                "strIconPath2 = ?, strIconPath3 = ?, strIconPath4 = ? WHERE strCode = ?"
+        End If
+        Dim blnWasOpen As Boolean
+        Dim cmd As SwDbCommand = mconnDatabase.Open(blnWasOpen, strError)
+        If cmd Is Nothing Then Exit Sub
+        cmd.ExecuteNonQuery(strSql, strError, dr("strDescription"), dr("strFilter"), dr("fSearch"), dr("strIconPath1"), _
+            dr("strIconPath2"), dr("strIconPath3"), dr("strIconPath4"), dr("strCode"))
+        mconnDatabase.Close(blnWasOpen)
     End Sub
 
     Private Shared Function ImageKey(ByVal strCode As String, ByVal intType As FolderImageType) As String

@@ -25,6 +25,23 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub FolderTypeEditsAreWrittenToTheFileTheTableCameFrom()
+        Dim strProfile As String = Path.Combine(Path.GetTempPath(), "Edited Profile.mdb")
+        File.Copy(AppPath() & "Profiles/Default Profile.mdb", strProfile, True)
+        Dim strError As String = ""
+        Dim tbl As DsFolderTypeTable = DsProject.LoadFolderTypeTable(New SwDbConnection(strProfile), strError, New ImageList)
+        Dim astrIcons() As String = tbl.GetIconRelativePaths("01")
+        Assert.Equal("", tbl.UpdateFolderTypeInfo("01", "Plans", "*.vsd;*.pdf", astrIcons, False))
+        Assert.Equal("", tbl.AddFolderType("55", "New Folder Type", "*.*", astrIcons, True))
+
+        tbl = DsProject.LoadFolderTypeTable(New SwDbConnection(strProfile), strError, Nothing)
+        Assert.Equal("Plans", tbl.GetFolderDescription("01"))
+        Assert.Equal("*.vsd;*.pdf", tbl.GetFileNameFilter("01"))
+        Assert.False(tbl.GetIsSearchDirectory("01"))
+        Assert.True(tbl.GetIsSearchDirectory("55"))
+    End Sub
+
+    <Fact>
     Public Sub ProjectTreeNodesMapTypeCodedFolderNamesToPathsAndBack()
         DsGlobals.Current = New DsGlobals(True)
         DsGlobals.Current.Project.Ds2FileFullPath = "C:\Jobs\Plant\Plant.ds2"
