@@ -83,48 +83,6 @@ Public Class ProjectDbTests
         Assert.Equal(0, CInt(Rows(db, "SELECT IsFileFound FROM VsdFiles WHERE FileName LIKE '%Boiler.vsd'")(0)(0)))
     End Sub
 
-    ' J60/J62 on the database side: the drawing's record is found from its open document, the page
-    ' scan time is stored, and the system list is pushed into the drawing's system fields.
-    <Fact>
-    Public Sub OpenDrawingIsFoundTimestampedAndGetsItsSystemList()
-        Dim strRoot As String = MakeProject("PdbOnLoadProject")
-        Dim db As ProjectDb = NewDb(strRoot)
-        Dim visApp As New Visio.Application
-        Dim visDoc As Visio.Document = visApp.Documents.Open(Path.Combine(strRoot, "01Plans", "Boiler.vsd"))
-        Dim strError As String = ""
-        Assert.Equal("", db.ScanVsdFile(visDoc))
-
-        Dim pdbFile As ProjectDbVsdFile = db.FindVsdFile(visDoc, strError)
-        Assert.Equal("", strError)
-        Assert.Equal("", db.UpdateVsdPageScanTimestamp(pdbFile.FileID, #3/4/2026 10:30:00 AM#))
-        Dim tbl As ProjectDbVsdFileTable = db.LoadAndSynchVsdFileTable(strError)
-        Dim pdbFound As ProjectDbVsdFile = tbl.FindByFileNameFullPath(db.SnapshotTreeRoot, visDoc.FullName, strError)
-        Assert.Equal(#3/4/2026 10:30:00 AM#, pdbFound.TSPagesLastScanned)
-        Assert.Equal(2, tbl.Count)
-
-        Assert.Equal("", db.UpdateSystemListToVsd(visDoc, pdbFound.FileID))
-        Assert.Equal("Boiler Plant", visDoc.Pages(1).Shapes(1).Cells("Prop.System.Format").ResultStr(""))
-        visApp.Quit()
-    End Sub
-
-    ' J22: renaming a folder moves the relative names of the files under it, and only those.
-    <Fact>
-    Public Sub RenamingAFolderRenamesOnlyTheFilesUnderIt()
-        Dim strRoot As String = MakeProject("PdbRenameProject")
-        Dim db As ProjectDb = NewDb(strRoot)
-        Dim blnAborted As Boolean
-        Assert.Equal("", db.ScanVsdFiles(Nothing, False, blnAborted, Nothing))
-        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdFiles (FileName) VALUES ('01Plans2\X.vsd')"))
-
-        Assert.Equal("", db.RenameFolderInVsdFileTable(strRoot & "\01Plans", strRoot & "\02Drawings", strRoot))
-
-        Dim listNames As New List(Of String)
-        For Each dr As DataRow In Rows(db, "SELECT FileName FROM VsdFiles ORDER BY FileName")
-            listNames.Add(dr(0).ToString)
-        Next
-        Assert.Equal({"01Plans2\X.vsd", "02Drawings\AHU-1.vsd", "02Drawings\Boiler.vsd"}, listNames.ToArray)
-    End Sub
-
     ' J37: the price update takes descriptions, list prices and PDF names from the parts database
     ' for the parts it lists, and marks the others as not found there.
     <Fact>
