@@ -135,12 +135,12 @@ Public Class ProjectDb
     If mblnIsCurrent Then Return String.Empty
     Dim strError As String = String.Empty
     If Not File.Exists(mstrProjectDbFileName) AndAlso Not mblnCreateIfMissing Then
-      Return "The project database '" & mstrProjectDbFileName & "' does not exist"
+      Return Released("The project database '" & mstrProjectDbFileName & "' does not exist")
     End If
     Try
       Dim dblStored As Double = 0
       Dim dt As DataTable = ExecuteDataTable("SELECT name FROM sqlite_master WHERE type = 'table' AND name = 'ProjectParameters'", strError)
-      If dt Is Nothing Then Return strError
+      If dt Is Nothing Then Return Released(strError)
       If dt.Rows.Count > 0 Then
         dt = ExecuteDataTable("SELECT ParameterValue FROM ProjectParameters WHERE ParameterName = @p0", strError, "DatabaseVersion")
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
@@ -148,7 +148,7 @@ Public Class ProjectDb
         End If
       End If
       If dblStored > dblVersion Then
-        Return "The project database is of version " & dblStored.ToString & ", newer than this program's " & dblVersion.ToString
+        Return Released("The project database is of version " & dblStored.ToString & ", newer than this program's " & dblVersion.ToString)
       End If
       If dblStored < dblVersion Then
         ExecuteOrThrow("BEGIN")
@@ -170,7 +170,7 @@ Public Class ProjectDb
       ExecuteNonQuery("ROLLBACK")
       strError = "Unable to update the project database '" & mstrProjectDbFileName & "': " & ex.Message
     End Try
-    Return strError
+    Return Released(strError)
   End Function
 
   Private Sub AddMissingColumns(ByVal strCreate As String)
