@@ -153,7 +153,7 @@ Public Class DialogTests
             frm.btnRun.PerformClick()
             Assert.Contains("1 row(s) affected", frm.txtResults.Text)
             Assert.Contains("ERROR", frm.txtResults.Text)
-            Assert.Contains("5 row(s) returned", frm.txtResults.Text)
+            Assert.Contains("6 row(s) returned", frm.txtResults.Text)
             Assert.Contains("3 statement(s) run, 1 failed.", frm.txtResults.Text)
         End Using
         Dim conn As New SwDbConnection(strDb)
