@@ -25,6 +25,23 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub FolderTypeEditsAreWrittenToTheFileTheTableCameFrom()
+        Dim strProfile As String = Path.Combine(Path.GetTempPath(), "Edited Profile.mdb")
+        File.Copy(AppPath() & "Profiles/Default Profile.mdb", strProfile, True)
+        Dim strError As String = ""
+        Dim tbl As DsFolderTypeTable = DsProject.LoadFolderTypeTable(New SwDbConnection(strProfile), strError, New ImageList)
+        Dim astrIcons() As String = tbl.GetIconRelativePaths("01")
+        Assert.Equal("", tbl.UpdateFolderTypeInfo("01", "Plans", "*.vsd;*.pdf", astrIcons, False))
+        Assert.Equal("", tbl.AddFolderType("55", "New Folder Type", "*.*", astrIcons, True))
+
+        tbl = DsProject.LoadFolderTypeTable(New SwDbConnection(strProfile), strError, Nothing)
+        Assert.Equal("Plans", tbl.GetFolderDescription("01"))
+        Assert.Equal("*.vsd;*.pdf", tbl.GetFileNameFilter("01"))
+        Assert.False(tbl.GetIsSearchDirectory("01"))
+        Assert.True(tbl.GetIsSearchDirectory("55"))
+    End Sub
+
+    <Fact>
     Public Sub ProjectTreeNodesMapTypeCodedFolderNamesToPathsAndBack()
         DsGlobals.Current = New DsGlobals(True)
         DsGlobals.Current.Project.Ds2FileFullPath = "C:\Jobs\Plant\Plant.ds2"
@@ -76,6 +93,37 @@ Public Class CoreTests
             Assert.Equal(AppPath() & "Library\", g.Application.LibraryPath)
         Finally
             File.Delete(strIni)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AStudioLaunchFileGivesTheProjectFileAndItsFixedFolders()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "Plant.dslaunch")
+        File.WriteAllText(strFile, "<DsLaunch Ds2File=""C:\Jobs\Plant\Plant.ds2""><Folder Name=""Plant"" Path=""C:\Jobs\Plant"">" & _
+            "<Folder Name=""01Plans"" Path=""D:\Shared\Plans"" /></Folder></DsLaunch>")
+        Dim dsl As New DsLauncher
+        Assert.Equal("", dsl.Initialize(strFile))
+        Assert.Equal("C:\Jobs\Plant\Plant.ds2", dsl.Ds2FileFullPath)
+        Assert.Equal("D:\Shared\Plans", dsl.RootFolder().ChildFolders(0).FullPath)
+        File.WriteAllText(strFile, "<DsLaunch />")
+        Assert.NotEqual("", New DsLauncher().Initialize(strFile))
+    End Sub
+
+    <Fact>
+    Public Sub StartupBringsAMissingPartPropertiesDatabaseUpToDate()
+        Dim strApp As String = Path.Combine(Path.GetTempPath(), "DsApp" & Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(strApp & "Db")
+        Try
+            Aldenor.IO.SwFile.ApplicationPathSet(strApp)
+            Dim objPartProps As New PartPropsDb(New DsGlobals(True))
+            Assert.Equal("", objPartProps.LastError)
+            Dim strError As String = ""
+            Assert.NotNull(New SwDbConnection(DsGlobals.GetPartPropsDbFileName()).ExecuteDataTable( _
+                "SELECT CategoryName, PropertyName, PropertyValueDisplayText FROM tblSystemLibraryCategories, " & _
+                "tblSystemLibraryProperties, tblSystemLibraryPropertyValues", "x", strError))
+        Finally
+            Aldenor.IO.SwFile.ApplicationPathSet(Nothing)
+            Directory.Delete(strApp, True)
         End Try
     End Sub
 
