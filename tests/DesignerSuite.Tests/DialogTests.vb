@@ -270,4 +270,28 @@ Public Class DialogTests
         objForm.ErrorMessage = strError
     End Sub
 
+    ' J55: the controller compiler gives each controller's points the next address of their I/O
+    ' type and reports a point without one.
+    <Fact>
+    Public Sub ControllerCompilerAddressesEachControllersPoints()
+        OpenProject("DlgCompilerProject", New TreeView)
+        DsGlobals.Current.Project.IsProjectOpen = True
+        Dim db As New ProjectDb(DsGlobals.Current)
+        Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdParts (VsdPartID, BomTag, PartNumber) VALUES (7, 'C1', 'MNL-800')"))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdPoints (VsdPartID, PointIndex, IoType, PointName, PointSoftwareTag) VALUES " & _
+            "(7, 1, 'AI', 'S-LK', 'ZN-T'), (7, 2, 'DO', 'DO-1', 'FAN-SS'), (7, 3, 'AI', 'SAT', 'SA-T'), (7, 4, '', 'SPARE', '')"))
+        Using frm As New DsUcCompilerForm
+            frm.Show()
+            frm.btnCompile.PerformClick()
+            Dim strLines() As String = frm.txtOutput.Lines
+            Assert.Equal("C1 (MNL-800)", strLines(0))
+            Assert.Equal("  AI1" & vbTab & "S-LK" & vbTab & "ZN-T", strLines(1))
+            Assert.Equal("  DO1" & vbTab & "DO-1" & vbTab & "FAN-SS", strLines(2))
+            Assert.Equal("  AI2" & vbTab & "SAT" & vbTab & "SA-T", strLines(3))
+            Assert.Contains("'SPARE' has no I/O type", strLines(4))
+            Assert.Contains("1 controller(s) compiled, 1 error(s).", frm.txtOutput.Text)
+        End Using
+    End Sub
+
 End Class
