@@ -11,7 +11,6 @@ Namespace Global
     ''' </summary>
     Partial Public Class frmStatus
 
-        Dim mvarStatusAllowAbort As Boolean = True
 
         Public Sub New()
             MyBase.New()
@@ -19,41 +18,28 @@ Namespace Global
             InitializeComponent()
         End Sub
 
-        Public Property StatusTitle() As String
-            Get
-                StatusTitle = Me.Text
-            End Get
+        Public WriteOnly Property StatusTitle() As String
             Set(ByVal Value As String)
                 Me.Text = Value
             End Set
         End Property
 
-        Public Property StatusHeading() As String
-            Get
-                StatusHeading = lblHeading.Text
-            End Get
+        Public WriteOnly Property StatusHeading() As String
             Set(ByVal Value As String)
                 lblHeading.Text = Value
                 lblHeading.Refresh()
             End Set
         End Property
 
-        Public Property StatusText() As String
-            Get
-                StatusText = lblText.Text
-            End Get
+        Public WriteOnly Property StatusText() As String
             Set(ByVal Value As String)
                 lblText.Text = Value
                 lblText.Refresh()
             End Set
         End Property
 
-        Public Property StatusAllowAbort() As Boolean
-            Get
-                StatusAllowAbort = mvarStatusAllowAbort
-            End Get
+        Public WriteOnly Property StatusAllowAbort() As Boolean
             Set(ByVal Value As Boolean)
-                mvarStatusAllowAbort = Value
                 cmdAbort.Visible = Value
             End Set
         End Property

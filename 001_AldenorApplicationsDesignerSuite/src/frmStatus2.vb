@@ -14,7 +14,6 @@ Namespace Global
 
         Dim mvarStatusAborted As Boolean
         Dim mvarStatusCloseOnAbort As Boolean
-        Dim mvarStatusShowGoButton As Boolean
         Dim mvarErrorMessage As String = ""
 
         Public Sub New()
@@ -23,67 +22,45 @@ Namespace Global
             InitializeComponent()
         End Sub
 
-        Public Property StatusTitle() As String
-            Get
-                StatusTitle = Me.Text
-            End Get
+        Public WriteOnly Property StatusTitle() As String
             Set(ByVal Value As String)
                 Me.Text = Value
             End Set
         End Property
 
-        Public Property StatusHeading() As String
-            Get
-                StatusHeading = lblHeading.Text
-            End Get
+        Public WriteOnly Property StatusHeading() As String
             Set(ByVal Value As String)
                 lblHeading.Text = Value
                 lblHeading.Refresh()
             End Set
         End Property
 
-        Public Property StatusText() As String
-            Get
-                StatusText = lblText.Text
-            End Get
+        Public WriteOnly Property StatusText() As String
             Set(ByVal Value As String)
                 lblText.Text = Value
                 lblText.Refresh()
             End Set
         End Property
 
-        Public Property StatusAllowAbort() As Boolean
-            Get
-                StatusAllowAbort = cmdAbort.Enabled
-            End Get
+        Public WriteOnly Property StatusAllowAbort() As Boolean
             Set(ByVal Value As Boolean)
                 cmdAbort.Enabled = Value
             End Set
         End Property
 
-        Public Property StatusCloseOnAbort() As Boolean
-            Get
-                StatusCloseOnAbort = mvarStatusCloseOnAbort
-            End Get
+        Public WriteOnly Property StatusCloseOnAbort() As Boolean
             Set(ByVal Value As Boolean)
                 mvarStatusCloseOnAbort = Value
             End Set
         End Property
 
-        Public Property StatusShowGoButton() As Boolean
-            Get
-                StatusShowGoButton = mvarStatusShowGoButton
-            End Get
+        Public WriteOnly Property StatusShowGoButton() As Boolean
             Set(ByVal Value As Boolean)
-                mvarStatusShowGoButton = Value
                 btnGo.Visible = Value
             End Set
         End Property
 
-        Public Property StatusGoButtonTitle() As String
-            Get
-                StatusGoButtonTitle = btnGo.Text
-            End Get
+        Public WriteOnly Property StatusGoButtonTitle() As String
             Set(ByVal Value As String)
                 btnGo.Text = Value
             End Set

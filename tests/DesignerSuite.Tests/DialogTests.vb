@@ -47,22 +47,18 @@ Public Class DialogTests
         End Using
     End Sub
 
-    ' Every help topic a form opens ships and shows its title.
-    <Theory>
-    <InlineData("HelpReportingEngine.rtf", "Reporting Engine")>
-    <InlineData("HelpTableOfContents.rtf", "Table of Contents")>
-    <InlineData("HelpPdfReports.rtf", "PDF File Reports")>
-    <InlineData("HelpNewFeatureAlert.rtf", "New Feature Alert")>
-    <InlineData("HelpRevisionNotes.rtf", "Revision Notes")>
-    <InlineData("HelpProfileEditor.rtf", "Profile Editor")>
-    <InlineData("HelpSiteManager.rtf", "Site Manager")>
-    Public Sub HelpTopicsLoad(ByVal strTopic As String, ByVal strTitle As String)
-        Using frm As New frmRtfFileWindow
-            frm.Text = strTitle & " - Designer Suite 2005"
-            frm.LoadFromResource(strTopic)
-            frm.Show()
-            Assert.Equal(strTitle, frm.rtbHelp.Text.Trim())
-        End Using
+    ' Every help topic the forms open ships, and the help window shows its title.
+    <Fact>
+    Public Sub HelpTopicsLoad()
+        For Each strTopic As String In New String() {"ReportingEngine:Reporting Engine", "TableOfContents:Table of Contents", _
+                "PdfReports:PDF File Reports", "NewFeatureAlert:New Feature Alert", "RevisionNotes:Revision Notes", _
+                "ProfileEditor:Profile Editor", "SiteManager:Site Manager"}
+            Using frm As New frmRtfFileWindow
+                frm.LoadFromResource("Help" & strTopic.Split(":"c)(0) & ".rtf")
+                frm.Show()
+                Assert.Equal(strTopic.Split(":"c)(1), frm.rtbHelp.Text.Trim())
+            End Using
+        Next
     End Sub
 
     ' J17: Insert New File names the new file in the selected folder only; the default extension is added.
