@@ -15,7 +15,7 @@ Public Class ProjectTreeNode
     Private mvarHardcodedActualPath As String = ""
 
     ''' <summary>
-    ''' The node is added to tnParent's children when there is a parent. With
+    ''' The node is added to tnParent's children, in name order, when there is a parent. With
     ''' blnParseFolderTypePrefix, a leading two-digit code of strFolderActualName becomes the
     ''' folder type.
     ''' </summary>
@@ -29,7 +29,13 @@ Public Class ProjectTreeNode
             Text = strFolderActualName
         End If
         If Not tnParent Is Nothing Then
-            tnParent.Nodes.Add(Me)
+            ' Siblings stay in the order of their names on disk, whatever order the folders are read in.
+            Dim intIndex As Integer = 0
+            Do While intIndex < tnParent.Nodes.Count AndAlso _
+                    String.Compare(CType(tnParent.Nodes(intIndex), ProjectTreeNode).FolderActualName, mvarFolderActualName, True) <= 0
+                intIndex += 1
+            Loop
+            tnParent.Nodes.Insert(intIndex, Me)
             SetNormalImages()
         End If
     End Sub

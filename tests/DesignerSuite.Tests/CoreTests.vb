@@ -56,8 +56,10 @@ Public Class CoreTests
         Assert.Equal("C:\Jobs\Plant\01Plans\02Mechanical", tnMech.FolderActualFullPath)
         Assert.Same(tnMech, tnRoot.FindRelativeActualChildPath(tnMech.FolderActualRelativePath))
         Assert.Null(tnRoot.FindRelativeActualChildPath("\01Plans\03Electrical"))
-        tnRoot.ResortChildrenOnFolderActualName()
         Assert.Same(tnPlans, tnRoot.Nodes(0))
+        tnPlans.FolderActualName = "Plans"
+        tnRoot.ResortChildrenOnFolderActualName()
+        Assert.Same(tnMisc, tnRoot.Nodes(0))
     End Sub
 
     <Fact>
