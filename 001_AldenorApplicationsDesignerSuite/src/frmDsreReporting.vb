@@ -224,7 +224,7 @@ NormalExit:
             dseRpt.xlTemplate = Nothing
             xlApp.DisplayAlerts = False
             xlApp.Quit()
-            Do While System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp) > 0
+            Do While System.Runtime.InteropServices.Marshal.IsComObject(xlApp) AndAlso System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp) > 0
             Loop
             xlApp = Nothing
             dsSection = Nothing

@@ -1,6 +1,5 @@
 Imports System.Xml.Serialization
 Imports Excel = Microsoft.Office.Interop.Excel
-Imports System.EventHandler
 Imports System.Security.Permissions
 Imports System.Data.OleDb
 Imports System.Security.Cryptography

@@ -6,7 +6,6 @@ Imports Aldenor.IO.FileSystem
 Imports Aldenor.Database
 Imports Aldenor.Database.Utilities
 Imports Aldenor.Data
-Imports Interop.WPTApImp 'WebPartner
 Imports Microsoft.Win32
 Imports C1.C1Zip
 

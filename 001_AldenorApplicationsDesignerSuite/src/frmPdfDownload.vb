@@ -1,3 +1,4 @@
+Imports Aldenor.IO
 Public Class frmPdfDownload
 
     Public Const STR_SERVER_URL As String = "http://pdfdownloads.example"

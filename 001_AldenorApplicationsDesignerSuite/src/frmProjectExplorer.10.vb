@@ -24,12 +24,12 @@ Partial Public Class frmProjectExplorer
         Separator
         ProjectNew
         ProjectOpen
-        Cut
-        Copy
-        Paste
+        FileCut
+        FileCopy
+        FilePaste
         ShowPreview
         ShowAllFiles
-        Dsre
+        ReportingEngine
     End Enum
 
     'Private vars for File Watcher

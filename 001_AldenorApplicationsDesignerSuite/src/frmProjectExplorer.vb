@@ -9,7 +9,6 @@ Imports System.Data.SqlClient
 
 Imports ADODB
 
-Imports DesignerSuite.SwDsForDrawings
 
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports Access = Microsoft.Office.Interop.Access
