@@ -84,7 +84,7 @@ Partial Public Class frmDatabaseValidation
             oDt.Columns.Add("Supplier", GetType(String))
 
             Dim oWorksheets As List(Of String) = SwExcel.Workbook.GetWorksheetList(objWorkbook)
-            For Each strWorksheet In oWorksheets
+            For Each strWorksheet As String In oWorksheets
 
                 ' The Summary sheet is left out. Every other sheet is read as a price list, and
                 ' its name is stored as WorksheetName.

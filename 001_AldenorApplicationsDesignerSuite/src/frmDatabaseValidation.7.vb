@@ -105,7 +105,7 @@ Partial Public Class frmDatabaseValidation
         Dim strErrorMsg As String = String.Empty
         Dim strCmd As String = String.Empty
 
-        Me.HourglassOn()
+        HourglassOn(Me)
         Dim swDbDs As New SwDbConnection(SwDbNetProvider.ApplicationSqlConnection, "Data Source=dbserver.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=<user id>;Password=<password>;")
 
         strCmd = "SELECT DISTINCT Category FROM PartsDs ORDER BY Category"
@@ -197,22 +197,22 @@ Partial Public Class frmDatabaseValidation
             'Format and append the row data
             strSb.Append(strCategory & "," & intRowCount.ToString() & ",Min")
             For intTaskNum As Integer = 1 To 19
-                strSb.Append("," & Format(arrTaskMin(intTaskNum), "0.00"))
+                strSb.Append("," & Aldenor.Types.SwDouble.Format(arrTaskMin(intTaskNum), "0.00"))
             Next
             strSb.AppendLine()
             strSb.Append(strCategory & "," & intRowCount.ToString() & ",Max")
             For intTaskNum As Integer = 1 To 19
-                strSb.Append("," & Format(arrTaskMax(intTaskNum), "0.00"))
+                strSb.Append("," & Aldenor.Types.SwDouble.Format(arrTaskMax(intTaskNum), "0.00"))
             Next
             strSb.AppendLine()
             strSb.Append(strCategory & "," & intRowCount.ToString() & ",Avg")
             For intTaskNum As Integer = 1 To 19
-                strSb.Append("," & Format(arrTaskAvg(intTaskNum), "0.00"))
+                strSb.Append("," & Aldenor.Types.SwDouble.Format(arrTaskAvg(intTaskNum), "0.00"))
             Next
             strSb.AppendLine()
             strSb.Append(strCategory & "," & intRowCount.ToString() & ",Std Dev")
             For intTaskNum As Integer = 1 To 19
-                strSb.Append("," & Format(arrTaskSd(intTaskNum), "0.00"))
+                strSb.Append("," & Aldenor.Types.SwDouble.Format(arrTaskSd(intTaskNum), "0.00"))
             Next
             strSb.AppendLine()
             strSb.Append(strCategory & "," & intRowCount.ToString() & ",SD v Avg")
@@ -223,7 +223,7 @@ Partial Public Class frmDatabaseValidation
                 If arrTaskAvg(intTaskNum) = 0 Then
                     strSb.Append(",")
                 Else
-                    strSb.Append("," & Format(arrTaskSd(intTaskNum) / arrTaskAvg(intTaskNum), "0.00"))
+                    strSb.Append("," & Aldenor.Types.SwDouble.Format(arrTaskSd(intTaskNum) / arrTaskAvg(intTaskNum), "0.00"))
                 End If
             Next
             strSb.AppendLine()
@@ -247,7 +247,7 @@ Partial Public Class frmDatabaseValidation
         wb.Application.Visible = True
 
 DoFinalCleanup:
-        Me.HourglassOff()
+        HourglassOff(Me)
 
 
         If Not strErrorMsg = String.Empty Then
@@ -264,8 +264,8 @@ DoFinalCleanup:
     ''' </summary>
     Public Enum GenerateSoccLItmPartType
         ValveBody = 1
-        Actuator = 2
-        ValveAssembly = 3
+        VlvActuator = 2
+        VlvAssy = 3
     End Enum
 
     ''' <summary>
