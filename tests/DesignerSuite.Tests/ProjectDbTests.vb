@@ -83,27 +83,30 @@ Public Class ProjectDbTests
         Assert.Equal(0, CInt(Rows(db, "SELECT IsFileFound FROM VsdFiles WHERE FileName LIKE '%Boiler.vsd'")(0)(0)))
     End Sub
 
-    ' J60/J62 on the database side: the drawing's record is found from its open document, the page
-    ' scan time is stored, and the system list is pushed into the drawing's system fields.
+    ' J60-J62: the drawing program's entry points on an open drawing of a project (a .ds2 made
+    ' from the shipped template): a load before any scan pushes nothing, the scan writes the
+    ' drawing, the page scan time is stored, and the next load pushes the system list.
     <Fact>
-    Public Sub OpenDrawingIsFoundTimestampedAndGetsItsSystemList()
-        Dim strRoot As String = MakeProject("PdbOnLoadProject")
-        Dim db As ProjectDb = NewDb(strRoot)
+    Public Sub DrawingEntryPointsScanStampAndPushTheSystemList()
+        Dim strRoot As String = MakeProject("PdbDrawingProject")
+        Dim strApp As String = Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash()
+        Dim strDs2 As String = strRoot & "\PdbDrawingProject.ds2"
+        File.Copy(strApp & "Templates\Databases\Project Explorer.mdb", strDs2)
         Dim visApp As New Visio.Application
-        Dim visDoc As Visio.Document = visApp.Documents.Open(Path.Combine(strRoot, "01Plans", "Boiler.vsd"))
-        Dim strError As String = ""
-        Assert.Equal("", db.ScanVsdFile(visDoc))
+        Dim visDoc As Visio.Document = visApp.Documents.Open(strRoot & "\01Plans\Boiler.vsd")
+        Dim objHost As New DsForDrawings
 
-        Dim pdbFile As ProjectDbVsdFile = db.FindVsdFile(visDoc, strError)
-        Assert.Equal("", strError)
-        Assert.Equal("", db.UpdateVsdPageScanTimestamp(pdbFile.FileID, #3/4/2026 10:30:00 AM#))
-        Dim tbl As ProjectDbVsdFileTable = db.LoadAndSynchVsdFileTable(strError)
-        Dim pdbFound As ProjectDbVsdFile = tbl.FindByFileNameFullPath(db.SnapshotTreeRoot, visDoc.FullName, strError)
-        Assert.Equal(#3/4/2026 10:30:00 AM#, pdbFound.TSPagesLastScanned)
-        Assert.Equal(2, tbl.Count)
+        Assert.Equal("", objHost.Document_OnLoad(visDoc, strDs2, strApp, ""))
+        Assert.Equal("", visDoc.Pages(1).Shapes(1).Cells("Prop.System.Format").ResultStr(""))
+        Assert.Equal("", objHost.Document_Scan(visDoc, strDs2, strApp, strApp & "Db\Parts.mdb"))
+        Assert.Equal("", objHost.Document_SetPageScanTimestamp(visDoc, strDs2, strApp, #3/4/2026 10:30:00 AM#))
+        Assert.Equal("", objHost.Document_OnLoad(visDoc, strDs2, strApp, ""))
 
-        Assert.Equal("", db.UpdateSystemListToVsd(visDoc, pdbFound.FileID))
+        Assert.Same(visApp, DsForDrawings.CurrentVisioApplication())
         Assert.Equal("Boiler Plant", visDoc.Pages(1).Shapes(1).Cells("Prop.System.Format").ResultStr(""))
+        Dim db As ProjectDb = NewDb(strRoot)
+        Assert.Equal("PMP-1", Rows(db, "SELECT PartNumber FROM VsdParts")(0)(0))
+        Assert.Equal(#3/4/2026 10:30:00 AM#, ProjectDb.DateValue(Rows(db, "SELECT TSPagesLastScanned FROM VsdFiles WHERE FileName LIKE '%Boiler.vsd'")(0), "TSPagesLastScanned"))
         visApp.Quit()
     End Sub
 
