@@ -180,19 +180,15 @@ Public Class ProjectDbVsdFileTable
   End Function
 
   ''' <summary>
-  ''' The record of the file at strFileFullPath on disk. Nothing, with a message, when the file is
-  ''' outside the project folder or has no record.
+  ''' The record of the file at strFileFullPath on disk; Nothing, and no message, for a file that is
+  ''' not one of the project's (outside its folder or without a record).
   ''' </summary>
   Public Function FindByFileNameFullPath(ByVal objRoot As ProjectDbSnapshotFolder, ByVal strFileFullPath As String, ByRef strError As String) As ProjectDbVsdFile
+    strError = String.Empty
     Dim strRelative As String = objRoot.MapPhysicalFilePathToRelativeFilePath(strFileFullPath)
-    If strRelative = "" Then
-      strError = "'" & strFileFullPath & "' is not in the project folder " & objRoot.PhysicalPath
-      Return Nothing
-    End If
     For Each pdbFile As ProjectDbVsdFile In mlistRecords
-      If String.Compare(pdbFile.FileName, strRelative, True) = 0 Then Return pdbFile
+      If strRelative <> "" AndAlso String.Compare(pdbFile.FileName, strRelative, True) = 0 Then Return pdbFile
     Next
-    strError = "'" & strRelative & "' is not in the project database"
     Return Nothing
   End Function
 End Class
