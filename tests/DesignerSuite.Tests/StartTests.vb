@@ -37,6 +37,9 @@ Public Class StartTests
             Dim strReason As String = ""
             Assert.True(gDsGlobals.Application.PartsDb.ValidateVersion(6, strReason), strReason)
             Dim objPartPropsDb As New PartPropsDb(gDsGlobals)
+            Dim frmPdf As New frmPdfDownload
+            Assert.True(frmPdf.Initialize("TAC PDF", "AutoUpdateCheckAfter", "PDF Manifest.csv", "Download TAC PDF Cutsheets", ""))
+            frmPdf.Close()
 
             Assert.Same(frm.mnuMain, frm.Menu)
             Assert.Equal("Designer Suite 2005 - Plant", frm.Text)
