@@ -31,7 +31,7 @@ Public Class frmDatabaseImportToSql
     ''' <summary>
     ''' Copies every row of dtSource into the destination table. Columns are mapped by name, so each
     ''' DataTable column name must exist in strDestinationTableName. Returns an empty string on
-    ''' success and the error text on failure; a write failure does not throw.
+    ''' success and the error text on failure; a refused connection string or a write failure does not throw.
     ''' </summary>
     Public Function PerformBulkImport(ByVal dtSource As DataTable, ByVal strDestinationTableName As String, ByVal strConnectionString As String) As String
 
@@ -39,6 +39,7 @@ Public Class frmDatabaseImportToSql
         Dim dcColumn As DataColumn
         Dim strErrorMsg As String
 
+        Try
         bcp = New SqlBulkCopy(strConnectionString)
 
         For Each dcColumn In dtSource.Columns
@@ -48,7 +49,6 @@ Public Class frmDatabaseImportToSql
         bcp.DestinationTableName = strDestinationTableName
 
         strErrorMsg = String.Empty
-        Try
             bcp.WriteToServer(dtSource)
         Catch ex As Exception
             strErrorMsg = "Cannot import table '" & strDestinationTableName & "': " & ex.Message

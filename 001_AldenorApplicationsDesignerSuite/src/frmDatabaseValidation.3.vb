@@ -10,7 +10,7 @@ Partial Public Class frmDatabaseValidation
         fnbPdfPath.FolderName = gDsGlobals.Application.PdfPath
         fnbPdfPath.FolderName = "C:\Program Files\Designer Suite 2005\PDF\Valve Sizer"
 
-        fnbIxvotoDbManager.FolderName = "C:\Aldenor\Source\Data\DesignerSuiteDbManager\Ixvoto"
+        fnbInvensysDbManager.FolderName = "C:\Aldenor\Source\Data\DesignerSuiteDbManager\Ixvoto"
 
         fnbTacPricingToolXls.FileName = "C:\Program Files\Designer Suite 2005\Db\IA Series Pricing Tool 2009 v1.0.xls"
 

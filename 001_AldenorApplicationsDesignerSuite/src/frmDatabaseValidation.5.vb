@@ -363,7 +363,7 @@ CloseConnection:
         System.Windows.Forms.MessageBox.Show("You need to update this to handle P_REFCOD1, P_TYPE, P_CUSCODE and P_ITEM_NR (which are given by TAC).  THe values generated here are bogus")
         System.Diagnostics.Debugger.Break()
 
-        Dim strFileSpecWithTrailingSlash As String = SwFile.FileSpecWithTrailingSlash(fnbIxvotoDbManager.FolderName)
+        Dim strFileSpecWithTrailingSlash As String = SwFile.FileSpecWithTrailingSlash(fnbInvensysDbManager.FolderName)
         Dim oValveBodyRows As DataTable
         Dim oValvePartRows As DataTable
         Dim oLItmRows As System.Data.DataTable

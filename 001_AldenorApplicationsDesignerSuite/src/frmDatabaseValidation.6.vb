@@ -29,8 +29,9 @@ Partial Public Class frmDatabaseValidation
     ''' matching source column get no value from the copy.
     ''' </summary>
     Public Function PerformBulkImport(ByVal dtSource As DataTable, ByVal strDestinationTableName As String, ByVal strConnectionString As String) As String
-        Dim oBulkCopy As New SqlBulkCopy(strConnectionString)
         Dim strError As String
+        Try
+        Dim oBulkCopy As New SqlBulkCopy(strConnectionString)
 
         For Each oColumn As DataColumn In dtSource.Columns
             oBulkCopy.ColumnMappings.Add(oColumn.ColumnName, oColumn.ColumnName)
@@ -39,9 +40,8 @@ Partial Public Class frmDatabaseValidation
 
         oBulkCopy.DestinationTableName = strDestinationTableName
         strError = String.Empty
-        ' Only failures during the copy itself become the returned message; a destination column
-        ' that does not exist is reported this way too.
-        Try
+        ' A connection string the client refuses and failures during the copy itself become the
+        ' returned message; a destination column that does not exist is reported this way too.
             oBulkCopy.WriteToServer(dtSource)
         Catch ex As Exception
             strError = "Cannot import table '" & strDestinationTableName & "': " & ex.Message
