@@ -47,22 +47,18 @@ Public Class DialogTests
         End Using
     End Sub
 
-    ' Every help topic a form opens ships and shows its title.
-    <Theory>
-    <InlineData("HelpReportingEngine.rtf", "Reporting Engine")>
-    <InlineData("HelpTableOfContents.rtf", "Table of Contents")>
-    <InlineData("HelpPdfReports.rtf", "PDF File Reports")>
-    <InlineData("HelpNewFeatureAlert.rtf", "New Feature Alert")>
-    <InlineData("HelpRevisionNotes.rtf", "Revision Notes")>
-    <InlineData("HelpProfileEditor.rtf", "Profile Editor")>
-    <InlineData("HelpSiteManager.rtf", "Site Manager")>
-    Public Sub HelpTopicsLoad(ByVal strTopic As String, ByVal strTitle As String)
-        Using frm As New frmRtfFileWindow
-            frm.Text = strTitle & " - Designer Suite 2005"
-            frm.LoadFromResource(strTopic)
-            frm.Show()
-            Assert.Equal(strTitle, frm.rtbHelp.Text.Trim())
-        End Using
+    ' Every help topic the forms open ships, and the help window shows its title.
+    <Fact>
+    Public Sub HelpTopicsLoad()
+        For Each strTopic As String In New String() {"ReportingEngine:Reporting Engine", "TableOfContents:Table of Contents", _
+                "PdfReports:PDF File Reports", "NewFeatureAlert:New Feature Alert", "RevisionNotes:Revision Notes", _
+                "ProfileEditor:Profile Editor", "SiteManager:Site Manager"}
+            Using frm As New frmRtfFileWindow
+                frm.LoadFromResource("Help" & strTopic.Split(":"c)(0) & ".rtf")
+                frm.Show()
+                Assert.Equal(strTopic.Split(":"c)(1), frm.rtbHelp.Text.Trim())
+            End Using
+        Next
     End Sub
 
     ' J17: Insert New File names the new file in the selected folder only; the default extension is added.
@@ -176,6 +172,121 @@ Public Class DialogTests
             Assert.False(frm.Visible)
             Assert.True(frm.StatusAborted)
             Assert.Equal("", frm.ErrorMessage)
+        End Using
+    End Sub
+
+    ' A stand-in drawing carrying document properties, as the System Library's drawings do.
+    Private Shared Function MakeDrawing(ByVal strFile As String, ByVal strTitle As String, ByVal strCode As String) As String
+        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
+        File.WriteAllText(strFile, "<VisioDocument><DocumentProperties><Summary Name=""Title"">" & strTitle & _
+            "</Summary><Custom Name=""Ds.System.PropertyCodeString"">" & strCode & "</Custom></DocumentProperties><Pages/></VisioDocument>")
+        Return strFile
+    End Function
+
+    ' J26 then J24: the system properties chosen are written to the drawing, and the properties
+    ' pane, re-initialized for the file, shows them.
+    <Fact>
+    Public Sub SystemPropertiesAreSavedAndShownInThePane()
+        Dim strFile As String = MakeDrawing(Path.Combine(Path.GetTempPath(), "DlgProps", "AHU-1.vsd"), "AHU-1", "")
+        Dim g As New DsGlobals(True)
+        Using frm As New frmDsSystemProperties
+            frm.Initialize(g, strFile, 1)
+            frm.Show()
+            frm.cbxCategory.SelectedIndex = 1
+            Dim cbxFan As ComboBox = frm.pnlProperties.Controls.OfType(Of ComboBox)().First()
+            cbxFan.SelectedIndex = 2
+            frm.txtTitle.Text = "Air Handler 1"
+            frm.btnOK.PerformClick()
+            Assert.Equal(DialogResult.OK, frm.DialogResult)
+        End Using
+        Assert.Equal("01SR", Aldenor.Office.SwOleFileProperties.GetCustomPropertyValueString(strFile, "Ds.System.PropertyCodeString"))
+        Using frmPane As New frmDsSystemProperties
+            frmPane.Initialize(g, strFile, 1)
+            Dim rtb As New RichTextBox
+            rtb.Rtf = frmPane.GetPropertiesForRtfDisplay()
+            Assert.Contains("Title: Air Handler 1", rtb.Text)
+            Assert.Contains("System: Air Handlers", rtb.Text)
+            Assert.Contains("Fan: Supply and return", rtb.Text)
+        End Using
+    End Sub
+
+    ' J19: the library list narrows to the chosen category, and the drawing picked is the file the
+    ' main window copies into the folder.
+    <Fact>
+    Public Sub LibrarySelectListsTheCategorysSystems()
+        Dim strLibrary As String = Path.Combine(Path.GetTempPath(), "DlgLibrary")
+        If Directory.Exists(strLibrary) Then Directory.Delete(strLibrary, True)
+        MakeDrawing(Path.Combine(strLibrary, "AHU.vsd"), "Air Handler", "01SRHW")
+        Dim strPump As String = MakeDrawing(Path.Combine(strLibrary, "Pump.vsd"), "Condenser Pump", "02L")
+        Dim g As New DsGlobals(True)
+        g.Application.LibraryPath = strLibrary
+        Using frm As New frmLibrarySystemSelect
+            frm.Initialize(g)
+            frm.Show()
+            Assert.Equal(2, frm.lvSystems.Items.Count)
+            frm.cbxCategory.SelectedIndex = 2
+            Assert.Equal(New String() {"Condenser Pump"}, frm.lvSystems.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            frm.lvSystems.Items(0).Selected = True
+            Assert.True(frm.btnOK.Enabled)
+            Assert.Contains("Size: Large", frm.rtbProperties.Text)
+            Assert.Equal(strPump, frm.SelectedFile)
+        End Using
+    End Sub
+
+    ' J37: Go runs the price update (the body of the main window's Go handler) with the dialog's
+    ' progress bar, closes the dialog and leaves the update's result in ErrorMessage.
+    <Fact>
+    Public Sub GoRunsThePriceUpdateAndCloses()
+        OpenProject("DlgPriceProject", New TreeView)
+        Dim db As New ProjectDb(DsGlobals.Current)
+        Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdParts (PartNumber) VALUES ('MA-418')"))
+        Using frm As New Global.frmStatus2
+            frm.StatusAllowAbort = True
+            frm.StatusCloseOnAbort = True
+            frm.StatusShowGoButton = True
+            AddHandler frm.btnGo.Click, AddressOf PriceUpdateGo
+            frm.Show()
+            frm.btnGo.PerformClick()
+            Assert.False(frm.Visible)
+            Assert.Equal("", frm.ErrorMessage)
+            Assert.False(frm.StatusAborted)
+        End Using
+        Dim strError As String = ""
+        Assert.Equal("Actuator, 2-position, 24 Vac, spring return", _
+            db.ExecuteDataTable("SELECT Description FROM VsdParts WHERE PartNumber = 'MA-418'", strError).Rows(0)(0))
+    End Sub
+
+    Private Sub PriceUpdateGo(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim objForm As Global.frmStatus2 = Aldenor.Windows.Forms.SwForm.FindParentForm(CType(sender, Button))
+        objForm.StatusShowGoButton = False
+        objForm.StatusAllowAbort = False
+        Dim strError As String = New ProjectDb(DsGlobals.Current).UpdateVsdPartsFromPartsDatabase(0, -1, objForm.pbStatus)
+        objForm.Close()
+        objForm.ErrorMessage = strError
+    End Sub
+
+    ' J55: the controller compiler gives each controller's points the next address of their I/O
+    ' type and reports a point without one.
+    <Fact>
+    Public Sub ControllerCompilerAddressesEachControllersPoints()
+        OpenProject("DlgCompilerProject", New TreeView)
+        DsGlobals.Current.Project.IsProjectOpen = True
+        Dim db As New ProjectDb(DsGlobals.Current)
+        Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdParts (VsdPartID, BomTag, PartNumber) VALUES (7, 'C1', 'MNL-800')"))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdPoints (VsdPartID, PointIndex, IoType, PointName, PointSoftwareTag) VALUES " & _
+            "(7, 1, 'AI', 'S-LK', 'ZN-T'), (7, 2, 'DO', 'DO-1', 'FAN-SS'), (7, 3, 'AI', 'SAT', 'SA-T'), (7, 4, '', 'SPARE', '')"))
+        Using frm As New DsUcCompilerForm
+            frm.Show()
+            frm.btnCompile.PerformClick()
+            Dim strLines() As String = frm.txtOutput.Lines
+            Assert.Equal("C1 (MNL-800)", strLines(0))
+            Assert.Equal("  AI1" & vbTab & "S-LK" & vbTab & "ZN-T", strLines(1))
+            Assert.Equal("  DO1" & vbTab & "DO-1" & vbTab & "FAN-SS", strLines(2))
+            Assert.Equal("  AI2" & vbTab & "SAT" & vbTab & "SA-T", strLines(3))
+            Assert.Contains("'SPARE' has no I/O type", strLines(4))
+            Assert.Contains("1 controller(s) compiled, 1 error(s).", frm.txtOutput.Text)
         End Using
     End Sub
 
