@@ -421,7 +421,7 @@ CloseConnection:
                 oParameters.strP_TERM(I) = SwDataRow.GetStringValue(drValveBody, "T" & I.ToString)
             Next
 
-            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.ValveBody, oParameters))
+            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.VlvActuator, oParameters))
         Next
 
         '' Import the assemblies
@@ -468,7 +468,7 @@ CloseConnection:
             oParameters.dblP_VLVSDpsi15 = SwDataRow.GetDoubleValue(drValvePart, "ValveCloseOffStemDown15psi")
             oParameters.dblP_VLVSDpsi20 = SwDataRow.GetDoubleValue(drValvePart, "ValveCloseOffStemDown20psi")
 
-            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.ValveBody, oParameters))
+            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.VlvAssy, oParameters))
         Next
 
         If lstGenerateSoccLItmParameters.Count = 0 Then

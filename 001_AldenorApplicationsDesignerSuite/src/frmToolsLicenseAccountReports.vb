@@ -27,7 +27,7 @@ Public Class frmToolsLicenseAccountReports
         Else
             strSelectName = "SELECT Sites.SiteNumber, Sites.Company, Sites.City, Sites.State, Count(LicenseAccts.AcctNumber) AS LicenseCount " & _
                 "FROM (LicenseAccts LEFT JOIN LicenseKeys ON LicenseAccts.CurrentSeq = LicenseKeys.seq) LEFT JOIN Sites ON LicenseAccts.SiteNumber = Sites.SiteNumber " & _
-                "WHERE LicenseAccts.Active = True) "
+                "WHERE (LicenseAccts.Active = True) "
         End If
         If (Me.chkOnlyLicensesInUse.Checked) Then
             strSelectName += " AND (LicenseAccts.CurrentSeq > 0)"
