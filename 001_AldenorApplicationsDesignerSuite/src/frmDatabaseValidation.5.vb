@@ -363,7 +363,7 @@ CloseConnection:
         System.Windows.Forms.MessageBox.Show("You need to update this to handle P_REFCOD1, P_TYPE, P_CUSCODE and P_ITEM_NR (which are given by TAC).  THe values generated here are bogus")
         System.Diagnostics.Debugger.Break()
 
-        Dim strFileSpecWithTrailingSlash As String = SwFile.FileSpecWithTrailingSlash(fnbIxvotoDbManager.FolderName)
+        Dim strFileSpecWithTrailingSlash As String = SwFile.FileSpecWithTrailingSlash(fnbInvensysDbManager.FolderName)
         Dim oValveBodyRows As DataTable
         Dim oValvePartRows As DataTable
         Dim oLItmRows As System.Data.DataTable
@@ -421,7 +421,7 @@ CloseConnection:
                 oParameters.strP_TERM(I) = SwDataRow.GetStringValue(drValveBody, "T" & I.ToString)
             Next
 
-            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.ValveBody, oParameters))
+            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.VlvActuator, oParameters))
         Next
 
         '' Import the assemblies
@@ -468,7 +468,7 @@ CloseConnection:
             oParameters.dblP_VLVSDpsi15 = SwDataRow.GetDoubleValue(drValvePart, "ValveCloseOffStemDown15psi")
             oParameters.dblP_VLVSDpsi20 = SwDataRow.GetDoubleValue(drValvePart, "ValveCloseOffStemDown20psi")
 
-            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.ValveBody, oParameters))
+            lstGenerateSoccLItmParameters.Add(GenerateSoccLItm(GenerateSoccLItmPartType.VlvAssy, oParameters))
         Next
 
         If lstGenerateSoccLItmParameters.Count = 0 Then
