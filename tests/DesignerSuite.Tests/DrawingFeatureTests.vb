@@ -8,10 +8,6 @@ Imports Excel = Microsoft.Office.Interop.Excel
 ' are read back. A dialog the feature shows modally is driven from a timer while it is up.
 Public Class DrawingFeatureTests
 
-    Private Shared Function AppPath() As String
-        Return Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash()
-    End Function
-
     ' A project folder with its .ds2 (the shipped project template) and an empty project database.
     Private Shared Function NewProject() As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "DrawingFeatureTests")
@@ -35,23 +31,6 @@ Public Class DrawingFeatureTests
     Private Shared Function Cell(ByVal visShape As Visio.Shape, ByVal strName As String) As String
         Return visShape.Cells(strName).ResultStr("")
     End Function
-
-    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop).
-    Private Shared Sub WhileShown(Of T As Form)(ByVal actDialog As Action(Of T), ByVal actCall As Action)
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is T AndAlso frm.Visible Then
-                                         tmr.Stop()
-                                         actDialog(CType(frm, T))
-                                         Exit For
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
-        actCall()
-        tmr.Dispose()
-    End Sub
 
     Private Shared Function CallDs5(ByVal visApp As Visio.Application, ByVal strFeature As String, ByVal strDs2 As String) As String
         Return New DsForDrawings().CallDs5(visApp, strFeature, strDs2, AppPath(), AppPath() & "Db\Parts.mdb")

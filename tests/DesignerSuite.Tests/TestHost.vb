@@ -1,0 +1,74 @@
+Imports Aldenor.Applications.DesignerSuite
+Imports Aldenor.Licensing
+Imports System.Windows.Forms
+
+' What the tests share: the start behind the licence as Main does it, a project made from the
+' Default Profile as File > New Project makes it, the main window, and driving a modal dialog.
+Friend Module TestHost
+
+    Public Function AppPath() As String
+        Return Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash()
+    End Function
+
+    ' gDsGlobals as Main sets it up, then a licensed LicenseInfo set by the test's own call.
+    Public Function StartBehindLicence(ByVal ParamArray strCmdArgs() As String) As DsGlobals
+        modMain.gstrCmdArgs = strCmdArgs
+        modMain.gDsGlobals = New DsGlobals(True)
+        DsGlobals.Current = gDsGlobals
+        gDsGlobals.Application.LicenseInfo = New LicenseInfo With {.IsLicensed = True, .LicensedForDsProjectExplorer = True}
+        Directory.SetCurrentDirectory(gDsGlobals.Application.ApplicationPath)
+        Return gDsGlobals
+    End Function
+
+    ' A new, empty folder under the temp folder.
+    Public Function NewFolder(ByVal strName As String) As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "DesignerSuiteTests", strName)
+        If Directory.Exists(strFolder) Then Directory.Delete(strFolder, True)
+        Directory.CreateDirectory(strFolder)
+        Return strFolder
+    End Function
+
+    ' <temp>\DesignerSuiteTests\<name>\<name>.ds2 with the Default Profile's folders and files, made by
+    ' the steps File > New Project runs after its dialogs.
+    Public Function NewProject(ByVal strName As String) As String
+        Dim strFolder As String = NewFolder(strName)
+        Dim strDs2 As String = Path.Combine(strFolder, strName & ".ds2")
+        Dim strProfile As String = AppPath() & "Profiles\Default Profile.mdb"
+        Dim tModule As Type = GetType(frmProjectExplorer).Assembly.GetType("Aldenor.Applications.DesignerSuite.modProjectFunctions")
+        Const PRIVATE_SHARED As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Assert.Equal("", tModule.GetMethod("ProjectCreateDs2File", PRIVATE_SHARED).Invoke(Nothing, New Object() {strDs2, strProfile}) & "")
+        Assert.Equal("", tModule.GetMethod("ProjectCreateFoldersAndFiles", PRIVATE_SHARED).Invoke(Nothing, New Object() {strFolder, strProfile}) & "")
+        Return strDs2
+    End Function
+
+    ' The main window as Main shows it (a .ds2 in gstrCmdArgs opens on Load).
+    Public Function OpenMainWindow() As frmProjectExplorer
+        Dim frm As New frmProjectExplorer
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ' Raises a menu's Popup, which sets the items' Enabled and Visible as the user would see them.
+    Public Sub Popup(ByVal mnu As Menu)
+        GetType(MenuItem).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
+    End Sub
+
+    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop).
+    Public Sub WhileShown(Of T As Form)(ByVal actDialog As Action(Of T), ByVal actCall As Action)
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms
+                                     If TypeOf frm Is T AndAlso frm.Visible Then
+                                         tmr.Stop()
+                                         actDialog(CType(frm, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        actCall()
+        tmr.Dispose()
+    End Sub
+
+End Module
