@@ -1,0 +1,88 @@
+Imports System.Data
+Imports System.Windows.Forms
+Imports Aldenor.Applications.DesignerSuite
+
+' Jobs J28-J40: the Tools menu's handlers on the main window, opened behind the licence on a
+' project from the Default Profile with two stand-in drawings (systems AHU-1 and AHU-2).
+Public Class ToolsJobsTests
+
+    ' A drawing page with a title block (cells of Templates\Drawings\BlankDrawing.vst, B22 = the
+    ' page's system) and part shapes with part numbers from the shipped parts database.
+    Private Shared Sub WriteDrawing(ByVal strFile As String, ByVal strSystem As String, ByVal ParamArray astrParts() As String)
+        Dim strShapes As String = "<Shape ID=""1"" Name=""Title Block"" Master=""Title Block"">"
+        For intCell As Integer = 1 To 27
+            strShapes &= "<Cell N=""Prop.B" & intCell & """ F=""&quot;" & If(intCell = 22, strSystem, "") & "&quot;""/>"
+        Next
+        strShapes &= "</Shape>"
+        For intPart As Integer = 0 To astrParts.Length - 1
+            strShapes &= "<Shape ID=""" & (intPart + 2) & """ Name=""Part""><Cell N=""Prop.PartNumber"" F=""&quot;" & astrParts(intPart) & _
+                "&quot;""/><Cell N=""Prop.BomTag"" F=""&quot;" & Chr(65 + intPart) & "1&quot;""/></Shape>"
+        Next
+        File.WriteAllText(strFile, "<VisioDocument><DocumentProperties/><Masters/><Pages><Page ID=""0"" Name=""Page-1"">" & _
+            "<Cell N=""PageWidth"" F=""17 in""/><Cell N=""PageHeight"" F=""11 in""/>" & strShapes & "</Page></Pages></VisioDocument>")
+    End Sub
+
+    ' The project with 01Drawings\AHU-1.vsd and AHU-2.vsd, opened in the main window as Main opens it.
+    Private Shared Function OpenProject(ByVal strName As String) As frmProjectExplorer
+        StartBehindLicence()
+        Dim strDs2 As String = NewProject(strName)
+        Dim strDrawings As String = Path.Combine(Path.GetDirectoryName(strDs2), "01Drawings")
+        WriteDrawing(Path.Combine(strDrawings, "AHU-1.vsd"), "AHU-1", "VB-7213-0-4-04", "MA-418")
+        WriteDrawing(Path.Combine(strDrawings, "AHU-2.vsd"), "AHU-2", "B215+LF24-SR", "TS-5711-850")
+        StartBehindLicence(strDs2)
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        Assert.True(gDsGlobals.Project.IsProjectOpen)
+        Return frm
+    End Function
+
+    Private Shared Function Rows(ByVal strSql As String) As DataRow()
+        Dim strError As String = ""
+        Dim dt As DataTable = New ProjectDb(gDsGlobals).ExecuteDataTable(strSql, strError)
+        Assert.Equal("", strError)
+        Return dt.Rows.Cast(Of DataRow).ToArray
+    End Function
+
+    ' Raises a toolbar button's click as the user's click does.
+    Private Shared Sub ClickToolbar(ByVal tbr As ToolBar, ByVal intIndex As Integer)
+        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(tbr, New Object() {New ToolBarButtonClickEventArgs(tbr.Buttons(intIndex))})
+    End Sub
+
+    ' J29: the scan runs, Site Manager shows both systems; a new area gets AHU-2 (cut and pasted
+    ' into it) and AHU-1 is typical of 3. OK saves the area and the systems' settings.
+    <Fact>
+    Public Sub J29_SiteManagerSavesAreasAndSystems()
+        Dim frm As frmProjectExplorer = OpenProject("J29")
+        Popup(frm.mnuTools)
+        Assert.True(frm.mnuToolsSiteManager.Enabled)
+        Dim astrShown() As String = Nothing
+        WhileShown(Of frmSiteManager)(
+            Sub(dlg)
+                Dim tnRoot As TreeNode = dlg.TreeView1.Nodes(0)
+                astrShown = tnRoot.Nodes.Cast(Of TreeNode).Select(Function(tn) tn.Text).ToArray
+                dlg.TreeView1.SelectedNode = tnRoot.Nodes(0)
+                dlg.txtTypicalOf.Text = "3"
+                dlg.GetType().GetMethod("txtTypicalOf_Validated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, New Object() {Nothing, EventArgs.Empty})
+                dlg.TreeView1.SelectedNode = tnRoot
+                ClickToolbar(dlg.tbrToolbar, 0)
+                dlg.TreeView1.SelectedNode = tnRoot.Nodes(2)
+                ClickToolbar(dlg.tbrToolbar, 2)
+                dlg.TreeView1.SelectedNode = tnRoot.Nodes(0)
+                ClickToolbar(dlg.tbrToolbar, 4)
+                dlg.btnOK.PerformClick()
+            End Sub, Sub() frm.mnuToolsSiteManager.PerformClick())
+
+        Assert.Equal({"AHU-1  [AHU-1.vsd]", "AHU-2  [AHU-2.vsd]"}, astrShown)
+        Dim drArea As DataRow = Rows("SELECT * FROM VsdAreas").Single
+        Assert.Equal("Area " & drArea("VsdAreaID").ToString, drArea("AreaFullPath"))
+        Assert.Equal({"AHU-1|3|0", "AHU-2|1|" & drArea("VsdAreaID").ToString}, _
+            Rows("SELECT * FROM VsdSystems ORDER BY System").Select(Function(dr) dr("System") & "|" & dr("TypicalOf") & "|" & If(IsDBNull(dr("VsdAreaID")), "0", dr("VsdAreaID").ToString)).ToArray)
+
+        ' No project open: the Tools popup turns the project tools off.
+        frm.mnuFileCloseProject.PerformClick()
+        Popup(frm.mnuTools)
+        Assert.False(frm.mnuToolsSiteManager.Enabled)
+        frm.Close()
+    End Sub
+
+End Class
