@@ -79,12 +79,13 @@ Public Class frmVisioFileStatus
         ' Stop the timer first so the action runs only once.
         timerStartAction.Enabled = False
 
-        ' Set before Hide so the resulting VisibleChanged exits early.
+        ' Set before Close so the resulting VisibleChanged exits early. Close (not Hide) gives the
+        ' windows ShowDialog disabled back their Enabled state under Mono too.
         ActionStarted = True
         If Not ActionCallback Is Nothing Then
             ErrorMessage = mvarActionCallback.Invoke(Me)
         End If
 
-        Hide()
+        Close()
     End Sub
 End Class

@@ -101,18 +101,6 @@ Public Class DialogTests
         End Using
     End Sub
 
-    ' J30: the renumber dialog hands the Page Wizard the starting number typed.
-    <Fact>
-    Public Sub RenumberGivesTheStartingPageNumber()
-        Using frm As New frmPageWizardRenumber
-            frm.Show()
-            frm.nudStartingPageNumber.Value = 10
-            frm.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, frm.DialogResult)
-            Assert.Equal(10, frm.StartingPageNumber)
-        End Using
-    End Sub
-
     ' J31: a page range typed backwards selects the same pages as the range the right way round.
     <Fact>
     Public Sub PageRangeTypedBackwardsIsTurnedRound()

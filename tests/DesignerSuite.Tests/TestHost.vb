@@ -54,17 +54,16 @@ Friend Module TestHost
         GetType(MenuItem).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
     End Sub
 
-    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop).
+    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop),
+    ' once it is the last form shown (a dialog its Load opens, such as a scan's status, has closed).
     Public Sub WhileShown(Of T As Form)(ByVal actDialog As Action(Of T), ByVal actCall As Action)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is T AndAlso frm.Visible Then
-                                         tmr.Stop()
-                                         actDialog(CType(frm, T))
-                                         Exit For
-                                     End If
-                                 Next
+                                 Dim frm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+                                 If TypeOf frm Is T Then
+                                     tmr.Stop()
+                                     actDialog(CType(frm, T))
+                                 End If
                              End Sub
         tmr.Start()
         actCall()

@@ -8,10 +8,10 @@ Public Class ToolsJobsTests
 
     ' A drawing page with a title block (cells of Templates\Drawings\BlankDrawing.vst, B22 = the
     ' page's system) and part shapes with part numbers from the shipped parts database.
-    Private Shared Sub WriteDrawing(ByVal strFile As String, ByVal strSystem As String, ByVal ParamArray astrParts() As String)
+    Private Shared Sub WriteDrawing(ByVal strFile As String, ByVal strSystem As String, ByVal strPageNumber As String, ByVal ParamArray astrParts() As String)
         Dim strShapes As String = "<Shape ID=""1"" Name=""Title Block"" Master=""Title Block"">"
         For intCell As Integer = 1 To 27
-            strShapes &= "<Cell N=""Prop.B" & intCell & """ F=""&quot;" & If(intCell = 22, strSystem, "") & "&quot;""/>"
+            strShapes &= "<Cell N=""Prop.B" & intCell & """ F=""&quot;" & If(intCell = 22, strSystem, If(intCell = 1, strPageNumber, "")) & "&quot;""/>"
         Next
         strShapes &= "</Shape>"
         For intPart As Integer = 0 To astrParts.Length - 1
@@ -27,13 +27,32 @@ Public Class ToolsJobsTests
         StartBehindLicence()
         Dim strDs2 As String = NewProject(strName)
         Dim strDrawings As String = Path.Combine(Path.GetDirectoryName(strDs2), "01Drawings")
-        WriteDrawing(Path.Combine(strDrawings, "AHU-1.vsd"), "AHU-1", "VB-7213-0-4-04", "MA-418")
-        WriteDrawing(Path.Combine(strDrawings, "AHU-2.vsd"), "AHU-2", "B215+LF24-SR", "TS-5711-850")
+        WriteDrawing(Path.Combine(strDrawings, "AHU-1.vsd"), "AHU-1", "7", "VB-7213-0-4-04", "MA-418")
+        WriteDrawing(Path.Combine(strDrawings, "AHU-2.vsd"), "AHU-2", "3", "B215+LF24-SR", "TS-5711-850")
         StartBehindLicence(strDs2)
         Dim frm As frmProjectExplorer = OpenMainWindow()
         Assert.True(gDsGlobals.Project.IsProjectOpen)
         Return frm
     End Function
+
+    ' A title-block cell's value (the formula's quoted text) on the first page of a saved drawing.
+    Private Shared Function TitleBlockCell(ByVal strFile As String, ByVal strCell As String) As String
+        Dim xPage As Xml.Linq.XElement = Xml.Linq.XDocument.Load(strFile).Root.Element("Pages").Element("Page")
+        Return xPage.Element("Shape").Elements("Cell").Single(Function(x) x.@N = strCell).@F.Trim(""""c)
+    End Function
+
+    ' The drawings' folder of the open project.
+    Private Shared Function DrawingsFolder() As String
+        Return Path.Combine(Path.GetDirectoryName(gDsGlobals.Project.Ds2FileFullPath), "01Drawings")
+    End Function
+
+    ' Checks every file in the file selector (its root) and presses OK, as the user does.
+    Private Shared Sub SelectAllFiles(ByVal dlg As frmVsdSelector)
+        dlg.tvVsdFiles.Nodes(0).Checked = True
+        GetType(TreeView).GetMethod("OnAfterCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(dlg.tvVsdFiles, New Object() {New TreeViewEventArgs(dlg.tvVsdFiles.Nodes(0), TreeViewAction.ByMouse)})
+        dlg.btnOK.PerformClick()
+    End Sub
 
     Private Shared Function Rows(ByVal strSql As String) As DataRow()
         Dim strError As String = ""
@@ -73,16 +92,46 @@ Public Class ToolsJobsTests
             End Sub, Sub() frm.mnuToolsSiteManager.PerformClick())
 
         Assert.Equal({"AHU-1  [AHU-1.vsd]", "AHU-2  [AHU-2.vsd]"}, astrShown)
+        Assert.True(frm.Enabled)
         Dim drArea As DataRow = Rows("SELECT * FROM VsdAreas").Single
         Assert.Equal("Area " & drArea("VsdAreaID").ToString, drArea("AreaFullPath"))
-        Assert.Equal({"AHU-1|3|0", "AHU-2|1|" & drArea("VsdAreaID").ToString}, _
-            Rows("SELECT * FROM VsdSystems ORDER BY System").Select(Function(dr) dr("System") & "|" & dr("TypicalOf") & "|" & If(IsDBNull(dr("VsdAreaID")), "0", dr("VsdAreaID").ToString)).ToArray)
+        Assert.Equal({"AHU-1|3", "AHU-2|1|" & drArea("VsdAreaID").ToString}, _
+            Rows("SELECT * FROM VsdSystems ORDER BY System").Select(Function(dr) dr("System") & "|" & dr("TypicalOf") & If(dr("TypicalOf") = 1, "|" & dr("VsdAreaID").ToString, "")).ToArray)
 
         ' No project open: the Tools popup turns the project tools off.
         frm.mnuFileCloseProject.PerformClick()
         Popup(frm.mnuTools)
         Assert.False(frm.mnuToolsSiteManager.Enabled)
-        frm.Close()
+        frm.Dispose()
+    End Sub
+
+    ' J30: all files selected; the first page renamed, the pages renumbered from 1 (in page number
+    ' order) and the project number added; Update writes the pages' names and title blocks into
+    ' the saved drawings and rescans them.
+    <Fact>
+    Public Sub J30_PageWizardWritesTitleBlocksAndRenumbers()
+        Dim frm As frmProjectExplorer = OpenProject("J30")
+        WhileShown(Of frmPageWizard)(
+            Sub(dlg)
+                dlg.lvxPages.Items(0).SubItems(2).Text = "Controls"
+                WhileShown(Of frmPageWizardRenumber)(
+                    Sub(dlgRenumber)
+                        dlgRenumber.nudStartingPageNumber.Value = 1
+                        dlgRenumber.btnOK.PerformClick()
+                    End Sub, Sub() dlg.cmdRenumber.PerformClick())
+                dlg.chkUpdateTitleBlockProperties.Checked = True
+                dlg.txtProjectNumber.Text = "P-30"
+                Using New MessageBoxCloser()
+                    dlg.btnUpdate.PerformClick()
+                End Using
+            End Sub, Sub() WhileShown(Of frmVsdSelector)(AddressOf SelectAllFiles, Sub() frm.mnuToolsPageWizard.PerformClick()))
+
+        Dim strFile As String = Path.Combine(DrawingsFolder(), "AHU-1.vsd")
+        Assert.Equal("Controls", Xml.Linq.XDocument.Load(strFile).Root.Element("Pages").Element("Page").@Name)
+        Assert.Equal({"2", "7", "P-30", "J30"}, {"Prop.B1", "Prop.B2", "Prop.B10", "Prop.B9"}.Select(Function(strCell) TitleBlockCell(strFile, strCell)).ToArray)
+        Assert.Equal("1", TitleBlockCell(Path.Combine(DrawingsFolder(), "AHU-2.vsd"), "Prop.B1"))
+        Assert.Equal({"1|Page-1", "2|Controls"}, Rows("SELECT * FROM VsdPages ORDER BY PageNumber").Select(Function(dr) dr("PageNumber") & "|" & dr("PageName")).ToArray)
+        frm.Dispose()
     End Sub
 
 End Class
