@@ -4,10 +4,6 @@ Imports System.Windows.Forms
 
 Public Class CoreTests
 
-    Private Shared Function AppPath() As String
-        Return Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash()
-    End Function
-
     <Fact>
     Public Sub FolderTypesOfTheDefaultProfileGiveIconsAndFiltersWithType00ForUnknownCodes()
         Dim strError As String = ""
@@ -26,7 +22,7 @@ Public Class CoreTests
 
     <Fact>
     Public Sub FolderTypeEditsAreWrittenToTheFileTheTableCameFrom()
-        Dim strProfile As String = Path.Combine(Path.GetTempPath(), "Edited Profile.mdb")
+        Dim strProfile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mdb")
         File.Copy(AppPath() & "Profiles/Default Profile.mdb", strProfile, True)
         Dim strError As String = ""
         Dim tbl As DsFolderTypeTable = DsProject.LoadFolderTypeTable(New SwDbConnection(strProfile), strError, New ImageList)
@@ -64,7 +60,7 @@ Public Class CoreTests
 
     <Fact>
     Public Sub PartsDbRefusesAVersionBelowTheMinimumWithTheReason()
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), "PartsVersion5.mdb")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mdb")
         File.WriteAllBytes(strFile, New Byte() {})
         Dim conn As New SwDbConnection(strFile)
         conn.ExecuteNonQuery("CREATE TABLE tblDatabaseVersion (Version INT)", "")
@@ -100,7 +96,7 @@ Public Class CoreTests
 
     <Fact>
     Public Sub AStudioLaunchFileGivesTheProjectFileAndItsFixedFolders()
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), "Plant.dslaunch")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dslaunch")
         File.WriteAllText(strFile, "<DsLaunch Ds2File=""C:\Jobs\Plant\Plant.ds2""><Folder Name=""Plant"" Path=""C:\Jobs\Plant"">" & _
             "<Folder Name=""01Plans"" Path=""D:\Shared\Plans"" /></Folder></DsLaunch>")
         Dim dsl As New DsLauncher
@@ -128,6 +124,55 @@ Public Class CoreTests
             Directory.Delete(strApp, True)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TheProfileEditorOpensAProfileAndSavesItsFoldersOnClose()
+        StartBehindLicence()
+        Dim strProfile As String = AppPath() & "Profiles/Core Test Profile.mdb"
+        File.Copy(AppPath() & "Profiles/Default Profile.mdb", strProfile, True)
+        ' The user picks the profile in the Open dialog and answers Yes to saving on close.
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frmShown As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     Dim ctls As List(Of Control) = AllControls(frmShown)
+                                     If frmShown.GetType().Name = "DialogForm" Then
+                                         ctls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strProfile
+                                         ctls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                     ElseIf frmShown.GetType().Name.Contains("MessageBox") Then
+                                         ctls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Using frm As New frmProfileEditor
+            frm.Show()
+            frm.mnuFileOpen.PerformClick()
+            Dim tnRoot As ProfileEditorTreeNode = CType(frm.TreeView1.Nodes(0), ProfileEditorTreeNode)
+            Assert.Equal("Drawings [01]", tnRoot.Nodes(0).Text)
+            Dim tnControls As New ProfileEditorTreeNode(tnRoot, "Controls", "03", frm.FolderTypeTable)
+            frm.Close()
+        End Using
+        tmr.Dispose()
+
+        Dim strError As String = ""
+        Dim dt As DataTable = New SwDbConnection(strProfile).ExecuteDataTable( _
+            "SELECT F.FolderName, P.FolderName AS ParentName, F.FolderTypeCode FROM ProfileFolders F, ProfileFolders P " & _
+            "WHERE F.ParentPNID = P.PNID ORDER BY F.PNID", "Folders", strError)
+        File.Delete(strProfile)
+        Assert.Equal(New String() {"Drawings", "Mechanical", "Schedules", "Controls", "Documents", "Submittals"}, _
+            dt.Rows.Cast(Of DataRow).Select(Function(dr) dr("FolderName").ToString).ToArray())
+        Assert.Equal("Drawings", dt.Rows(1)("ParentName").ToString)
+        Assert.Equal("03", dt.Rows(3)("FolderTypeCode").ToString)
+    End Sub
+
+    Private Shared Function AllControls(ByVal ctl As Control) As List(Of Control)
+        Dim lst As New List(Of Control)
+        For Each ctlChild As Control In ctl.Controls
+            lst.Add(ctlChild)
+            lst.AddRange(AllControls(ctlChild))
+        Next
+        Return lst
+    End Function
 
     <Fact>
     Public Sub FolderCodesAreRemovedFromFoldersButNotFromTheFileName()
