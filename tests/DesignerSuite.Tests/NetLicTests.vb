@@ -1,6 +1,44 @@
+Imports System.Configuration
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Windows.Forms
+Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.Licensing
 
+' The download-server stand-in (stubs/download-server served by python3) and the licence stand-in,
+' through the forms that use them.
 Public Class NetLicTests
+
+    ' Starts the server stand-in on a free port and points the DownloadServerRoot setting at it.
+    Private Shared Function StartDownloadServer() As Process
+        Dim objListener As New TcpListener(IPAddress.Loopback, 0)
+        objListener.Start()
+        Dim intPort As Integer = CType(objListener.LocalEndpoint, IPEndPoint).Port
+        objListener.Stop()
+        Dim strRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/download-server"))
+        Dim objServer As Process = Process.Start(New ProcessStartInfo("python3", "-m http.server " & intPort & " --bind 127.0.0.1 --directory """ & strRoot & """") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Dim objConfig As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
+        objConfig.AppSettings.Settings.Remove("DownloadServerRoot")
+        objConfig.AppSettings.Settings.Add("DownloadServerRoot", "http://127.0.0.1:" & intPort & "/")
+        objConfig.Save(ConfigurationSaveMode.Modified)
+        For intTry As Integer = 1 To 50
+            Try
+                Using objClient As New TcpClient("127.0.0.1", intPort)
+                End Using
+                Exit For
+            Catch ex As SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return objServer
+    End Function
+
+    Private Shared Sub StartBehindTheLicence()
+        modMain.gDsGlobals = New DsGlobals(True)
+        DsGlobals.Current = gDsGlobals
+        gDsGlobals.Application.LicenseInfo = New LicenseInfo With {.IsLicensed = True, .LicensedForDsProjectExplorer = True}
+    End Sub
+
     <Fact>
     Public Sub LicenceStandInRefusesAndReadsTheMachineCode()
         Dim objInfo As LicenseInfo = Clapton.GetLicenseInfo()
@@ -9,4 +47,76 @@ Public Class NetLicTests
         Assert.False(objInfo.LicensedForOaeOnly)
         Assert.Matches("^[0-9A-F]{4}(-[0-9A-F]{4}){3}$", objInfo.MachineCode)
     End Sub
+
+    <Fact>
+    Public Sub CheckForUpdatedInstallFindsTheNewerSetupOnTheServer()
+        Dim objServer As Process = StartDownloadServer()
+        Try
+            Dim objForm As New frmCheckForProgramUpdates()
+            AddHandler objForm.Shown, Sub(sender, e) objForm.DialogResult = DialogResult.Cancel
+            Assert.Equal("", objForm.CheckForUpdatedInstall())
+            Assert.Equal("Designer Suite 2005 Setup_v3.8.180.msi", objForm.MsiFileInfo.FileName)
+            Assert.Equal("Available Version: 3.8.180", objForm.lblNewVersion.Text)
+            objForm.Dispose()
+        Finally
+            objServer.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PdfDownloadFetchesTheMissingPdfsWithTheManifestDates()
+        Dim objServer As Process = StartDownloadServer()
+        Dim strPdfFolder As String = Path.Combine(Path.GetTempPath(), "NetLicPdf")
+        If Directory.Exists(strPdfFolder) Then Directory.Delete(strPdfFolder, True)
+        Directory.CreateDirectory(strPdfFolder)
+        Try
+            StartBehindTheLicence()
+            gDsGlobals.Application.IniFile.WriteEntry("pdf", "LocalPath1", strPdfFolder)
+            Dim objForm As New frmPdfDownload()
+            Dim strError As String = ""
+            Assert.True(objForm.Initialize("TAC PDF", "AutoUpdateCheckAfter", "PDF Manifest.csv", "Download TAC PDF Cutsheets", strError), strError)
+            objForm.Show()
+            Dim btnDownload As Button = CType(GetType(frmPdfDownload).GetProperty("btnDownloadAndInstall", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(objForm), Button)
+            Using New MessageBoxCloser()
+                btnDownload.PerformClick()
+            End Using
+            objForm.Dispose()
+            Assert.Equal(5, Directory.GetFiles(strPdfFolder, "*.pdf").Length)
+            Assert.Equal(#5/2/2006#, File.GetLastWriteTime(Path.Combine(strPdfFolder, "F-25512.pdf")).Date)
+        Finally
+            objServer.Kill()
+            File.Delete(gDsGlobals.Application.ApplicationPath & DsGlobals.DsApplication.INI_FILE_NAME)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseUpdateReplacesThePartsDatabaseFromTheRemoteSource()
+        Dim objServer As Process = StartDownloadServer()
+        Dim strTarget As String = Path.Combine(Path.GetTempPath(), "NetLicParts.mdb")
+        File.WriteAllText(strTarget, "old")
+        Try
+            StartBehindTheLicence()
+            With gDsGlobals.Application.IniFile
+                .WriteEntry("PartsDbSubscription", "SubscribeTo", "Remote")
+                .WriteEntry("PartsDbSubscription", "RemoteDatabaseName", "Ixvoto Parts Database")
+                .WriteEntry("PartsDbSubscription", "DestinationDatabase", "Another")
+                .WriteEntry("PartsDbSubscription", "DestinationFileName", strTarget)
+            End With
+            Dim objForm As New frmCheckForDatabaseUpdates()
+            AddHandler objForm.Shown, Sub(sender, e)
+                                          Using New MessageBoxCloser()
+                                              objForm.btnDownloadAndInstall.PerformClick()
+                                          End Using
+                                      End Sub
+            Assert.True(objForm.CheckForUpdatedDatabase(""))
+            objForm.Dispose()
+            Assert.Equal("6.0.2", gDsGlobals.Application.IniFile.ReadEntry("PartsDbSubscription", "RemoteLastVersion", "", False))
+            Dim strReason As String = ""
+            Assert.True(New PartsDb(strTarget).ValidateVersion(6, strReason), strReason)
+        Finally
+            objServer.Kill()
+            File.Delete(gDsGlobals.Application.ApplicationPath & DsGlobals.DsApplication.INI_FILE_NAME)
+        End Try
+    End Sub
+
 End Class
