@@ -33,12 +33,6 @@ Public Class NetLicTests
         Return objServer
     End Function
 
-    Private Shared Sub StartBehindTheLicence()
-        modMain.gDsGlobals = New DsGlobals(True)
-        DsGlobals.Current = gDsGlobals
-        gDsGlobals.Application.LicenseInfo = New LicenseInfo With {.IsLicensed = True, .LicensedForDsProjectExplorer = True}
-    End Sub
-
     <Fact>
     Public Sub LicenceStandInRefusesAndReadsTheMachineCode()
         Dim objInfo As LicenseInfo = Clapton.GetLicenseInfo()
@@ -70,7 +64,7 @@ Public Class NetLicTests
         If Directory.Exists(strPdfFolder) Then Directory.Delete(strPdfFolder, True)
         Directory.CreateDirectory(strPdfFolder)
         Try
-            StartBehindTheLicence()
+            StartBehindLicence()
             gDsGlobals.Application.IniFile.WriteEntry("pdf", "LocalPath1", strPdfFolder)
             Dim objForm As New frmPdfDownload()
             Dim strError As String = ""
@@ -95,7 +89,7 @@ Public Class NetLicTests
         Dim strTarget As String = Path.Combine(Path.GetTempPath(), "NetLicParts.mdb")
         File.WriteAllText(strTarget, "old")
         Try
-            StartBehindTheLicence()
+            StartBehindLicence()
             With gDsGlobals.Application.IniFile
                 .WriteEntry("PartsDbSubscription", "SubscribeTo", "Remote")
                 .WriteEntry("PartsDbSubscription", "RemoteDatabaseName", "Ixvoto Parts Database")
@@ -124,7 +118,7 @@ Public Class NetLicTests
         Dim strSource As String = Path.Combine(Path.GetTempPath(), "NetLicSource.mdb")
         Dim strTarget As String = Path.Combine(Path.GetTempPath(), "NetLicLocal.mdb")
         Try
-            StartBehindTheLicence()
+            StartBehindLicence()
             File.Copy(gDsGlobals.Application.ApplicationPath & "Db\Parts.mdb", strSource, True)
             File.WriteAllText(strTarget, "old")
             With gDsGlobals.Application.IniFile
