@@ -1,20 +1,20 @@
 Imports System.Data
 Imports Aldenor.Applications.DesignerSuite
 Imports Visio = Microsoft.Office.Interop.Visio
+Imports System.Windows.Forms
 
 Public Class ProjectDbTests
 
-    ' A project folder with two stand-in drawings in its "01Plans" folder: AHU-1.vsd has two
-    ' titled pages, a controller with two points and a valve; Boiler.vsd has a pump in the
-    ' "Boiler Plant" system, subsystem "Pumps", and an untitled page.
+    ' A project made from the Default Profile (behind the licence) with two stand-in drawings in its
+    ' "Drawings" folder: AHU-1.vsd has two titled pages, a controller with two points and a valve;
+    ' Boiler.vsd has a pump in the "Boiler Plant" system, subsystem "Pumps", and an untitled page.
     Private Shared Function MakeProject(ByVal strName As String) As String
-        Dim strRoot As String = Path.Combine(Path.GetTempPath(), strName)
-        If Directory.Exists(strRoot) Then Directory.Delete(strRoot, True)
-        Directory.CreateDirectory(Path.Combine(strRoot, "01Plans"))
-        WriteDrawing(Path.Combine(strRoot, "01Plans", "AHU-1.vsd"), _
+        StartBehindLicence()
+        Dim strRoot As String = Path.GetDirectoryName(NewProject(strName))
+        WriteDrawing(Path.Combine(strRoot, "01Drawings", "AHU-1.vsd"), _
             Page(0, "Controls", TitleBlock("1", "AHU-1") & Part(2, "MNL-800", "C1", "", "", "<Cell N=""Prop.PointName1"" F=""&quot;S-LK&quot;""/><Cell N=""Prop.PointIoType1"" F=""&quot;AI&quot;""/><Cell N=""Prop.PointName2"" F=""&quot;DO-1&quot;""/>")) & _
             Page(1, "Valves", TitleBlock("2", "AHU-1") & Part(2, "VB-7213-0-4-04", "V1", "", "", "")))
-        WriteDrawing(Path.Combine(strRoot, "01Plans", "Boiler.vsd"), _
+        WriteDrawing(Path.Combine(strRoot, "01Drawings", "Boiler.vsd"), _
             Page(0, "Pumps", Part(1, "PMP-1", "P1", "Boiler Plant", "Pumps", "")))
         Return strRoot
     End Function
@@ -62,7 +62,7 @@ Public Class ProjectDbTests
 
         Assert.Equal("", db.ScanVsdFiles(Nothing, False, blnAborted, Nothing))
 
-        Assert.Equal(2, Rows(db, "SELECT * FROM VsdFiles WHERE IsFileFound = 1").Count)
+        Assert.Equal(3, Rows(db, "SELECT * FROM VsdFiles WHERE IsFileFound = 1").Count)
         Dim drPage As DataRow = Rows(db, "SELECT * FROM VsdPages WHERE PageName = 'Valves'")(0)
         Assert.Equal("2", drPage("PageNumber"))
         Assert.Equal("Plant", drPage("ProjectName"))
@@ -70,30 +70,29 @@ Public Class ProjectDbTests
         For Each dr As DataRow In Rows(db, ProjectDb.qryVsdSystems_Extended())
             listSystems.Add(dr("System").ToString & "/" & dr("SubSystem").ToString & "@" & dr("FileName").ToString)
         Next
-        Assert.Equal({"AHU-1/@01Plans\AHU-1.vsd", "Boiler Plant/@01Plans\Boiler.vsd", "Boiler Plant/Pumps@01Plans\Boiler.vsd"}, listSystems.ToArray)
+        Assert.Equal({"AHU-1/@01Drawings\AHU-1.vsd", "Boiler Plant/@01Drawings\Boiler.vsd", "Boiler Plant/Pumps@01Drawings\Boiler.vsd"}, listSystems.ToArray)
         Dim drDevice As DataRow = Rows(db, ProjectDb.qryVsdDevices_GetDevicePartList())(0)
         Assert.Equal("MNL-800", drDevice("PartNumber"))
         Assert.Equal(2, Rows(db, "SELECT * FROM qryVsdDevicePoints WHERE VsdPartID = " & drDevice("VsdPartID").ToString).Count)
 
         Assert.Equal("", db.ExecuteNonQuery("UPDATE VsdSystems SET VsdAreaID = 7 WHERE System = 'AHU-1'"))
-        File.SetLastWriteTime(Path.Combine(strRoot, "01Plans", "AHU-1.vsd"), Now.AddMinutes(1))
-        File.Delete(Path.Combine(strRoot, "01Plans", "Boiler.vsd"))
+        File.SetLastWriteTime(Path.Combine(strRoot, "01Drawings", "AHU-1.vsd"), Now.AddMinutes(1))
+        File.Delete(Path.Combine(strRoot, "01Drawings", "Boiler.vsd"))
         Assert.Equal("", NewDb(strRoot).ScanVsdFiles(Nothing, False, blnAborted, Nothing))
         Assert.Equal(7, CInt(Rows(db, "SELECT VsdAreaID FROM VsdSystems WHERE System = 'AHU-1'")(0)(0)))
         Assert.Equal(0, CInt(Rows(db, "SELECT IsFileFound FROM VsdFiles WHERE FileName LIKE '%Boiler.vsd'")(0)(0)))
     End Sub
 
-    ' J60-J62: the drawing program's entry points on an open drawing of a project (a .ds2 made
-    ' from the shipped template): a load before any scan pushes nothing, the scan writes the
-    ' drawing, the page scan time is stored, and the next load pushes the system list.
+    ' J60-J62: the drawing program's entry points on an open drawing of the project: a load before any scan pushes nothing, the scan writes the
+    ' before any scan pushes nothing, the scan writes the drawing, the page scan time is stored,
+    ' and the next load pushes the system list.
     <Fact>
     Public Sub DrawingEntryPointsScanStampAndPushTheSystemList()
         Dim strRoot As String = MakeProject("PdbDrawingProject")
         Dim strApp As String = Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash()
         Dim strDs2 As String = strRoot & "\PdbDrawingProject.ds2"
-        File.Copy(strApp & "Templates\Databases\Project Explorer.mdb", strDs2)
         Dim visApp As New Visio.Application
-        Dim visDoc As Visio.Document = visApp.Documents.Open(strRoot & "\01Plans\Boiler.vsd")
+        Dim visDoc As Visio.Document = visApp.Documents.Open(strRoot & "\01Drawings\Boiler.vsd")
         Dim objHost As New DsForDrawings
 
         Assert.Equal("", objHost.Document_OnLoad(visDoc, strDs2, strApp, ""))
@@ -117,15 +116,15 @@ Public Class ProjectDbTests
         Dim db As ProjectDb = NewDb(strRoot)
         Dim blnAborted As Boolean
         Assert.Equal("", db.ScanVsdFiles(Nothing, False, blnAborted, Nothing))
-        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdFiles (FileName) VALUES ('01Plans2\X.vsd')"))
+        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdFiles (FileName) VALUES ('01Drawings2\X.vsd')"))
 
-        Assert.Equal("", db.RenameFolderInVsdFileTable(strRoot & "\01Plans", strRoot & "\02Drawings", strRoot))
+        Assert.Equal("", db.RenameFolderInVsdFileTable(strRoot & "\01Drawings", strRoot & "\09Plans", strRoot))
 
         Dim listNames As New List(Of String)
         For Each dr As DataRow In Rows(db, "SELECT FileName FROM VsdFiles ORDER BY FileName")
             listNames.Add(dr(0).ToString)
         Next
-        Assert.Equal({"01Plans2\X.vsd", "02Drawings\AHU-1.vsd", "02Drawings\Boiler.vsd"}, listNames.ToArray)
+        Assert.Equal({"01Drawings2\X.vsd", "02Schedules\BlankExcel.xls", "09Plans\AHU-1.vsd", "09Plans\Boiler.vsd"}, listNames.ToArray)
     End Sub
 
     ' J37: the price update takes descriptions, list prices and PDF names from the parts database
@@ -164,6 +163,57 @@ Public Class ProjectDbTests
         Assert.Equal(1L, CLng(dr("ShowOnBom")))
         Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
         Assert.NotEqual("", NewDb(strRoot).EnsureDatabaseIsCurrent(4.0))
+    End Sub
+
+    ' The project open in gDsGlobals as ProjectOpen leaves it: its .ds2, name and folder types.
+    Private Shared Function OpenProject(ByVal strName As String) As String
+        Dim strRoot As String = MakeProject(strName)
+        Dim strError As String = ""
+        gDsGlobals.Project.Ds2FileFullPath = Path.Combine(strRoot, strName & ".ds2")
+        gDsGlobals.Project.ProjectName = strName
+        gDsGlobals.Project.IsProjectOpen = True
+        gDsGlobals.tblFolderTypeTable = DsProject.LoadFolderTypeTable(gDsGlobals.GetDs2Connection, strError, New ImageList)
+        Assert.Equal("", strError)
+        Return strRoot
+    End Function
+
+    ' J30/J33: the drawing selector scans the project (with its status dialog) and lists the
+    ' drawings under their folder.
+    <Fact>
+    Public Sub VsdSelectorScansAndListsTheDrawings()
+        OpenProject("PdbSelectorProject")
+        Dim frm As New frmVsdSelector
+        frm.Show()
+        Application.DoEvents()
+        Dim tnFolder As TreeNode = frm.tvVsdFiles.Nodes(0).Nodes(0)
+        Assert.Equal("Drawings", tnFolder.Text)
+        Assert.Equal({"AHU-1.vsd", "Boiler.vsd"}, tnFolder.Nodes.Cast(Of TreeNode).Select(Function(tn) tn.Text).ToArray)
+        frm.Close()
+    End Sub
+
+    ' J29: Site Manager saves a new area with the system moved into it and its typical-of count.
+    <Fact>
+    Public Sub SiteManagerSavesAreasAndSystems()
+        Dim strRoot As String = OpenProject("PdbSiteProject")
+        Dim blnAborted As Boolean
+        Assert.Equal("", New ProjectDb(gDsGlobals).ScanVsdFiles(gDsGlobals.tblFolderTypeTable, False, blnAborted, Nothing))
+        Dim frm As New frmSiteManager
+        frm.Show()
+        Dim tnRoot As SiteManagerTreeNode = CType(frm.TreeView1.Nodes(0), SiteManagerTreeNode)
+        Dim tnArea As New SiteManagerTreeNode(SiteManagerTreeNodeType.Area, frm.TreeViewWrapper, "Floor 1", -1)
+        tnRoot.AddNewChildAfterLastArea(tnArea)
+        Dim tnSystem As SiteManagerTreeNode = tnRoot.Nodes.Cast(Of SiteManagerTreeNode).First(Function(tn) tn.Text.StartsWith("AHU-1"))
+        tnSystem.Remove()
+        tnArea.Nodes.Add(tnSystem)
+        tnSystem.TypicalOf = 3
+        frm.btnOK.PerformClick()
+
+        Dim db As ProjectDb = NewDb(strRoot)
+        Dim drArea As DataRow = Rows(db, "SELECT * FROM VsdAreas")(0)
+        Assert.Equal("Floor 1", drArea("AreaFullPath"))
+        Dim drSystem As DataRow = Rows(db, "SELECT * FROM VsdSystems WHERE System = 'AHU-1'")(0)
+        Assert.Equal(CLng(tnArea.NodeNumber), CLng(drSystem("VsdAreaID")))
+        Assert.Equal(3L, CLng(drSystem("TypicalOf")))
     End Sub
 
 End Class
