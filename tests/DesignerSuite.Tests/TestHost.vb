@@ -72,3 +72,39 @@ Friend Module TestHost
     End Sub
 
 End Module
+
+' Answers the file dialogs shown while it lives (the open or save dialog of SwFile) with a full path each.
+Friend Class FileDialogAnswer
+    Implements IDisposable
+
+    Private WithEvents mtmr As New Timer With {.Interval = 100}
+    Private ReadOnly mqueFiles As Queue(Of String)
+
+    Public Sub New(ByVal ParamArray strFiles() As String)
+        mqueFiles = New Queue(Of String)(strFiles)
+        mtmr.Start()
+    End Sub
+
+    Private Sub mtmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr.Tick
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If frm.GetType().Name = "DialogForm" AndAlso frm.Visible AndAlso mqueFiles.Count > 0 Then
+                Dim ctls As List(Of Control) = AllControls(frm)
+                ctls.OfType(Of ComboBox).First(Function(cbo) cbo.DropDownStyle = ComboBoxStyle.DropDown).Text = mqueFiles.Dequeue()
+                ctls.OfType(Of Button).First(Function(btn) btn.Text = "Open" OrElse btn.Text = "Save").PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Shared Function AllControls(ByVal ctlParent As Control) As List(Of Control)
+        Dim ctls As New List(Of Control)
+        For Each ctl As Control In ctlParent.Controls
+            ctls.Add(ctl)
+            ctls.AddRange(AllControls(ctl))
+        Next
+        Return ctls
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mtmr.Dispose()
+    End Sub
+End Class
