@@ -26,4 +26,61 @@ Public Class ProjectJobsTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub J12_OpenProjectFromTheDialogAndAgainFromTheMruList()
+        StartBehindLicence()
+        Dim strDs2 As String = NewProject("J12")
+        gDsGlobals.Application.IniFile.WriteEntry("misc", "mrucount", "4")
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        Using New FileDialogAnswer(strDs2)
+            frm.mnuFileOpenProject.PerformClick()
+        End Using
+        Assert.Equal("Designer Suite 2005 - J12", frm.Text)
+        Assert.Equal(strDs2, frm.MruRetrieveFile(1))
+        frm.mnuFileCloseProject.PerformClick()
+        Dim mnuMru As MenuItem = frm.mnuFile.MenuItems(frm.mnuFileMruSeparator.Index + 1)
+        Assert.Equal("&1 J12.ds2", mnuMru.Text)
+        mnuMru.PerformClick()
+        Assert.True(gDsGlobals.Project.IsProjectOpen)
+        Assert.Equal(4, frm.tvProjectTree.Nodes(0).Nodes.Count)
+        frm.Close()
+        File.Delete(AppPath() & DsGlobals.DsApplication.INI_FILE_NAME)
+    End Sub
+
+    <Fact>
+    Public Sub J12_MruEntryOfAMovedProjectOpensNothing()
+        StartBehindLicence()
+        gDsGlobals.Application.IniFile.WriteEntry("misc", "mrucount", "4")
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        frm.MruAddFile(Path.Combine(NewFolder("J12Moved"), "Gone.ds2"))
+        frm.MruPopulateMenu()
+        Using New MessageBoxCloser()
+            frm.mnuFile.MenuItems(frm.mnuFileMruSeparator.Index + 1).PerformClick()
+        End Using
+        Assert.False(gDsGlobals.Project.IsProjectOpen)
+        Assert.Equal(0, frm.tvProjectTree.Nodes.Count)
+        frm.Close()
+        File.Delete(AppPath() & DsGlobals.DsApplication.INI_FILE_NAME)
+    End Sub
+
+    <Fact>
+    Public Sub J13_CloseProjectClearsTheWindowAndKeepsTheFolderForTheNextOpen()
+        StartBehindLicence()
+        Dim strDs2 As String = NewProject("J13")
+        gstrCmdArgs = New String() {strDs2}
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        frm.tvProjectTree.SelectedNode = frm.tvProjectTree.Nodes(0).Nodes(1)
+        Application.DoEvents()
+        Popup(frm.mnuFile)
+        Assert.True(frm.mnuFileCloseProject.Enabled)
+        frm.mnuFileCloseProject.PerformClick()
+        Assert.False(gDsGlobals.Project.IsProjectOpen)
+        Assert.Equal(0, frm.tvProjectTree.Nodes.Count)
+        Assert.Equal(0, frm.lvFileList.Items.Count)
+        Assert.Equal("Designer Suite 2005", frm.Text)
+        ProjectOpen(frm, strDs2)
+        Assert.Equal("Schedules", frm.tvProjectTree.SelectedNode.Text)
+        frm.Close()
+    End Sub
+
 End Class
