@@ -71,7 +71,41 @@ Friend Module TestHost
         tmr.Dispose()
     End Sub
 
+    ' Calls a handler of the form that no menu item can reach (label edits, key presses) as the control raises it.
+    Public Sub Raise(ByVal frm As Form, ByVal strHandler As String, ByVal e As EventArgs)
+        frm.GetType().GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {frm, e})
+    End Sub
+
 End Module
+
+' Answers the message boxes shown while it lives with the button named (OK, Yes, Cancel...) and keeps their texts.
+Friend Class MessageBoxAnswer
+    Implements IDisposable
+
+    Private WithEvents mtmr As New Timer With {.Interval = 100}
+    Private ReadOnly mstrButton As String
+    Public ReadOnly Texts As New List(Of String)
+
+    Public Sub New(ByVal strButton As String)
+        mstrButton = strButton
+        mtmr.Start()
+    End Sub
+
+    Private Sub mtmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr.Tick
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
+                Const PRIVATE_FIELD As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Texts.Add(CStr(frm.GetType().GetField("msgbox_text", PRIVATE_FIELD).GetValue(frm)))
+                Dim btns() As Button = CType(frm.GetType().GetField("buttons", PRIVATE_FIELD).GetValue(frm), Button())
+                btns.First(Function(btn) btn IsNot Nothing AndAlso btn.Text.Replace("&", "") = mstrButton).PerformClick()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mtmr.Dispose()
+    End Sub
+End Class
 
 ' Answers the file dialogs shown while it lives (the open or save dialog of SwFile) with a full path each.
 Friend Class FileDialogAnswer

@@ -1,0 +1,146 @@
+Imports Aldenor.Applications.DesignerSuite
+Imports System.Windows.Forms
+
+' J16-J27: folder tree and file list jobs on a project made from the Default Profile.
+Public Class FolderJobsTests
+
+    ' The main window open on a new project, with the named top folder selected.
+    Private Shared Function OpenOn(ByVal strProject As String, ByVal strFolder As String) As frmProjectExplorer
+        StartBehindLicence()
+        gstrCmdArgs = New String() {NewProject(strProject)}
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        SelectFolder(frm, strFolder)
+        Return frm
+    End Function
+
+    Private Shared Sub SelectFolder(ByVal frm As frmProjectExplorer, ByVal strFolder As String)
+        frm.tvProjectTree.SelectedNode = frm.tvProjectTree.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(tn) tn.Text = strFolder)
+        Application.DoEvents()
+    End Sub
+
+    ' Folder > Rename, the name typed into the label editor and Enter.
+    Private Shared Sub RenameFolder(ByVal frm As frmProjectExplorer, ByVal tn As TreeNode, ByVal strName As String)
+        frm.tvProjectTree.SelectedNode = tn
+        frm.mnuFolderRename.PerformClick()
+        frm.tvProjectTree.Controls.OfType(Of TextBox).Single().Text = strName
+        tn.EndEdit(False)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Root() As String
+        Return gDsGlobals.Project.ProjectRootPath
+    End Function
+
+    <Fact>
+    Public Sub J16_InsertNewFolderTwiceMakesNumberedFolders()
+        Dim frm As frmProjectExplorer = OpenOn("J16", "Drawings")
+        frm.mnuFolderInsertNewFolder.PerformClick()
+        frm.mnuFolderInsertNewFolder.PerformClick()
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "00New Folder")))
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "00New Folder (2)")))
+        Assert.Equal(3, frm.tvProjectTree.SelectedNode.Nodes.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J17_InsertNewDrawingCopiesTheTemplateIntoTheFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J17", "Drawings")
+        WhileShown(Of frmProjectTreeFileOpenSave)(Sub(frmSave)
+                                                      frmSave.txtFileName.Text = "Plan"
+                                                      frmSave.btnOK.PerformClick()
+                                                  End Sub, Sub() frm.mnuFileInsetDsDrawing.PerformClick())
+        Assert.Equal(File.ReadAllBytes(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False)), File.ReadAllBytes(Path.Combine(Root(), "01Drawings", "Plan.vsd")))
+        Assert.Equal("Plan.vsd", frm.lvFileList.Items(0).Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J18_InsertExistingFileCopiesItIntoTheFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J18", "Documents")
+        Dim strSource As String = Path.Combine(NewFolder("J18Source"), "Notes.txt")
+        File.WriteAllText(strSource, "pump notes")
+        Using New FileDialogAnswer(strSource)
+            frm.mnuFolderInsertExistingFile.PerformClick()
+        End Using
+        Assert.Equal("pump notes", File.ReadAllText(Path.Combine(Root(), "03Documents", "Notes.txt")))
+        Assert.Equal("Notes.txt", frm.lvFileList.Items(0).Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J20_CopyPasteAFileAndCutPasteAFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J20", "Schedules")
+        frm.lvFileList.Items(0).Selected = True
+        frm.mnuFileListCopy.PerformClick()
+        frm.mnuFileListPaste.PerformClick()
+        Assert.True(File.Exists(Path.Combine(Root(), "02Schedules", "Copy of BlankExcel.xls")))
+        SelectFolder(frm, "Documents")
+        frm.mnuFolderCut.PerformClick()
+        SelectFolder(frm, "Drawings")
+        frm.mnuFolderPaste.PerformClick()
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "03Documents")))
+        Assert.False(Directory.Exists(Path.Combine(Root(), "03Documents")))
+        Assert.Equal(3, frm.tvProjectTree.Nodes(0).Nodes.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J21_DeleteAFileAndAFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J21", "Schedules")
+        frm.lvFileList.Items(0).Selected = True
+        Using New MessageBoxAnswer("Yes")
+            frm.mnuFileListDelete.PerformClick()
+        End Using
+        Assert.False(File.Exists(Path.Combine(Root(), "02Schedules", "BlankExcel.xls")))
+        Assert.Equal(0, frm.lvFileList.Items.Count)
+        Using New MessageBoxAnswer("OK")
+            frm.mnuFolderDelete.PerformClick()
+        End Using
+        Assert.False(Directory.Exists(Path.Combine(Root(), "02Schedules")))
+        Assert.Equal(3, frm.tvProjectTree.Nodes(0).Nodes.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J22_RenameAFileAFolderAndTheProject()
+        Dim frm As frmProjectExplorer = OpenOn("J22", "Schedules")
+        Raise(frm, "lvFileList_AfterLabelEdit", New LabelEditEventArgs(0, "Pumps.xls"))
+        Assert.True(File.Exists(Path.Combine(Root(), "02Schedules", "Pumps.xls")))
+        RenameFolder(frm, frm.tvProjectTree.SelectedNode, "Tables")
+        Assert.True(Directory.Exists(Path.Combine(Root(), "02Tables")))
+        Assert.Equal("Tables", frm.tvProjectTree.SelectedNode.Text)
+        Dim strRenamed As String = NewFolder("J22 Renamed")
+        Directory.Delete(strRenamed)
+        Using New MessageBoxAnswer("OK")
+            RenameFolder(frm, frm.tvProjectTree.Nodes(0), "J22 Renamed")
+        End Using
+        Assert.True(File.Exists(Path.Combine(strRenamed, "J22 Renamed.ds2")))
+        Assert.Equal(Path.Combine(strRenamed, "J22 Renamed.ds2"), gDsGlobals.Project.Ds2FileFullPath.Replace("\", "/"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J22_RenameToAFolderThatExistsIsRefused()
+        Dim frm As frmProjectExplorer = OpenOn("J22Twin", "Drawings")
+        Directory.CreateDirectory(Path.Combine(Root(), "01Plans"))
+        Using objAnswer As New MessageBoxAnswer("OK")
+            RenameFolder(frm, frm.tvProjectTree.SelectedNode, "Plans")
+            Assert.Equal("There is already a folder named '01Plans'.", objAnswer.Texts.Single())
+        End Using
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "01Mechanical")))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J23_FolderTypeChangeRenamesThePrefix()
+        Dim frm As frmProjectExplorer = OpenOn("J23", "Submittals")
+        WhileShown(Of frmFolderProperties)(Sub(frmProps)
+                                               frmProps.lbxFolderType.SelectedIndex = 3
+                                               frmProps.btnOK.PerformClick()
+                                           End Sub, Sub() frm.mnuFolderProperties.PerformClick())
+        Assert.True(Directory.Exists(Path.Combine(Root(), "03Submittals")))
+        Assert.False(Directory.Exists(Path.Combine(Root(), "04Submittals")))
+        frm.Close()
+    End Sub
+
+End Class
