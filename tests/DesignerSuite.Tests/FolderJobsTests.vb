@@ -143,4 +143,45 @@ Public Class FolderJobsTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub J24_FolderListFollowsTheTypeFilterAllFilesAndPreviewsTheDrawing()
+        Dim frm As frmProjectExplorer = OpenOn("J24", "Submittals")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Plan.vsd"))
+        File.WriteAllText(Path.Combine(Root(), "01Drawings", "Notes.txt"), "")
+        SelectFolder(frm, "Drawings")
+        Assert.Equal(New String() {"Plan.vsd", "Visio Drawing"}, New String() {frm.lvFileList.Items(0).Text, frm.lvFileList.Items(0).SubItems(3).Text})
+        Assert.Equal(1, frm.lvFileList.Items.Count)
+        Popup(frm.mnuView)
+        frm.mnuViewAllFiles.PerformClick()
+        Assert.Equal(2, frm.lvFileList.Items.Count)
+        frm.lvFileList.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = "Plan.vsd").Selected = True
+        Dim dtEnd As Date = Now.AddSeconds(5)
+        Do While (frm.msVisioViewer Is Nothing OrElse Not frm.msVisioViewer.Visible) AndAlso Now < dtEnd
+            Application.DoEvents()
+        Loop
+        Assert.Equal(Root() & "\01Drawings\Plan.vsd", frm.msVisioViewer.SRC)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J25_OpenASchedulePutsItInExcelAndAnUnknownFileGoesToTheShell()
+        Dim frm As frmProjectExplorer = OpenOn("J25", "Drawings")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("ValveWizard", False), Path.Combine(Root(), "02Schedules", "Valves.xls"))
+        SelectFolder(frm, "Schedules")
+        frm.lvFileList.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = "Valves.xls").Selected = True
+        frm.mnuFileListOpen.PerformClick()
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Microsoft.Office.Interop.Excel.Application.GetRunningInstances(False).Last()
+        Assert.True(xlApp.Visible)
+        Assert.Equal("Valves.xls", xlApp.Workbooks.Cast(Of Microsoft.Office.Interop.Excel.Workbook).Single().Name)
+        xlApp.Quit()
+        File.WriteAllText(Path.Combine(Root(), "03Documents", "Notes.txt"), "")
+        SelectFolder(frm, "Documents")
+        frm.lvFileList.Items(0).Selected = True
+        Using objAnswer As New MessageBoxAnswer("OK")
+            frm.mnuFileListOpen.PerformClick()
+            Assert.Single(objAnswer.Texts)
+        End Using
+        frm.Close()
+    End Sub
+
 End Class
