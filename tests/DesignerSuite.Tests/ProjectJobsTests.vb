@@ -1,4 +1,5 @@
 Imports Aldenor.Applications.DesignerSuite
+Imports System.Data
 Imports System.Windows.Forms
 
 ' J10-J15: project jobs from the main window's File and View menus.
@@ -81,6 +82,50 @@ Public Class ProjectJobsTests
         ProjectOpen(frm, strDs2)
         Assert.Equal("Schedules", frm.tvProjectTree.SelectedNode.Text)
         frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J14_ProjectPropertiesAreSavedInTheDs2()
+        StartBehindLicence()
+        Dim strDs2 As String = NewProject("J14")
+        gstrCmdArgs = New String() {strDs2}
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        Popup(frm.mnuView)
+        Assert.True(frm.mnuViewProjectProperties.Enabled)
+        WhileShown(Of frmProjectProperties)(Sub(frmProps)
+                                                 frmProps.tbstrProjectNumber.Text = "P-14"
+                                                 frmProps.btnOk.PerformClick()
+                                             End Sub, Sub() frm.mnuViewProjectProperties.PerformClick())
+        frm.Close()
+        Dim strError As String = ""
+        Assert.Equal("P-14", New Aldenor.Data.SwDbConnection(strDs2).ExecuteDataTable("SELECT strNumber FROM tblProperties", "P", strError).Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub J15_ProfileEditorImportsAProjectAndRefusesTheDefaultProfile()
+        StartBehindLicence()
+        Dim strDs2 As String = NewProject("J15")
+        Dim strProfile As String = Path.Combine(NewFolder("J15Profile"), "Plant Profile.mdb")
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        Dim lstTexts As New List(Of String)
+        WhileShown(Of frmProfileEditor)(Sub(frmEditor)
+                                            Using New FileDialogAnswer(strProfile, strDs2)
+                                                frmEditor.mnuFileImportFromProject.PerformClick()
+                                            End Using
+                                            Using New MessageBoxAnswer("Yes")
+                                                frmEditor.mnuFileClose.PerformClick()
+                                            End Using
+                                            Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(AppPath() & "Profiles/Default Profile.mdb")
+                                                frmEditor.mnuFileOpen.PerformClick()
+                                                lstTexts.AddRange(objAnswer.Texts)
+                                            End Using
+                                            frmEditor.Close()
+                                        End Sub, Sub() frm.mnuFileProfileEditor.PerformClick())
+        frm.Close()
+        Assert.StartsWith("You cannot edit the Default Profile.", lstTexts.Single())
+        Dim strError As String = ""
+        Dim dt As DataTable = New Aldenor.Data.SwDbConnection(strProfile).ExecuteDataTable("SELECT FolderTypeCode, FolderName FROM ProfileFolders ORDER BY PNID", "F", strError)
+        Assert.Equal(New String() {"00J15", "01Drawings", "01Mechanical", "02Schedules", "03Documents", "04Submittals"}, dt.Rows.Cast(Of DataRow).Select(Function(dr) dr(0) & dr(1)).ToArray())
     End Sub
 
 End Class
