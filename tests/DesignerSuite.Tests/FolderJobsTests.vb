@@ -184,4 +184,64 @@ Public Class FolderJobsTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub J19_InsertStandardSystemCopiesTheLibraryDrawing()
+        Dim frm As frmProjectExplorer = OpenOn("J19", "Drawings")
+        gDsGlobals.Application.LibraryPath = NewFolder("J19Library")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(gDsGlobals.Application.LibraryPath, "AHU.vsd"))
+        WhileShown(Of frmLibrarySystemSelect)(Sub(frmSelect)
+                                                  frmSelect.lvSystems.Items(0).Selected = True
+                                                  frmSelect.btnOK.PerformClick()
+                                              End Sub, Sub() frm.mnuFolderInsertStandardSystem.PerformClick())
+        Assert.True(File.Exists(Path.Combine(Root(), "01Drawings", "AHU.vsd")))
+        Assert.Equal("AHU.vsd", frm.lvFileList.Items(0).Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J26_FilePropertiesAreWrittenToTheFileAndShownInThePane()
+        Dim frm As frmProjectExplorer = OpenOn("J26", "Schedules")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Pump.vsd"))
+        SelectFolder(frm, "Drawings")
+        frm.lvFileList.Items(0).Selected = True
+        Popup(frm.mnuContextFile)
+        Assert.True(frm.mnuFileListProperties.Visible)
+        WhileShown(Of frmDsSystemProperties)(Sub(frmProps)
+                                                 frmProps.txtTitle.Text = "Chilled Water Pump"
+                                                 frmProps.cbxCategory.SelectedIndex = 1
+                                                 frmProps.btnOK.PerformClick()
+                                             End Sub, Sub() frm.mnuFileListProperties.PerformClick())
+        Assert.Matches("^\d\d", Aldenor.Office.SwOleFileProperties.GetCustomPropertyValueString(Path.Combine(Root(), "01Drawings", "Pump.vsd"), frmDsSystemProperties.PROPERTY_CODE_STRING))
+        Assert.Contains("Chilled Water Pump", frm.rtfFileProperties.Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J27_SendToLibraryAsksForTheCategoryFirstThenCopiesTheDrawing()
+        Dim frm As frmProjectExplorer = OpenOn("J27", "Schedules")
+        Dim strLibrary As String = NewFolder("J27Library")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Boiler.vsd"))
+        SelectFolder(frm, "Drawings")
+        frm.lvFileList.Items(0).Selected = True
+        Dim lstTexts As New List(Of String)
+        WhileShown(Of frmDsSystemProperties)(Sub(frmProps)
+                                                 Using objAnswer As New MessageBoxAnswer("OK")
+                                                     frmProps.btnOK.PerformClick()
+                                                     Application.DoEvents()
+                                                     lstTexts.AddRange(objAnswer.Texts)
+                                                 End Using
+                                                 frmProps.cbxCategory.SelectedIndex = 1
+                                                 frmProps.btnOK.PerformClick()
+                                             End Sub,
+                                             Sub()
+                                                 Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(Path.Combine(strLibrary, "Boiler.vsd"))
+                                                     frm.mnuFileListSendToLibrary.PerformClick()
+                                                     lstTexts.AddRange(objAnswer.Texts)
+                                                 End Using
+                                             End Sub)
+        Assert.Equal(New String() {"Please choose the system's category before sending it to the library.", "System 'Boiler.vsd' copied into Library"}, lstTexts.ToArray())
+        Assert.Equal(File.ReadAllBytes(Path.Combine(Root(), "01Drawings", "Boiler.vsd")), File.ReadAllBytes(Path.Combine(strLibrary, "Boiler.vsd")))
+        frm.Close()
+    End Sub
+
 End Class

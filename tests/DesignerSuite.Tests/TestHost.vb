@@ -51,7 +51,7 @@ Friend Module TestHost
 
     ' Raises a menu's Popup, which sets the items' Enabled and Visible as the user would see them.
     Public Sub Popup(ByVal mnu As Menu)
-        GetType(MenuItem).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
+        mnu.GetType().GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
     End Sub
 
     ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop).
