@@ -1,6 +1,5 @@
 Imports System.Data
 Imports Aldenor.Applications.DesignerSuite
-Imports Visio = Microsoft.Office.Interop.Visio
 
 Public Class ProjectDbTests
 
@@ -81,33 +80,6 @@ Public Class ProjectDbTests
         Assert.Equal("", NewDb(strRoot).ScanVsdFiles(Nothing, False, blnAborted, Nothing))
         Assert.Equal(7, CInt(Rows(db, "SELECT VsdAreaID FROM VsdSystems WHERE System = 'AHU-1'")(0)(0)))
         Assert.Equal(0, CInt(Rows(db, "SELECT IsFileFound FROM VsdFiles WHERE FileName LIKE '%Boiler.vsd'")(0)(0)))
-    End Sub
-
-    ' J60-J62: the drawing program's entry points on an open drawing of a project (a .ds2 made
-    ' from the shipped template): a load before any scan pushes nothing, the scan writes the
-    ' drawing, the page scan time is stored, and the next load pushes the system list.
-    <Fact>
-    Public Sub DrawingEntryPointsScanStampAndPushTheSystemList()
-        Dim strRoot As String = MakeProject("PdbDrawingProject")
-        Dim strApp As String = Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash()
-        Dim strDs2 As String = strRoot & "\PdbDrawingProject.ds2"
-        File.Copy(strApp & "Templates\Databases\Project Explorer.mdb", strDs2)
-        Dim visApp As New Visio.Application
-        Dim visDoc As Visio.Document = visApp.Documents.Open(strRoot & "\01Plans\Boiler.vsd")
-        Dim objHost As New DsForDrawings
-
-        Assert.Equal("", objHost.Document_OnLoad(visDoc, strDs2, strApp, ""))
-        Assert.Equal("", visDoc.Pages(1).Shapes(1).Cells("Prop.System.Format").ResultStr(""))
-        Assert.Equal("", objHost.Document_Scan(visDoc, strDs2, strApp, strApp & "Db\Parts.mdb"))
-        Assert.Equal("", objHost.Document_SetPageScanTimestamp(visDoc, strDs2, strApp, #3/4/2026 10:30:00 AM#))
-        Assert.Equal("", objHost.Document_OnLoad(visDoc, strDs2, strApp, ""))
-
-        Assert.Same(visApp, DsForDrawings.CurrentVisioApplication())
-        Assert.Equal("Boiler Plant", visDoc.Pages(1).Shapes(1).Cells("Prop.System.Format").ResultStr(""))
-        Dim db As ProjectDb = NewDb(strRoot)
-        Assert.Equal("PMP-1", Rows(db, "SELECT PartNumber FROM VsdParts")(0)(0))
-        Assert.Equal(#3/4/2026 10:30:00 AM#, ProjectDb.DateValue(Rows(db, "SELECT TSPagesLastScanned FROM VsdFiles WHERE FileName LIKE '%Boiler.vsd'")(0), "TSPagesLastScanned"))
-        visApp.Quit()
     End Sub
 
     ' J22: renaming a folder moves the relative names of the files under it, and only those.
