@@ -114,7 +114,7 @@ Public Class HostJobsTests
             Assert.Equal("", CallDs5(visDoc, "ValveSchedule.Open", strDs2))
             Assert.Equal({"The following feature was not found: 'ValveSchedule.Open'"}, objBoxes.Texts.ToArray)
 
-            Assert.NotEqual("", CallDs5(visDoc, "SmartClone.Right", Path.ChangeExtension(strDs2, ".old")))
+            Assert.Contains("HostJ63.old", CallDs5(visDoc, "SmartClone.Right", Path.ChangeExtension(strDs2, ".old")))
             Assert.Single(objBoxes.Texts)
         End Using
     End Sub
