@@ -1,0 +1,247 @@
+Imports Aldenor.Applications.DesignerSuite
+Imports System.Windows.Forms
+
+' J16-J27: folder tree and file list jobs on a project made from the Default Profile.
+Public Class FolderJobsTests
+
+    ' The main window open on a new project, with the named top folder selected.
+    Private Shared Function OpenOn(ByVal strProject As String, ByVal strFolder As String) As frmProjectExplorer
+        StartBehindLicence()
+        gstrCmdArgs = New String() {NewProject(strProject)}
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        SelectFolder(frm, strFolder)
+        Return frm
+    End Function
+
+    Private Shared Sub SelectFolder(ByVal frm As frmProjectExplorer, ByVal strFolder As String)
+        frm.tvProjectTree.SelectedNode = frm.tvProjectTree.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(tn) tn.Text = strFolder)
+        Application.DoEvents()
+    End Sub
+
+    ' Folder > Rename, the name typed into the label editor and Enter.
+    Private Shared Sub RenameFolder(ByVal frm As frmProjectExplorer, ByVal tn As TreeNode, ByVal strName As String)
+        frm.tvProjectTree.SelectedNode = tn
+        frm.mnuFolderRename.PerformClick()
+        frm.tvProjectTree.Controls.OfType(Of TextBox).Single().Text = strName
+        tn.EndEdit(False)
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Root() As String
+        Return gDsGlobals.Project.ProjectRootPath
+    End Function
+
+    <Fact>
+    Public Sub J16_InsertNewFolderTwiceMakesNumberedFolders()
+        Dim frm As frmProjectExplorer = OpenOn("J16", "Drawings")
+        frm.mnuFolderInsertNewFolder.PerformClick()
+        frm.mnuFolderInsertNewFolder.PerformClick()
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "00New Folder")))
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "00New Folder (2)")))
+        Assert.Equal(3, frm.tvProjectTree.SelectedNode.Nodes.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J17_InsertNewDrawingCopiesTheTemplateIntoTheFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J17", "Drawings")
+        WhileShown(Of frmProjectTreeFileOpenSave)(Sub(frmSave)
+                                                      frmSave.txtFileName.Text = "Plan"
+                                                      frmSave.btnOK.PerformClick()
+                                                  End Sub, Sub() frm.mnuFileInsetDsDrawing.PerformClick())
+        Assert.Equal(File.ReadAllBytes(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False)), File.ReadAllBytes(Path.Combine(Root(), "01Drawings", "Plan.vsd")))
+        Assert.Equal("Plan.vsd", frm.lvFileList.Items(0).Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J18_InsertExistingFileCopiesItIntoTheFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J18", "Documents")
+        Dim strSource As String = Path.Combine(NewFolder("J18Source"), "Notes.txt")
+        File.WriteAllText(strSource, "pump notes")
+        Using New FileDialogAnswer(strSource)
+            frm.mnuFolderInsertExistingFile.PerformClick()
+        End Using
+        Assert.Equal("pump notes", File.ReadAllText(Path.Combine(Root(), "03Documents", "Notes.txt")))
+        Assert.Equal("Notes.txt", frm.lvFileList.Items(0).Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J20_CopyPasteAFileAndCutPasteAFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J20", "Schedules")
+        frm.lvFileList.Items(0).Selected = True
+        frm.mnuFileListCopy.PerformClick()
+        frm.mnuFileListPaste.PerformClick()
+        Assert.True(File.Exists(Path.Combine(Root(), "02Schedules", "Copy of BlankExcel.xls")))
+        SelectFolder(frm, "Documents")
+        frm.mnuFolderCut.PerformClick()
+        SelectFolder(frm, "Drawings")
+        frm.mnuFolderPaste.PerformClick()
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "03Documents")))
+        Assert.False(Directory.Exists(Path.Combine(Root(), "03Documents")))
+        Assert.Equal(3, frm.tvProjectTree.Nodes(0).Nodes.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J21_DeleteAFileAndAFolder()
+        Dim frm As frmProjectExplorer = OpenOn("J21", "Schedules")
+        frm.lvFileList.Items(0).Selected = True
+        Using New MessageBoxAnswer("Yes")
+            frm.mnuFileListDelete.PerformClick()
+        End Using
+        Assert.False(File.Exists(Path.Combine(Root(), "02Schedules", "BlankExcel.xls")))
+        Assert.Equal(0, frm.lvFileList.Items.Count)
+        Using New MessageBoxAnswer("OK")
+            frm.mnuFolderDelete.PerformClick()
+        End Using
+        Assert.False(Directory.Exists(Path.Combine(Root(), "02Schedules")))
+        Assert.Equal(3, frm.tvProjectTree.Nodes(0).Nodes.Count)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J22_RenameAFileAFolderAndTheProject()
+        Dim frm As frmProjectExplorer = OpenOn("J22", "Schedules")
+        Raise(frm, "lvFileList_AfterLabelEdit", New LabelEditEventArgs(0, "Pumps.xls"))
+        Assert.True(File.Exists(Path.Combine(Root(), "02Schedules", "Pumps.xls")))
+        RenameFolder(frm, frm.tvProjectTree.SelectedNode, "Tables")
+        Assert.True(Directory.Exists(Path.Combine(Root(), "02Tables")))
+        Assert.Equal("Tables", frm.tvProjectTree.SelectedNode.Text)
+        Dim strRenamed As String = NewFolder("J22 Renamed")
+        Directory.Delete(strRenamed)
+        Using New MessageBoxAnswer("OK")
+            RenameFolder(frm, frm.tvProjectTree.Nodes(0), "J22 Renamed")
+        End Using
+        Assert.True(File.Exists(Path.Combine(strRenamed, "J22 Renamed.ds2")))
+        Assert.Equal(Path.Combine(strRenamed, "J22 Renamed.ds2"), gDsGlobals.Project.Ds2FileFullPath.Replace("\", "/"))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J22_RenameToAFolderThatExistsIsRefused()
+        Dim frm As frmProjectExplorer = OpenOn("J22Twin", "Drawings")
+        Directory.CreateDirectory(Path.Combine(Root(), "01Plans"))
+        Using objAnswer As New MessageBoxAnswer("OK")
+            RenameFolder(frm, frm.tvProjectTree.SelectedNode, "Plans")
+            Assert.Equal("There is already a folder named '01Plans'.", objAnswer.Texts.Single())
+        End Using
+        Assert.True(Directory.Exists(Path.Combine(Root(), "01Drawings", "01Mechanical")))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J23_FolderTypeChangeRenamesThePrefix()
+        Dim frm As frmProjectExplorer = OpenOn("J23", "Submittals")
+        WhileShown(Of frmFolderProperties)(Sub(frmProps)
+                                               frmProps.lbxFolderType.SelectedIndex = 3
+                                               frmProps.btnOK.PerformClick()
+                                           End Sub, Sub() frm.mnuFolderProperties.PerformClick())
+        Assert.True(Directory.Exists(Path.Combine(Root(), "03Submittals")))
+        Assert.False(Directory.Exists(Path.Combine(Root(), "04Submittals")))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J24_FolderListFollowsTheTypeFilterAllFilesAndPreviewsTheDrawing()
+        Dim frm As frmProjectExplorer = OpenOn("J24", "Submittals")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Plan.vsd"))
+        File.WriteAllText(Path.Combine(Root(), "01Drawings", "Notes.txt"), "")
+        SelectFolder(frm, "Drawings")
+        Assert.Equal(New String() {"Plan.vsd", "Visio Drawing"}, New String() {frm.lvFileList.Items(0).Text, frm.lvFileList.Items(0).SubItems(3).Text})
+        Assert.Equal(1, frm.lvFileList.Items.Count)
+        Popup(frm.mnuView)
+        frm.mnuViewAllFiles.PerformClick()
+        Assert.Equal(2, frm.lvFileList.Items.Count)
+        frm.lvFileList.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = "Plan.vsd").Selected = True
+        Dim dtEnd As Date = Now.AddSeconds(5)
+        Do While (frm.msVisioViewer Is Nothing OrElse Not frm.msVisioViewer.Visible) AndAlso Now < dtEnd
+            Application.DoEvents()
+        Loop
+        Assert.Equal(Root() & "\01Drawings\Plan.vsd", frm.msVisioViewer.SRC)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J25_OpenASchedulePutsItInExcelAndAnUnknownFileGoesToTheShell()
+        Dim frm As frmProjectExplorer = OpenOn("J25", "Drawings")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("ValveWizard", False), Path.Combine(Root(), "02Schedules", "Valves.xls"))
+        SelectFolder(frm, "Schedules")
+        frm.lvFileList.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = "Valves.xls").Selected = True
+        frm.mnuFileListOpen.PerformClick()
+        Dim xlApp As Microsoft.Office.Interop.Excel.Application = Microsoft.Office.Interop.Excel.Application.GetRunningInstances(False).Last()
+        Assert.True(xlApp.Visible)
+        Assert.Equal("Valves.xls", xlApp.Workbooks.Cast(Of Microsoft.Office.Interop.Excel.Workbook).Single().Name)
+        xlApp.Quit()
+        File.WriteAllText(Path.Combine(Root(), "03Documents", "Notes.txt"), "")
+        SelectFolder(frm, "Documents")
+        frm.lvFileList.Items(0).Selected = True
+        Using objAnswer As New MessageBoxAnswer("OK")
+            frm.mnuFileListOpen.PerformClick()
+            Assert.Single(objAnswer.Texts)
+        End Using
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J19_InsertStandardSystemCopiesTheLibraryDrawing()
+        Dim frm As frmProjectExplorer = OpenOn("J19", "Drawings")
+        gDsGlobals.Application.LibraryPath = NewFolder("J19Library")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(gDsGlobals.Application.LibraryPath, "AHU.vsd"))
+        WhileShown(Of frmLibrarySystemSelect)(Sub(frmSelect)
+                                                  frmSelect.lvSystems.Items(0).Selected = True
+                                                  frmSelect.btnOK.PerformClick()
+                                              End Sub, Sub() frm.mnuFolderInsertStandardSystem.PerformClick())
+        Assert.True(File.Exists(Path.Combine(Root(), "01Drawings", "AHU.vsd")))
+        Assert.Equal("AHU.vsd", frm.lvFileList.Items(0).Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J26_FilePropertiesAreWrittenToTheFileAndShownInThePane()
+        Dim frm As frmProjectExplorer = OpenOn("J26", "Schedules")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Pump.vsd"))
+        SelectFolder(frm, "Drawings")
+        frm.lvFileList.Items(0).Selected = True
+        Popup(frm.mnuContextFile)
+        Assert.True(frm.mnuFileListProperties.Visible)
+        WhileShown(Of frmDsSystemProperties)(Sub(frmProps)
+                                                 frmProps.txtTitle.Text = "Chilled Water Pump"
+                                                 frmProps.cbxCategory.SelectedIndex = 1
+                                                 frmProps.btnOK.PerformClick()
+                                             End Sub, Sub() frm.mnuFileListProperties.PerformClick())
+        Assert.Matches("^\d\d", Aldenor.Office.SwOleFileProperties.GetCustomPropertyValueString(Path.Combine(Root(), "01Drawings", "Pump.vsd"), frmDsSystemProperties.PROPERTY_CODE_STRING))
+        Assert.Contains("Chilled Water Pump", frm.rtfFileProperties.Text)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J27_SendToLibraryAsksForTheCategoryFirstThenCopiesTheDrawing()
+        Dim frm As frmProjectExplorer = OpenOn("J27", "Schedules")
+        Dim strLibrary As String = NewFolder("J27Library")
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Boiler.vsd"))
+        SelectFolder(frm, "Drawings")
+        frm.lvFileList.Items(0).Selected = True
+        Dim lstTexts As New List(Of String)
+        WhileShown(Of frmDsSystemProperties)(Sub(frmProps)
+                                                 Using objAnswer As New MessageBoxAnswer("OK")
+                                                     frmProps.btnOK.PerformClick()
+                                                     Application.DoEvents()
+                                                     lstTexts.AddRange(objAnswer.Texts)
+                                                 End Using
+                                                 frmProps.cbxCategory.SelectedIndex = 1
+                                                 frmProps.btnOK.PerformClick()
+                                             End Sub,
+                                             Sub()
+                                                 Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(Path.Combine(strLibrary, "Boiler.vsd"))
+                                                     frm.mnuFileListSendToLibrary.PerformClick()
+                                                     lstTexts.AddRange(objAnswer.Texts)
+                                                 End Using
+                                             End Sub)
+        Assert.Equal(New String() {"Please choose the system's category before sending it to the library.", "System 'Boiler.vsd' copied into Library"}, lstTexts.ToArray())
+        Assert.Equal(File.ReadAllBytes(Path.Combine(Root(), "01Drawings", "Boiler.vsd")), File.ReadAllBytes(Path.Combine(strLibrary, "Boiler.vsd")))
+        frm.Close()
+    End Sub
+
+End Class
