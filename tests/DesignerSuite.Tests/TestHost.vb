@@ -11,7 +11,11 @@ Friend Module TestHost
     End Function
 
     ' gDsGlobals as Main sets it up, then a licensed LicenseInfo set by the test's own call.
+    ' Forms an earlier test left open are disposed first, so their timers can't act on this one.
     Public Function StartBehindLicence(ByVal ParamArray strCmdArgs() As String) As DsGlobals
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            frm.Dispose()
+        Next
         modMain.gstrCmdArgs = strCmdArgs
         modMain.gDsGlobals = New DsGlobals(True)
         DsGlobals.Current = gDsGlobals
