@@ -128,4 +128,28 @@ Public Class ProjectJobsTests
         Assert.Equal(New String() {"00J15", "01Drawings", "01Mechanical", "02Schedules", "03Documents", "04Submittals"}, dt.Rows.Cast(Of DataRow).Select(Function(dr) dr(0) & dr(1)).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub J10_AldenorStudioLaunchFileOpensItsFoldersAtTheirFixedPaths()
+        StartBehindLicence()
+        Dim strDs2 As String = NewProject("J10")
+        Dim strPlans As String = NewFolder("J10Plans")
+        File.WriteAllText(Path.Combine(strPlans, "Site.vsd"), "")
+        Dim strLaunch As String = Path.Combine(NewFolder("J10Launch"), "Plant.dslaunch")
+        File.WriteAllText(strLaunch, "<DsLaunch Ds2File=""" & strDs2 & """><Folder Name=""Plant"" Path=""" & gDsGlobals.Project.ProjectRootPath & """><Folder Name=""01Plans"" Path=""" & strPlans & """ /></Folder></DsLaunch>")
+        gstrCmdArgs = New String() {strLaunch, "/AldenorStudio"}
+        gDsGlobals.Application.SpawnedByAldenorStudo = True
+        Dim frm As frmProjectExplorer
+        Using objAnswer As New MessageBoxAnswer("OK")
+            frm = OpenMainWindow()
+            Assert.StartsWith("Designer Suite 2005 has been opened from Aldenor Studio.", objAnswer.Texts.Single())
+        End Using
+        Assert.Equal("Plant", frm.tvProjectTree.Nodes(0).Text)
+        frm.tvProjectTree.SelectedNode = frm.tvProjectTree.Nodes(0).Nodes.Cast(Of TreeNode).Single()
+        Application.DoEvents()
+        Assert.Equal("Site.vsd", frm.lvFileList.Items(0).Text)
+        Popup(frm.mnuFile)
+        Assert.False(frm.mnuFileCloseProject.Enabled)
+        frm.Close()
+    End Sub
+
 End Class
