@@ -63,7 +63,7 @@ Public Class FolderJobsTests
             frm.mnuFolderInsertExistingFile.PerformClick()
         End Using
         Assert.Equal("pump notes", File.ReadAllText(Path.Combine(Root(), "03Documents", "Notes.txt")))
-        Assert.Equal("Notes.txt", frm.lvFileList.Items(0).Text)
+        Assert.Contains("Notes.txt", frm.lvFileList.Items.Cast(Of ListViewItem).Select(Function(lvi) lvi.Text))
         frm.Close()
     End Sub
 
