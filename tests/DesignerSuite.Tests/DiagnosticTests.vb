@@ -130,8 +130,8 @@ Public Class DiagnosticTests
         Return visShape.Cells(strName).ResultStr("")
     End Function
 
-    ' J46: the valve, signal range and PDF reports on a copy of the parts database that holds one
-    ' assembly whose actuator is missing; one PDF the parts name is not in the PDF folder.
+    ' J46: the valve, signal range, PDF and pre-obsolete reports on a copy of the parts database that
+    ' holds one assembly whose actuator is missing; one PDF the parts name is not in the PDF folder.
     <Fact>
     Public Sub J46_ValidatePartsDatabase()
         Dim strParts As String = CopyOf(mstrApp & "Db\Parts.mdb")
@@ -149,6 +149,9 @@ Public Class DiagnosticTests
         frm.optValidatePDFsSinglePath.Checked = True
         frm.fnbPdfPath.FolderName = strPdfFolder
         frm.btnValidatePartPdfs.PerformClick()
+        frm.fnbObsoleteParts.FileName = strPdfFolder & "/Obsolete Parts.xls"
+        SaveBook(frm.fnbObsoleteParts.FileName, "Obsolete;MfgPartNumber|PartType;MA-418|Actuator")
+        frm.btnPrevalidateObsoleteValveParts.PerformClick()
 
         Dim strAssemblies As String = File.ReadAllText("C:/Temp/Valve Validation (Assemblies).csv")
         Assert.Contains("TAC,VF-7213-418-4-04,1,MA-418,1,1,VB-7213-0-4-04,1,1, 0", strAssemblies)
@@ -159,6 +162,7 @@ Public Class DiagnosticTests
         Assert.Contains("F-27292.PDF,2,1,0,0,0," & Path.Combine(strPdfFolder, "F-27292.pdf"), strPdfReport)
         Assert.Contains("F-26642-I.PDF,1,0,1,0,1,", strPdfReport)
         Assert.Equal({"F-27292.PDF," & Date.Today.ToShortDateString()}, File.ReadAllLines("C:/Temp/PDF Manifest.csv"))
+        Assert.Equal({"Assembly, Assembly Obsolete, Body, Body Obsolete, Actuator, Actuator Obsolete", "VF-7213-418-4-04,0,VB-7213-0-4-04,0,MA-418,1"}, File.ReadAllLines("C:/Temp/Valve Pre-Obsolete Report.csv"))
         Assert.DoesNotContain(mlstMessages, Function(s) s.StartsWith("Error"))
     End Sub
 
@@ -289,10 +293,17 @@ Public Class DiagnosticTests
         Assert.Equal({"Northwind Controls", "2", "1 companies"}, {ws.Cells(5, 2).Text, ws.Cells(5, 5).Text, ws.Cells(7, 1).Text})
     End Sub
 
-    ' J52: System Category Tree Utilities writes the category tree to the form's C:\Temp\ file.
+    ' J52: System Category Tree Utilities writes the category tree to the form's C:\Temp\ file; to a
+    ' folder that is not there it shows the write error and keeps the tree in its text box.
     <Fact>
     Public Sub J52_SystemCategoryTree()
         Dim frm As frmSystemCategoryTreeUtilities = OpenTool(Of frmSystemCategoryTreeUtilities)(Function(w) w.mnuToolsSystemCategoryTree)
+        Dim strCsv As String = frm.fnbCsvOutput.FileName
+        frm.fnbCsvOutput.FileName = "C:\No Such Folder\System Categories.csv"
+        frm.btnDump.PerformClick()
+        Assert.Contains("No Such Folder", mlstMessages.Last())
+        Assert.Contains("Pumps,Size,Small ;Large ;", frm.txtOutput.Text)
+        frm.fnbCsvOutput.FileName = strCsv
         frm.btnDump.PerformClick()
         Assert.Contains("Pumps,Size,Small ;Large ;", File.ReadAllText("C:/Temp/System Categories.csv"))
     End Sub
