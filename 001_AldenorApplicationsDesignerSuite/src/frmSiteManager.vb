@@ -383,7 +383,7 @@ End Sub
 
 Private Sub CreateNewTree(ByVal strProjectName As String)
 TreeView1.Nodes.Clear()
-Dim tnFirst As New SiteManagerTreeNode(SiteManagerTreeNodeType.Area, TreeViewWrapper, "", -1)
+Dim tnFirst As New SiteManagerTreeNode(SiteManagerTreeNodeType.Area, TreeViewWrapper, "", 0)
 tnFirst.Text = strProjectName
 TreeView1.Nodes.Add(tnFirst)
 End Sub
