@@ -2,6 +2,8 @@ Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.Licensing
 Imports System.Windows.Forms
 
+<Assembly: StartInApplicationFolder>
+
 ' What the tests share: the start behind the licence as Main does it, a project made from the
 ' Default Profile as File > New Project makes it, the main window, and driving a modal dialog.
 Friend Module TestHost
@@ -81,6 +83,17 @@ Friend Module TestHost
     End Sub
 
 End Module
+
+' Each test begins in the application folder, where Main leaves the current folder (an earlier test
+' that opened a project left it in that project's folder, and the profiles name files relative to it).
+<AttributeUsage(AttributeTargets.Assembly)>
+Friend Class StartInApplicationFolderAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub Before(ByVal methodUnderTest As Reflection.MethodInfo)
+        Directory.SetCurrentDirectory(AppPath())
+    End Sub
+End Class
 
 ' Answers the message boxes shown while it lives with the button named (OK, Yes, Cancel...) and keeps their texts.
 Friend Class MessageBoxAnswer
