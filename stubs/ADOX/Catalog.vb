@@ -42,8 +42,10 @@ Namespace ADOX
         ''' <summary>Saves the command's SQL as a view; a view of that name already there is an error.</summary>
         Public Sub Append(ByVal strName As String, ByVal objCommand As Object)
             Dim strSql As String = CType(objCommand, ADODB.Command).CommandText
-            Dim rs As ADODB.Recordset = mcn.Execute("SELECT name FROM sqlite_master WHERE type IN ('view', 'table') AND name = '" & strName.Replace("'", "''") & "' COLLATE NOCASE")
-            If Not rs.EOF Then Throw New COMException("Object '" & strName & "' already exists.", adErrObjectExists)
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand("SELECT COUNT(*) FROM sqlite_master WHERE type IN ('view', 'table') AND name = ? COLLATE NOCASE", mcn.SqliteConnection)
+                cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = strName})
+                If CLng(cmd.ExecuteScalar()) > 0 Then Throw New COMException("Object '" & strName & "' already exists.", adErrObjectExists)
+            End Using
             mcn.Execute("CREATE VIEW [" & strName & "] AS " & strSql)
         End Sub
 
