@@ -9,7 +9,7 @@ Imports Aldenor.IO
 ''' shapes on them (VsdParts, VsdPoints), their systems (VsdSystems), the Site Manager areas
 ''' (VsdAreas) and per-project settings (ProjectParameters). DbOpen hands callers a command for
 ''' their own SQL; the scan and the updates here run their SQL with parameters on a connection of
-''' their own.
+''' their own, which makes a missing database when blnCreateIfMissing.
 ''' </summary>
 Public Class ProjectDb
 
@@ -23,7 +23,8 @@ Public Class ProjectDb
   Private mlistScanExceptionFileNames As New List(Of String)
   Private mconnDb As SwDbConnection
   Private mcmdDb As SwDbCommand
-  Private mcnOwn As IDbConnection
+  Private mconnOwn As SwDbConnection
+  Private mcmdOwn As SwDbCommand
   Private mblnIsCurrent As Boolean
   Private mdictParts As Dictionary(Of String, DataRow)
   Private mlistFilesToScan As List(Of String())
@@ -102,8 +103,7 @@ Public Class ProjectDb
     If mconnDb IsNot Nothing Then mconnDb.Close()
     mconnDb = Nothing
     mcmdDb = Nothing
-    If mcnOwn IsNot Nothing Then mcnOwn.Close()
-    mcnOwn = Nothing
+    Released(Nothing)
   End Sub
 
   Public Function DbCompact() As String
@@ -142,7 +142,7 @@ Public Class ProjectDb
       Dim dt As DataTable = ExecuteDataTable("SELECT name FROM sqlite_master WHERE type = 'table' AND name = 'ProjectParameters'", strError)
       If dt Is Nothing Then Return Released(strError)
       If dt.Rows.Count > 0 Then
-        dt = ExecuteDataTable("SELECT ParameterValue FROM ProjectParameters WHERE ParameterName = @p0", strError, "DatabaseVersion")
+        dt = ExecuteDataTable("SELECT ParameterValue FROM ProjectParameters WHERE ParameterName = ?", strError, "DatabaseVersion")
         If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
           Double.TryParse(CStr(dt.Rows(0)(0)), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dblStored)
         End If
@@ -160,8 +160,8 @@ Public Class ProjectDb
           ExecuteOrThrow("DROP VIEW IF EXISTS " & strView.Split(" "c)(2))
           ExecuteOrThrow(strView)
         Next
-        ExecuteOrThrow("DELETE FROM ProjectParameters WHERE ParameterName = @p0", "DatabaseVersion")
-        ExecuteOrThrow("INSERT INTO ProjectParameters (ParameterName, ParameterIndex, ParameterValue) VALUES (@p0, 0, @p1)", _
+        ExecuteOrThrow("DELETE FROM ProjectParameters WHERE ParameterName = ?", "DatabaseVersion")
+        ExecuteOrThrow("INSERT INTO ProjectParameters (ParameterName, ParameterIndex, ParameterValue) VALUES (?, 0, ?)", _
           "DatabaseVersion", dblVersion.ToString(Globalization.CultureInfo.InvariantCulture))
         ExecuteOrThrow("COMMIT")
       End If
@@ -189,50 +189,35 @@ Public Class ProjectDb
 
 #Region " Own connection: SQL with parameters "
 
-  ' The scan and the updates here bind their values as parameters, which the Jet-style command of
-  ' the data library does not take; they run on a connection of their own to the same file.
-  Private Function OwnConnection() As IDbConnection
-    If mcnOwn Is Nothing Then
-      Dim typConnection As Type = Type.GetType("Mono.Data.Sqlite.SqliteConnection, Mono.Data.Sqlite, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756", True)
-      Dim strFile As String = mstrProjectDbFileName.Replace("\"c, Path.DirectorySeparatorChar)
-      mcnOwn = CType(Activator.CreateInstance(typConnection), IDbConnection)
-      mcnOwn.ConnectionString = "Data Source=" & strFile & ";Version=3;"
-      mcnOwn.Open()
+  ' The scan and the updates here bind their values as parameters (? marks) on a connection of
+  ' their own to the same file, so their transactions don't mix with a caller's open command.
+  Private Function OwnCommand() As SwDbCommand
+    If mcmdOwn Is Nothing Then
+      Dim strError As String = String.Empty
+      mconnOwn = New SwDbConnection(mstrProjectDbFileName) With {.CreateIfMissing = mblnCreateIfMissing}
+      mcmdOwn = mconnOwn.Open(strError)
+      If mcmdOwn Is Nothing Then Throw New ApplicationException(strError)
     End If
-    Return mcnOwn
+    Return mcmdOwn
   End Function
 
   ''' <summary>Closes the own connection unless DbOpen holds the database open; hands value on.</summary>
   Private Function Released(ByVal value As Object) As Object
-    If mcmdDb Is Nothing AndAlso mcnOwn IsNot Nothing Then
-      mcnOwn.Close()
-      mcnOwn = Nothing
+    If mcmdDb Is Nothing AndAlso mconnOwn IsNot Nothing Then
+      mconnOwn.Close()
+      mconnOwn = Nothing
+      mcmdOwn = Nothing
     End If
     Return value
   End Function
 
-  Private Function CreateCommand(ByVal strSql As String, ByVal aobjValues() As Object) As IDbCommand
-    Dim cmd As IDbCommand = OwnConnection().CreateCommand()
-    cmd.CommandText = strSql
-    For intIndex As Integer = 0 To aobjValues.Length - 1
-      Dim prm As IDbDataParameter = cmd.CreateParameter()
-      Dim objValue As Object = aobjValues(intIndex)
-      If TypeOf objValue Is Boolean Then objValue = If(CBool(objValue), 1, 0)
-      If TypeOf objValue Is Date Then objValue = FormatDate(CDate(objValue))
-      prm.ParameterName = "@p" & intIndex.ToString
-      prm.Value = If(objValue, DBNull.Value)
-      cmd.Parameters.Add(prm)
-    Next
-    Return cmd
-  End Function
-
   Private Sub ExecuteOrThrow(ByVal strSql As String, ByVal ParamArray aobjValues() As Object)
-    Using cmd As IDbCommand = CreateCommand(strSql, aobjValues)
-      cmd.ExecuteNonQuery()
-    End Using
+    Dim strError As String = String.Empty
+    OwnCommand().ExecuteNonQuery(strSql, strError, aobjValues)
+    If strError <> "" Then Throw New ApplicationException(strError)
   End Sub
 
-  ''' <summary>Runs strSql with @p0, @p1, ... bound to aobjValues; "" or the error text.</summary>
+  ''' <summary>Runs strSql with its ? marks bound to aobjValues; "" or the error text.</summary>
   Friend Function ExecuteNonQuery(ByVal strSql As String, ByVal ParamArray aobjValues() As Object) As String
     Try
       ExecuteOrThrow(strSql, aobjValues)
@@ -245,20 +230,7 @@ Public Class ProjectDb
   Friend Function ExecuteDataTable(ByVal strSql As String, ByRef strError As String, ByVal ParamArray aobjValues() As Object) As DataTable
     strError = String.Empty
     Try
-      Using cmd As IDbCommand = CreateCommand(strSql, aobjValues)
-        Using rdr As IDataReader = cmd.ExecuteReader()
-          Dim dt As New DataTable("Records")
-          For intColumn As Integer = 0 To rdr.FieldCount - 1
-            dt.Columns.Add(rdr.GetName(intColumn), GetType(Object))
-          Next
-          While rdr.Read()
-            Dim aobjRow(rdr.FieldCount - 1) As Object
-            rdr.GetValues(aobjRow)
-            dt.Rows.Add(aobjRow)
-          End While
-          Return dt
-        End Using
-      End Using
+      Return OwnCommand().ExecuteDataTable(strSql, "Records", strError, aobjValues)
     Catch ex As Exception
       strError = ex.Message
       Return Nothing
@@ -266,9 +238,10 @@ Public Class ProjectDb
   End Function
 
   Private Function LastInsertID() As Integer
-    Using cmd As IDbCommand = CreateCommand("SELECT last_insert_rowid()", New Object() {})
-      Return CInt(cmd.ExecuteScalar())
-    End Using
+    Dim strError As String = String.Empty
+    Dim objID As Object = OwnCommand().ExecuteScalar("SELECT last_insert_rowid()", strError)
+    If strError <> "" Then Throw New ApplicationException(strError)
+    Return CInt(objID)
   End Function
 
   Friend Shared Function FormatDate(ByVal dt As Date) As String
@@ -457,11 +430,11 @@ Public Class ProjectDb
         Next
         Dim intFileID As Integer
         If drFile Is Nothing Then
-          ExecuteOrThrow("INSERT INTO VsdFiles (FileName, DisplayOrder, IsFileFound) VALUES (@p0, @p1, 1)", strRelative, intIndex + 1)
+          ExecuteOrThrow("INSERT INTO VsdFiles (FileName, DisplayOrder, IsFileFound) VALUES (?, ?, 1)", strRelative, intIndex + 1)
           intFileID = LastInsertID()
         Else
           intFileID = CInt(drFile("FileID"))
-          ExecuteOrThrow("UPDATE VsdFiles SET FileName = @p0, DisplayOrder = @p1, IsFileFound = 1 WHERE FileID = @p2", strRelative, intIndex + 1, intFileID)
+          ExecuteOrThrow("UPDATE VsdFiles SET FileName = ?, DisplayOrder = ?, IsFileFound = 1 WHERE FileID = ?", strRelative, intIndex + 1, intFileID)
         End If
         Dim blnScanned As Boolean = drFile IsNot Nothing AndAlso Not IsDBNull(drFile("TSLastScanned")) AndAlso _
           FormatDate(DateValue(drFile, "TSFileModified")) = strModified
@@ -529,21 +502,21 @@ Public Class ProjectDb
 
     Try
       If intFileID <= 0 Then
-        Dim dtFile As DataTable = ExecuteDataTable("SELECT FileID, TSFileModified FROM VsdFiles WHERE FileName = @p0", strError, strRelativeFileName)
+        Dim dtFile As DataTable = ExecuteDataTable("SELECT FileID, TSFileModified FROM VsdFiles WHERE FileName = ?", strError, strRelativeFileName)
         If dtFile Is Nothing Then Return strError
         If dtFile.Rows.Count > 0 Then
           intFileID = CInt(dtFile.Rows(0)("FileID"))
           If blnOnlyIfModified AndAlso FormatDate(DateValue(dtFile.Rows(0), "TSFileModified")) = strModified Then Return String.Empty
         Else
-          ExecuteOrThrow("INSERT INTO VsdFiles (FileName, DisplayOrder, IsFileFound) VALUES (@p0, (SELECT IFNULL(MAX(DisplayOrder), 0) + 1 FROM VsdFiles), 1)", strRelativeFileName)
+          ExecuteOrThrow("INSERT INTO VsdFiles (FileName, DisplayOrder, IsFileFound) VALUES (?, (SELECT IFNULL(MAX(DisplayOrder), 0) + 1 FROM VsdFiles), 1)", strRelativeFileName)
           intFileID = LastInsertID()
         End If
       End If
 
       ExecuteOrThrow("BEGIN")
-      ExecuteOrThrow("DELETE FROM VsdPoints WHERE VsdPartID IN (SELECT VsdPartID FROM VsdParts WHERE VsdFileID = @p0)", intFileID)
-      ExecuteOrThrow("DELETE FROM VsdParts WHERE VsdFileID = @p0", intFileID)
-      ExecuteOrThrow("DELETE FROM VsdPages WHERE VsdFileID = @p0", intFileID)
+      ExecuteOrThrow("DELETE FROM VsdPoints WHERE VsdPartID IN (SELECT VsdPartID FROM VsdParts WHERE VsdFileID = ?)", intFileID)
+      ExecuteOrThrow("DELETE FROM VsdParts WHERE VsdFileID = ?", intFileID)
+      ExecuteOrThrow("DELETE FROM VsdPages WHERE VsdFileID = ?", intFileID)
 
       Dim dictSystems As New Dictionary(Of String, Boolean)(StringComparer.OrdinalIgnoreCase)
       Dim listParts As New List(Of Object())
@@ -560,8 +533,8 @@ Public Class ProjectDb
         SavePart(intFileID, aobjPart, dictSystemIDs)
       Next
 
-      ExecuteOrThrow("UPDATE VsdFiles SET IsFileFound = 1, TSFileModified = @p0, TSLastScanned = @p1 WHERE FileID = @p2", strModified, Now, intFileID)
-      If blnSetPagesScanned Then ExecuteOrThrow("UPDATE VsdFiles SET TSPagesLastScanned = @p0 WHERE FileID = @p1", Now, intFileID)
+      ExecuteOrThrow("UPDATE VsdFiles SET IsFileFound = 1, TSFileModified = ?, TSLastScanned = ? WHERE FileID = ?", strModified, Now, intFileID)
+      If blnSetPagesScanned Then ExecuteOrThrow("UPDATE VsdFiles SET TSPagesLastScanned = ? WHERE FileID = ?", Now, intFileID)
       ExecuteOrThrow("COMMIT")
     Catch ex As Exception
       ExecuteNonQuery("ROLLBACK")
@@ -586,8 +559,8 @@ Public Class ProjectDb
     Next
     ExecuteOrThrow("INSERT INTO VsdPages (VsdFileID, VisioPageID, PageIndex, PageName, TBShapeID, PageNumber, PageSystem, PageCount, " & _
       "ProjectName, ProjectNumber, Address1, Address2, Engineer, Architect, Contractor, DesignedBy, DesignedDate, CheckedBy, " & _
-      "CheckedDate, SoftwareBy, SoftwareDate) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, " & _
-      "@p13, @p14, @p15, @p16, @p17, @p18, @p19, @p20)", aobjValues.ToArray)
+      "CheckedDate, SoftwareBy, SoftwareDate) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, " & _
+      "?, ?, ?, ?, ?, ?, ?, ?)", aobjValues.ToArray)
     Dim intPageID As Integer = LastInsertID()
     Dim strPageSystem As String = CStr(aobjValues(6)).Trim
     If strPageSystem <> "" Then dictSystems(strPageSystem & vbTab) = False
@@ -611,21 +584,21 @@ Public Class ProjectDb
   Private Function SaveSystems(ByVal intFileID As Integer, ByVal dictSystems As Dictionary(Of String, Boolean)) As Dictionary(Of String, Integer)
     Dim strError As String = String.Empty
     Dim dictIDs As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
-    Dim dt As DataTable = ExecuteDataTable("SELECT VsdSystemID, System, SubSystem FROM VsdSystems WHERE VsdFileID = @p0", strError, intFileID)
+    Dim dt As DataTable = ExecuteDataTable("SELECT VsdSystemID, System, SubSystem FROM VsdSystems WHERE VsdFileID = ?", strError, intFileID)
     If dt Is Nothing Then Throw New ApplicationException(strError)
     For Each dr As DataRow In dt.Rows
       Dim strKey As String = SwDataRow.GetStringValue(dr, "System", "", "") & vbTab & SwDataRow.GetStringValue(dr, "SubSystem", "", "")
       If dictSystems.ContainsKey(strKey) AndAlso Not dictIDs.ContainsKey(strKey) Then
         dictIDs(strKey) = CInt(dr("VsdSystemID"))
-        ExecuteOrThrow("UPDATE VsdSystems SET IsImpliedSystem = @p0 WHERE VsdSystemID = @p1", dictSystems(strKey), dictIDs(strKey))
+        ExecuteOrThrow("UPDATE VsdSystems SET IsImpliedSystem = ? WHERE VsdSystemID = ?", dictSystems(strKey), dictIDs(strKey))
       Else
-        ExecuteOrThrow("DELETE FROM VsdSystems WHERE VsdSystemID = @p0", dr("VsdSystemID"))
+        ExecuteOrThrow("DELETE FROM VsdSystems WHERE VsdSystemID = ?", dr("VsdSystemID"))
       End If
     Next
     For Each kvp As KeyValuePair(Of String, Boolean) In dictSystems
       If dictIDs.ContainsKey(kvp.Key) Then Continue For
       Dim astrNames() As String = kvp.Key.Split(ControlChars.Tab)
-      ExecuteOrThrow("INSERT INTO VsdSystems (VsdFileID, System, SubSystem, TypicalOf, IsImpliedSystem) VALUES (@p0, @p1, @p2, 1, @p3)", _
+      ExecuteOrThrow("INSERT INTO VsdSystems (VsdFileID, System, SubSystem, TypicalOf, IsImpliedSystem) VALUES (?, ?, ?, 1, ?)", _
         intFileID, astrNames(0), astrNames(1), kvp.Value)
       dictIDs(kvp.Key) = LastInsertID()
     Next
@@ -638,7 +611,7 @@ Public Class ProjectDb
     Dim strShowOnBom As String = dsShape.GetCellStringValue(DsCellNames.Part.ShowOnBom).Trim.ToUpper
     Dim strPoint As String = DsCellNames.Part.PointPrefix
     ExecuteOrThrow("INSERT INTO VsdParts (VsdFileID, VsdPageID, VsdSystemID, ShapeID, BomTag, PartNumber, Description, Mfg, Vendor, " & _
-      "ValvePipingDetail, ShowOnBom, IsDevice) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)", _
+      "ValvePipingDetail, ShowOnBom, IsDevice) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", _
       intFileID, aobjPart(1), dictSystemIDs(CStr(aobjPart(2))), dsShape.Shape.ID, _
       dsShape.GetCellStringValue(DsCellNames.Part.BomTag), dsShape.GetCellStringValue(DsCellNames.Part.PartNumber).Trim, _
       dsShape.GetCellStringValue(DsCellNames.Part.Description), dsShape.GetCellStringValue(DsCellNames.Part.Mfg), _
@@ -649,7 +622,7 @@ Public Class ProjectDb
     While dsShape.CellExists(strPoint & "Name" & intIndex.ToString)
       Dim strIndex As String = intIndex.ToString
       ExecuteOrThrow("INSERT INTO VsdPoints (VsdPartID, PointIndex, IoType, PointName, PointSoftwareTag, PointType, PointPartNumber) " & _
-        "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", intPartID, intIndex, _
+        "VALUES (?, ?, ?, ?, ?, ?, ?)", intPartID, intIndex, _
         dsShape.GetCellStringValue(strPoint & "IoType" & strIndex), dsShape.GetCellStringValue(strPoint & "Name" & strIndex), _
         dsShape.GetCellStringValue(strPoint & "SoftwareTag" & strIndex), dsShape.GetCellIntegerValue(strPoint & "Type" & strIndex), _
         dsShape.GetCellStringValue(strPoint & "PartNumber" & strIndex))
@@ -674,7 +647,7 @@ Public Class ProjectDb
     strError = EnsureDatabaseIsCurrent(DatabaseVersion)
     If strError <> "" Then Return Released(Nothing)
     Dim strRelative As String = mobjSnapshotTreeRoot.MapPhysicalFilePathToRelativeFilePath(visDoc.FullName)
-    Dim dt As DataTable = ExecuteDataTable("SELECT * FROM VsdFiles WHERE FileName = @p0", strError, strRelative)
+    Dim dt As DataTable = ExecuteDataTable("SELECT * FROM VsdFiles WHERE FileName = ?", strError, strRelative)
     If dt Is Nothing Then Return Released(Nothing)
     If strRelative = "" OrElse dt.Rows.Count = 0 Then
       strError = "'" & visDoc.FullName & "' is not in the project database"
@@ -684,7 +657,7 @@ Public Class ProjectDb
   End Function
 
   Public Function UpdateVsdPageScanTimestamp(ByVal intFileID As Integer, ByVal dtTimestamp As Date) As String
-    Return Released(ExecuteNonQuery("UPDATE VsdFiles SET TSPagesLastScanned = @p0 WHERE FileID = @p1", dtTimestamp, intFileID))
+    Return Released(ExecuteNonQuery("UPDATE VsdFiles SET TSPagesLastScanned = ? WHERE FileID = ?", dtTimestamp, intFileID))
   End Function
 
   ''' <summary>
@@ -693,7 +666,7 @@ Public Class ProjectDb
   ''' </summary>
   Public Function UpdateSystemListToVsd(ByVal visDoc As Visio.Document, ByVal intFileID As Integer) As String
     Dim strError As String = String.Empty
-    Dim dt As DataTable = ExecuteDataTable("SELECT DISTINCT System FROM VsdSystems WHERE VsdFileID = @p0 ORDER BY System", strError, intFileID)
+    Dim dt As DataTable = ExecuteDataTable("SELECT DISTINCT System FROM VsdSystems WHERE VsdFileID = ? ORDER BY System", strError, intFileID)
     If dt Is Nothing Then Return Released(strError)
     Dim listSystems As New List(Of String)
     For Each dr As DataRow In dt.Rows
@@ -718,7 +691,7 @@ Public Class ProjectDb
 
   Public Function RenameFileInVsdFileTable(ByVal strOldFullPath As String, ByVal strNewFullPath As String, ByVal strProjectRootPath As String) As String
     Dim objRoot As New ProjectDbSnapshotFolder(strProjectRootPath)
-    Return Released(ExecuteNonQuery("UPDATE VsdFiles SET FileName = @p0 WHERE FileName = @p1", _
+    Return Released(ExecuteNonQuery("UPDATE VsdFiles SET FileName = ? WHERE FileName = ?", _
       objRoot.MapPhysicalFilePathToRelativeFilePath(strNewFullPath), objRoot.MapPhysicalFilePathToRelativeFilePath(strOldFullPath)))
   End Function
 
@@ -732,7 +705,7 @@ Public Class ProjectDb
     For Each dr As DataRow In dt.Rows
       Dim strFileName As String = CStr(dr("FileName"))
       If strFileName.StartsWith(strOld, StringComparison.OrdinalIgnoreCase) Then
-        strError = ExecuteNonQuery("UPDATE VsdFiles SET FileName = @p0 WHERE FileID = @p1", strNew & strFileName.Substring(strOld.Length), dr("FileID"))
+        strError = ExecuteNonQuery("UPDATE VsdFiles SET FileName = ? WHERE FileID = ?", strNew & strFileName.Substring(strOld.Length), dr("FileID"))
         If strError <> "" Then Return Released(strError)
       End If
     Next
@@ -755,8 +728,8 @@ Public Class ProjectDb
   End Function
 
   Public Function UpdateInvensysVendorAndMfgName() As String
-    Dim strError As String = ExecuteNonQuery("UPDATE VsdParts SET Vendor = REPLACE(Vendor, @p0, @p1) WHERE Vendor LIKE '%' || @p0 || '%'", "Invensys", "TAC")
-    If strError = "" Then strError = ExecuteNonQuery("UPDATE VsdParts SET Mfg = REPLACE(Mfg, @p0, @p1) WHERE Mfg LIKE '%' || @p0 || '%'", "Invensys", "TAC")
+    Dim strError As String = ExecuteNonQuery("UPDATE VsdParts SET Vendor = REPLACE(Vendor, ?, ?) WHERE Vendor LIKE '%' || ? || '%'", "Invensys", "TAC", "Invensys")
+    If strError = "" Then strError = ExecuteNonQuery("UPDATE VsdParts SET Mfg = REPLACE(Mfg, ?, ?) WHERE Mfg LIKE '%' || ? || '%'", "Invensys", "TAC", "Invensys")
     Return Released(strError)
   End Function
 
@@ -783,7 +756,7 @@ Public Class ProjectDb
       ByVal pbStatus As ProgressBar, ByVal blnRequired As Boolean) As String
     Dim strError As String = String.Empty
     If Not LoadPartsDatabase(strError) Then Return If(blnRequired, strError, String.Empty)
-    Dim dt As DataTable = ExecuteDataTable("SELECT VsdPartID, PartNumber, Mfg, Vendor FROM VsdParts WHERE @p0 = 0 OR VsdFileID = @p0 ORDER BY VsdPartID", strError, intFileID)
+    Dim dt As DataTable = ExecuteDataTable("SELECT VsdPartID, PartNumber, Mfg, Vendor FROM VsdParts WHERE ? = 0 OR VsdFileID = ? ORDER BY VsdPartID", strError, intFileID, intFileID)
     If dt Is Nothing Then Return strError
     Dim intLast As Integer = If(intMaxCount < 0, dt.Rows.Count, Math.Min(dt.Rows.Count, intSkip + intMaxCount)) - 1
     If pbStatus IsNot Nothing Then pbStatus.Minimum = 0 : pbStatus.Value = 0 : pbStatus.Maximum = Math.Max(intLast - intSkip + 1, 1)
@@ -794,10 +767,10 @@ Public Class ProjectDb
         Dim drDb As DataRow = Nothing
         mdictParts.TryGetValue(SwDataRow.GetStringValue(drPart, "PartNumber", "", ""), drDb)
         If drDb Is Nothing Then
-          ExecuteOrThrow("UPDATE VsdParts SET IsInPartsDatabase = 0 WHERE VsdPartID = @p0", drPart("VsdPartID"))
+          ExecuteOrThrow("UPDATE VsdParts SET IsInPartsDatabase = 0 WHERE VsdPartID = ?", drPart("VsdPartID"))
         Else
-          ExecuteOrThrow("UPDATE VsdParts SET IsInPartsDatabase = 1, Description = @p0, DescriptionShort = @p1, ListPrice = @p2, " & _
-            "Mfg = @p3, Vendor = @p4, PDF = @p5, PdfSubmittal = @p6, PdfInstall = @p7, PdfOther = @p8 WHERE VsdPartID = @p9", _
+          ExecuteOrThrow("UPDATE VsdParts SET IsInPartsDatabase = 1, Description = ?, DescriptionShort = ?, ListPrice = ?, " & _
+            "Mfg = ?, Vendor = ?, PDF = ?, PdfSubmittal = ?, PdfInstall = ?, PdfOther = ? WHERE VsdPartID = ?", _
             SwDataRow.GetStringValue(drDb, "Description", "", ""), SwDataRow.GetStringValue(drDb, "DescriptionShort", "", ""), _
             SwDataRow.GetDoubleValue(drDb, "MfgListPrice", 0, 0), _
             SwDataRow.GetStringValue(drDb, "MfgID", "", SwDataRow.GetStringValue(drPart, "Mfg", "", "")), _

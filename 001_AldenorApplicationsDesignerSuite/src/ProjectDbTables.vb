@@ -85,7 +85,7 @@ Public Class ProjectDbParameterTable
     Dim strValue As String = String.Empty
     Dim swCmd As SwDbCommand = mobjProjectDb.DbOpen(blnWasOpen, strError)
     If swCmd Is Nothing Then Return String.Empty
-    Dim dt As DataTable = mobjProjectDb.ExecuteDataTable("SELECT ParameterValue FROM ProjectParameters WHERE ParameterName = @p0 AND ParameterIndex = @p1", strError, strName, intIndex)
+    Dim dt As DataTable = mobjProjectDb.ExecuteDataTable("SELECT ParameterValue FROM ProjectParameters WHERE ParameterName = ? AND ParameterIndex = ?", strError, strName, intIndex)
     If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then strValue = SwDataRow.GetStringValue(dt.Rows(0), "ParameterValue", "", "")
     mobjProjectDb.DbClose(blnWasOpen)
     Return strValue
@@ -96,9 +96,9 @@ Public Class ProjectDbParameterTable
     Dim strError As String = String.Empty
     Dim swCmd As SwDbCommand = mobjProjectDb.DbOpen(blnWasOpen, strError)
     If swCmd Is Nothing Then Return strError
-    strError = mobjProjectDb.ExecuteNonQuery("DELETE FROM ProjectParameters WHERE ParameterName = @p0 AND ParameterIndex = @p1", strName, intIndex)
+    strError = mobjProjectDb.ExecuteNonQuery("DELETE FROM ProjectParameters WHERE ParameterName = ? AND ParameterIndex = ?", strName, intIndex)
     If strError = "" Then
-      strError = mobjProjectDb.ExecuteNonQuery("INSERT INTO ProjectParameters (ParameterName, ParameterIndex, ParameterValue) VALUES (@p0, @p1, @p2)", strName, intIndex, strValue)
+      strError = mobjProjectDb.ExecuteNonQuery("INSERT INTO ProjectParameters (ParameterName, ParameterIndex, ParameterValue) VALUES (?, ?, ?)", strName, intIndex, strValue)
     End If
     mobjProjectDb.DbClose(blnWasOpen)
     Return strError

@@ -12,10 +12,11 @@ Namespace Aldenor.Data
             mconn = conn
         End Sub
 
-        Public Function ExecuteDataTable(ByVal strSql As String, ByVal strTableName As String, ByRef strError As String) As DataTable
+        ''' <summary>Values given are bound, in order, to the SQL's ? marks.</summary>
+        Public Function ExecuteDataTable(ByVal strSql As String, ByVal strTableName As String, ByRef strError As String, ByVal ParamArray objValues() As Object) As DataTable
             strError = ""
             Try
-                Return SwJetSqlite.ToDataTable(mconn.SqliteConnection, strSql, strTableName)
+                Return SwJetSqlite.ToDataTable(mconn.SqliteConnection, strSql, strTableName, objValues)
             Catch ex As Exception
                 strError = SwJetSqlite.ErrorText(ex)
                 Return Nothing
@@ -45,11 +46,7 @@ Namespace Aldenor.Data
         Public Function ExecuteNonQuery(ByVal strSql As String, ByRef strError As String, ByVal ParamArray objValues() As Object) As Integer
             strError = ""
             Try
-                Using cmd As SqliteCommand = SwJetSqlite.CreateCommand(mconn.SqliteConnection, strSql)
-                    For Each objValue As Object In objValues
-                        If TypeOf objValue Is Date Then objValue = SwJetSqlite.SqliteDate(CDate(objValue))
-                        cmd.Parameters.Add(New SqliteParameter With {.Value = If(objValue, DBNull.Value)})
-                    Next
+                Using cmd As SqliteCommand = SwJetSqlite.CreateCommand(mconn.SqliteConnection, strSql, objValues)
                     Return cmd.ExecuteNonQuery()
                 End Using
             Catch ex As Exception

@@ -14,6 +14,8 @@ Namespace Aldenor.Data
         Public Property UserID As String = ""
         Public Property Password As String = ""
         Public Property MdwFile As String = ""
+        ''' <summary>Open makes a missing database file as an empty database.</summary>
+        Public Property CreateIfMissing As Boolean
 
         ''' <summary>A database file, or an OLE DB connection string naming one in Data Source.</summary>
         Public Sub New(ByVal strFileOrConnection As String)
@@ -78,7 +80,7 @@ Namespace Aldenor.Data
             ElseIf SwExcelWorkbookTables.IsWorkbook(mstrFileName) Then
                 mcn = SwExcelWorkbookTables.Open(mstrFileName)
             Else
-                mcn = SwJetSqlite.OpenFile(mstrFileName)
+                mcn = SwJetSqlite.OpenFile(mstrFileName, CreateIfMissing)
             End If
         End Sub
 

@@ -53,14 +53,14 @@ Namespace Aldenor.Data
             Return Path.Combine(LocalPath(strFolder), strCatalog & ".db")
         End Function
 
-        ''' <summary>Opens an existing database file; a missing file is an error, as with Jet.</summary>
-        Friend Shared Function OpenFile(ByVal strFile As String) As SqliteConnection
+        ''' <summary>Opens an existing database file; a missing file is an error, as with Jet, unless blnCreate (an empty database).</summary>
+        Friend Shared Function OpenFile(ByVal strFile As String, Optional ByVal blnCreate As Boolean = False) As SqliteConnection
             RegisterFunctions()
             Dim strLocal As String = LocalPath(strFile)
-            If Not File.Exists(strLocal) Then
+            If Not blnCreate AndAlso Not File.Exists(strLocal) Then
                 Throw New FileNotFoundException("Could not find file '" & strFile & "'.", strFile)
             End If
-            Return OpenConnection("Data Source=" & strLocal & ";Version=3;FailIfMissing=True;")
+            Return OpenConnection("Data Source=" & strLocal & ";Version=3;FailIfMissing=" & (Not blnCreate).ToString & ";")
         End Function
 
         ''' <summary>An empty database in memory (the tables of an Excel workbook).</summary>
@@ -135,16 +135,22 @@ Namespace Aldenor.Data
             Return dt.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
         End Function
 
-        Friend Shared Function CreateCommand(ByVal cn As SqliteConnection, ByVal strSql As String) As SqliteCommand
+        ''' <summary>A command for strSql; values given are bound, in order, to its ? marks (dates as stored here, booleans 0/1).</summary>
+        Friend Shared Function CreateCommand(ByVal cn As SqliteConnection, ByVal strSql As String, ByVal ParamArray objValues() As Object) As SqliteCommand
             Dim cmd As SqliteCommand = cn.CreateCommand()
             cmd.CommandText = ToSqlite(strSql)
+            For Each objValue As Object In objValues
+                If TypeOf objValue Is Date Then objValue = SqliteDate(CDate(objValue))
+                If TypeOf objValue Is Boolean Then objValue = If(CBool(objValue), 1, 0)
+                cmd.Parameters.Add(New SqliteParameter With {.Value = If(objValue, DBNull.Value)})
+            Next
             Return cmd
         End Function
 
-        ''' <summary>Runs a query into a DataTable named as Jet names its columns.</summary>
-        Friend Shared Function ToDataTable(ByVal cn As SqliteConnection, ByVal strSql As String, ByVal strTableName As String) As DataTable
+        ''' <summary>Runs a query (values bound to its ? marks) into a DataTable named as Jet names its columns.</summary>
+        Friend Shared Function ToDataTable(ByVal cn As SqliteConnection, ByVal strSql As String, ByVal strTableName As String, ByVal ParamArray objParameters() As Object) As DataTable
             Dim dt As New DataTable(If(strTableName, ""))
-            Using cmd As SqliteCommand = CreateCommand(cn, strSql)
+            Using cmd As SqliteCommand = CreateCommand(cn, strSql, objParameters)
                 Using rdr As SqliteDataReader = cmd.ExecuteReader()
                     Dim intCount As Integer = rdr.FieldCount
                     Dim strNames(intCount - 1) As String
