@@ -11,9 +11,15 @@ Public Class DsUcFormCioModuleOrder
   Private mlistModules As New List(Of DsShape)
 
   Public Sub Initialize(ByVal visController As Visio.Shape)
+    LoadModules(visController.Shapes.Cast(Of Visio.Shape))
+  End Sub
+
+  ''' <summary>Lists the shapes of colShapes that carry the ModuleOrder cell, in that order.</summary>
+  Protected Sub LoadModules(ByVal colShapes As IEnumerable(Of Visio.Shape))
     mlistModules.Clear()
-    For Each visShape As Visio.Shape In visController.Shapes
-      AddModule(visShape)
+    For Each visShape As Visio.Shape In colShapes
+      Dim ds As New DsShape(visShape)
+      If ds.CellExists(ModuleOrderCellName) Then mlistModules.Add(ds)
     Next
     mlistModules.Sort(Function(a As DsShape, b As DsShape) a.GetCellIntegerValue(ModuleOrderCellName).CompareTo(b.GetCellIntegerValue(ModuleOrderCellName)))
     lbxModules.Items.Clear()
@@ -21,11 +27,6 @@ Public Class DsUcFormCioModuleOrder
       lbxModules.Items.Add(ModuleText(ds))
     Next
     If lbxModules.Items.Count > 0 Then lbxModules.SelectedIndex = 0
-  End Sub
-
-  Private Sub AddModule(ByVal visShape As Visio.Shape)
-    Dim ds As New DsShape(visShape)
-    If ds.CellExists(ModuleOrderCellName) Then mlistModules.Add(ds)
   End Sub
 
   Private Shared Function ModuleText(ByVal ds As DsShape) As String
