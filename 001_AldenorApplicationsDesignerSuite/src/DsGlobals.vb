@@ -73,6 +73,17 @@ Partial Public Class DsGlobals
         Return GetProjectDbConnection().Open(strError)
     End Function
 
+    ''' <summary>The project's systems (from the project database), by name; none when it can't be read.</summary>
+    Public Function GetProjectSystemNames() As String()
+        Dim strError As String = String.Empty
+        Dim cmd As SwDbCommand = GetProjectDbCommand(strError)
+        If cmd Is Nothing Then Return New String() {}
+        Dim dt As DataTable = cmd.ExecuteDataTable("SELECT DISTINCT System FROM VsdSystems ORDER BY System", "Systems", strError)
+        cmd.CloseConnection()
+        If dt Is Nothing Then Return New String() {}
+        Return dt.Rows.Cast(Of DataRow).Select(Function(dr) SwDataRow.GetStringValue(dr, "System", "", "")).ToArray()
+    End Function
+
     Public Function GetPartsDbConnection() As SwDbConnection
         Return New SwDbConnection(Application.PartsDatabasePath)
     End Function

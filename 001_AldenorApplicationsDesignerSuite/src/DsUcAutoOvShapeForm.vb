@@ -15,7 +15,7 @@ Public Class DsUcAutoOvShapeForm
 
   Public Sub Initialize(ByVal visShape As Visio.Shape, ByVal objGlobals As DsGlobals)
     mdsShape = New DsShape(visShape)
-    LoadSystemChoices(objGlobals)
+    cbxSystem.Items.AddRange(objGlobals.GetProjectSystemNames())
     txtBomTag.Text = mdsShape.GetCellStringValue(DsCellNames.Part.BomTag)
     cbxSystem.Text = mdsShape.GetCellStringValue(DsCellNames.Part.System)
     cbxOverrideType.Items.AddRange(New Object() {"Hand-Off-Auto", "Off-Auto", "Hand-Auto"})
@@ -24,21 +24,6 @@ Public Class DsUcAutoOvShapeForm
     cbxOverrideDefault.Items.AddRange(New Object() {"Auto", "Off", "Hand"})
     cbxOverrideDefault.Text = mdsShape.GetCellStringValue(OverrideDefaultCellName)
     If cbxOverrideDefault.Text = "" Then cbxOverrideDefault.SelectedIndex = 0
-  End Sub
-
-  ''' <summary>
-  ''' The project's systems (from the project database) as the choices for the shape's system.
-  ''' </summary>
-  Private Sub LoadSystemChoices(ByVal objGlobals As DsGlobals)
-    Dim strError As String = String.Empty
-    Dim cmd As SwDbCommand = objGlobals.GetProjectDbCommand(strError)
-    If cmd Is Nothing Then Exit Sub
-    Dim dt As DataTable = cmd.ExecuteDataTable("SELECT DISTINCT System FROM VsdSystems ORDER BY System", "Systems", strError)
-    cmd.CloseConnection()
-    If dt Is Nothing Then Exit Sub
-    For Each dr As DataRow In dt.Rows
-      cbxSystem.Items.Add(SwDataRow.GetStringValue(dr, "System", "", ""))
-    Next
   End Sub
 
   Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
