@@ -2,6 +2,8 @@ Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.Licensing
 Imports System.Windows.Forms
 
+<Assembly: StartInApplicationFolder>
+
 ' What the tests share: the start behind the licence as Main does it, a project made from the
 ' Default Profile as File > New Project makes it, the main window, and driving a modal dialog.
 Friend Module TestHost
@@ -11,7 +13,11 @@ Friend Module TestHost
     End Function
 
     ' gDsGlobals as Main sets it up, then a licensed LicenseInfo set by the test's own call.
+    ' Forms an earlier test left open are disposed first, so their timers can't act on this one.
     Public Function StartBehindLicence(ByVal ParamArray strCmdArgs() As String) As DsGlobals
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            frm.Dispose()
+        Next
         modMain.gstrCmdArgs = strCmdArgs
         modMain.gDsGlobals = New DsGlobals(True)
         DsGlobals.Current = gDsGlobals
@@ -51,7 +57,7 @@ Friend Module TestHost
 
     ' Raises a menu's Popup, which sets the items' Enabled and Visible as the user would see them.
     Public Sub Popup(ByVal mnu As Menu)
-        GetType(MenuItem).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
+        mnu.GetType().GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
     End Sub
 
     ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop),
@@ -70,4 +76,85 @@ Friend Module TestHost
         tmr.Dispose()
     End Sub
 
+    ' Calls a handler of the form that no menu item can reach (label edits, key presses) as the control raises it.
+    Public Sub Raise(ByVal frm As Form, ByVal strHandler As String, ByVal e As EventArgs)
+        frm.GetType().GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {frm, e})
+    End Sub
+
 End Module
+
+' Each test begins in the application folder, where Main leaves the current folder (an earlier test
+' that opened a project left it in that project's folder, and the profiles name files relative to it).
+<AttributeUsage(AttributeTargets.Assembly)>
+Friend Class StartInApplicationFolderAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub Before(ByVal methodUnderTest As Reflection.MethodInfo)
+        Directory.SetCurrentDirectory(AppPath())
+    End Sub
+End Class
+
+' Answers the message boxes shown while it lives with the button named (OK, Yes, Cancel...) and keeps their texts.
+Friend Class MessageBoxAnswer
+    Implements IDisposable
+
+    Private WithEvents mtmr As New Timer With {.Interval = 100}
+    Private ReadOnly mstrButton As String
+    Public ReadOnly Texts As New List(Of String)
+
+    Public Sub New(ByVal strButton As String)
+        mstrButton = strButton
+        mtmr.Start()
+    End Sub
+
+    Private Sub mtmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr.Tick
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
+                Const PRIVATE_FIELD As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Texts.Add(CStr(frm.GetType().GetField("msgbox_text", PRIVATE_FIELD).GetValue(frm)))
+                Dim btns() As Button = CType(frm.GetType().GetField("buttons", PRIVATE_FIELD).GetValue(frm), Button())
+                btns.First(Function(btn) btn IsNot Nothing AndAlso btn.Text.Replace("&", "") = mstrButton).PerformClick()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mtmr.Dispose()
+    End Sub
+End Class
+
+' Answers the file dialogs shown while it lives (the open or save dialog of SwFile) with a full path each.
+Friend Class FileDialogAnswer
+    Implements IDisposable
+
+    Private WithEvents mtmr As New Timer With {.Interval = 100}
+    Private ReadOnly mqueFiles As Queue(Of String)
+
+    Public Sub New(ByVal ParamArray strFiles() As String)
+        mqueFiles = New Queue(Of String)(strFiles)
+        mtmr.Start()
+    End Sub
+
+    Private Sub mtmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr.Tick
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If frm.GetType().Name = "DialogForm" AndAlso frm.Visible AndAlso mqueFiles.Count > 0 Then
+                Dim ctls As List(Of Control) = AllControls(frm)
+                ctls.OfType(Of ComboBox).First(Function(cbo) cbo.DropDownStyle = ComboBoxStyle.DropDown).Text = mqueFiles.Dequeue()
+                ctls.OfType(Of Button).First(Function(btn) btn.Text = "Open" OrElse btn.Text = "Save").PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Shared Function AllControls(ByVal ctlParent As Control) As List(Of Control)
+        Dim ctls As New List(Of Control)
+        For Each ctl As Control In ctlParent.Controls
+            ctls.Add(ctl)
+            ctls.AddRange(AllControls(ctl))
+        Next
+        Return ctls
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mtmr.Dispose()
+    End Sub
+End Class
