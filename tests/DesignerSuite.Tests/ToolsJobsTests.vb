@@ -5,16 +5,6 @@ Imports Aldenor.Applications.DesignerSuite
 ' Jobs J28-J40: the Tools menu's handlers on the main window, opened behind the licence on a
 ' project from the Default Profile with two stand-in drawings (systems AHU-1 and AHU-2).
 Public Class ToolsJobsTests
-    Implements IDisposable
-
-    Private mfrm As frmProjectExplorer
-
-    ' The main window goes without its closing steps (they write the INI); ProjectOpen's change of
-    ' directory is undone, as the next test's start expects the application folder.
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If mfrm IsNot Nothing Then mfrm.Dispose()
-        Directory.SetCurrentDirectory(AppPath())
-    End Sub
 
     ' A drawing page with a title block (cells of Templates\Drawings\BlankDrawing.vst, B22 = the
     ' page's system) and part shapes with part numbers from the shipped parts database.
@@ -33,16 +23,16 @@ Public Class ToolsJobsTests
     End Sub
 
     ' The project with 01Drawings\AHU-1.vsd and AHU-2.vsd, opened in the main window as Main opens it.
-    Private Function OpenProject(ByVal strName As String) As frmProjectExplorer
+    Private Shared Function OpenProject(ByVal strName As String) As frmProjectExplorer
         StartBehindLicence()
         Dim strDs2 As String = NewProject(strName)
         Dim strDrawings As String = Path.Combine(Path.GetDirectoryName(strDs2), "01Drawings")
         WriteDrawing(Path.Combine(strDrawings, "AHU-1.vsd"), "AHU-1", "7", "VB-7213-0-4-04", "MA-418")
         WriteDrawing(Path.Combine(strDrawings, "AHU-2.vsd"), "AHU-2", "3", "B215+LF24-SR", "TS-5711-850")
         StartBehindLicence(strDs2)
-        mfrm = OpenMainWindow()
+        Dim frm As frmProjectExplorer = OpenMainWindow()
         Assert.True(gDsGlobals.Project.IsProjectOpen)
-        Return mfrm
+        Return frm
     End Function
 
     ' A title-block cell's value (the formula's quoted text) on the first page of a saved drawing.
