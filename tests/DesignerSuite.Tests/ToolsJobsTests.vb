@@ -46,11 +46,16 @@ Public Class ToolsJobsTests
         Return Path.Combine(Path.GetDirectoryName(gDsGlobals.Project.Ds2FileFullPath), "01Drawings")
     End Function
 
+    ' Checks a tree's root as the user's click does (its AfterCheck handlers ignore checks made by code).
+    Private Shared Sub CheckRoot(ByVal tv As TreeView)
+        tv.Nodes(0).Checked = True
+        GetType(TreeView).GetMethod("OnAfterCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(tv, New Object() {New TreeViewEventArgs(tv.Nodes(0), TreeViewAction.ByMouse)})
+    End Sub
+
     ' Checks every file in the file selector (its root) and presses OK, as the user does.
     Private Shared Sub SelectAllFiles(ByVal dlg As frmVsdSelector)
-        dlg.tvVsdFiles.Nodes(0).Checked = True
-        GetType(TreeView).GetMethod("OnAfterCheck", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-            .Invoke(dlg.tvVsdFiles, New Object() {New TreeViewEventArgs(dlg.tvVsdFiles.Nodes(0), TreeViewAction.ByMouse)})
+        CheckRoot(dlg.tvVsdFiles)
         dlg.btnOK.PerformClick()
     End Sub
 
@@ -130,6 +135,29 @@ Public Class ToolsJobsTests
         Assert.Equal({"2", "7", "P-30", "J30"}, {"Prop.B1", "Prop.B2", "Prop.B10", "Prop.B9"}.Select(Function(strCell) TitleBlockCell(strFile, strCell)).ToArray)
         Assert.Equal("1", TitleBlockCell(Path.Combine(DrawingsFolder(), "AHU-2.vsd"), "Prop.B1"))
         Assert.Equal({"1|Page-1", "2|Controls"}, Rows("SELECT * FROM VsdPages ORDER BY PageNumber").Select(Function(dr) dr("PageNumber") & "|" & dr("PageName")).ToArray)
+    End Sub
+
+    ' J31: Print with nothing checked only warns; with all pages checked, in page number order,
+    ' each page is printed through the Visio stand-in to the default printer (Temp\print-spool.txt).
+    <Fact>
+    Public Sub J31_PrintManagerPrintsThePagesInPageNumberOrder()
+        Dim frm As frmProjectExplorer = OpenProject("J31")
+        Dim strSpool As String = AppPath() & "Temp\print-spool.txt"
+        If File.Exists(strSpool) Then File.Delete(strSpool)
+        Dim objAnswer As New MessageBoxAnswer("OK")
+        WhileShown(Of frmPrintManager)(
+            Sub(dlg)
+                dlg.btnPrintSelected.PerformClick()
+                CheckRoot(dlg.tvPrintManager)
+                dlg.optPrintOrderByPageNumber.Checked = True
+                dlg.btnPrintSelected.PerformClick()
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsPrintManager.PerformClick())
+        objAnswer.Dispose()
+
+        Assert.Equal({"There are no pages selected to print", "Printing Complete."}, objAnswer.Texts.ToArray)
+        Assert.Equal({"AHU-2.vsd" & vbTab & "Page-1" & vbTab & "(default printer)", "AHU-1.vsd" & vbTab & "Page-1" & vbTab & "(default printer)"}, _
+            File.ReadAllLines(strSpool).Select(Function(strLine) strLine.Substring(strLine.LastIndexOfAny({"\"c, "/"c}) + 1)).ToArray)
     End Sub
 
 End Class
