@@ -160,4 +160,23 @@ Public Class ToolsJobsTests
             File.ReadAllLines(strSpool).Select(Function(strLine) strLine.Substring(strLine.LastIndexOfAny({"\"c, "/"c}) + 1)).ToArray)
     End Sub
 
+    ' J32: a revision note added to all files' pages goes into the first free revision slot of
+    ' each title block (note B11, date B16) in the saved drawings.
+    <Fact>
+    Public Sub J32_RevisionNotesAreAddedToTheTitleBlocks()
+        Dim frm As frmProjectExplorer = OpenProject("J32")
+        Using objAnswer As New MessageBoxAnswer("OK")
+            WhileShown(Of frmRevisionNotes)(
+                Sub(dlg)
+                    dlg.txtRevisionText.Text = "Issued for bid"
+                    dlg.dtpRevisionDate.Value = #3/4/2026#
+                    dlg.btnOK.PerformClick()
+                End Sub, Sub() WhileShown(Of frmVsdSelector)(AddressOf SelectAllFiles, Sub() frm.mnuToolsRevisionNotes.PerformClick()))
+            Assert.Equal({"The Drawing Files have been Updated"}, objAnswer.Texts.ToArray)
+        End Using
+        For Each strFile As String In {"AHU-1.vsd", "AHU-2.vsd"}
+            Assert.Equal({"Issued for bid", "03/04/26", ""}, {"Prop.B11", "Prop.B16", "Prop.B12"}.Select(Function(strCell) TitleBlockCell(Path.Combine(DrawingsFolder(), strFile), strCell)).ToArray)
+        Next
+    End Sub
+
 End Class
