@@ -95,7 +95,8 @@ Friend Class frmTableOfContents
 		cbxFormatString.Items.Add("&s&tPage &p")
 		cbxFormatString.Items.Add("&s&tPage &p of &P")
 
-		LoadAndScanTocDocument()
+		' The drawing is found on the first activation; only one already chosen is read here.
+		If TocVsdRelativePath <> "" Then LoadAndScanTocDocument()
 		cbxFormatString.Text = "&s&tPage &p"
 		lbxNumberOfColumns.Text = "2"
 	End Sub

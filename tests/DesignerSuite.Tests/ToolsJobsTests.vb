@@ -6,6 +6,8 @@ Imports Aldenor.Applications.DesignerSuite
 ' project from the Default Profile with two stand-in drawings (systems AHU-1 and AHU-2).
 Public Class ToolsJobsTests
 
+    Private Shared mstrRoot As String
+
     ' A drawing page with a title block (cells of Templates\Drawings\BlankDrawing.vst, B22 = the
     ' page's system) and part shapes with part numbers from the shipped parts database.
     Private Shared Sub WriteDrawing(ByVal strFile As String, ByVal strSystem As String, ByVal strPageNumber As String, ByVal ParamArray astrParts() As String)
@@ -26,7 +28,8 @@ Public Class ToolsJobsTests
     Private Shared Function OpenProject(ByVal strName As String) As frmProjectExplorer
         StartBehindLicence()
         Dim strDs2 As String = NewProject(strName)
-        Dim strDrawings As String = Path.Combine(Path.GetDirectoryName(strDs2), "01Drawings")
+        mstrRoot = Path.GetDirectoryName(strDs2)
+        Dim strDrawings As String = DrawingsFolder()
         WriteDrawing(Path.Combine(strDrawings, "AHU-1.vsd"), "AHU-1", "7", "VB-7213-0-4-04", "MA-418")
         WriteDrawing(Path.Combine(strDrawings, "AHU-2.vsd"), "AHU-2", "3", "B215+LF24-SR", "TS-5711-850")
         StartBehindLicence(strDs2)
@@ -35,15 +38,16 @@ Public Class ToolsJobsTests
         Return frm
     End Function
 
-    ' A title-block cell's value (the formula's quoted text) on the first page of a saved drawing.
-    Private Shared Function TitleBlockCell(ByVal strFile As String, ByVal strCell As String) As String
+    ' A title-block cell's value (the formula's quoted text) on the first page of a saved drawing
+    ' (or the cell of the shape named).
+    Private Shared Function TitleBlockCell(ByVal strFile As String, ByVal strCell As String, Optional ByVal strShape As String = "Title Block") As String
         Dim xPage As Xml.Linq.XElement = Xml.Linq.XDocument.Load(strFile).Root.Element("Pages").Element("Page")
-        Return xPage.Element("Shape").Elements("Cell").Single(Function(x) x.@N = strCell).@F.Trim(""""c)
+        Return xPage.Elements("Shape").First(Function(x) x.@Name = strShape).Elements("Cell").Single(Function(x) x.@N = strCell).@F.Trim(""""c)
     End Function
 
     ' The drawings' folder of the open project.
     Private Shared Function DrawingsFolder() As String
-        Return Path.Combine(Path.GetDirectoryName(gDsGlobals.Project.Ds2FileFullPath), "01Drawings")
+        Return Path.Combine(mstrRoot, "01Drawings")
     End Function
 
     ' Checks a tree's root as the user's click does (its AfterCheck handlers ignore checks made by code).
@@ -177,6 +181,32 @@ Public Class ToolsJobsTests
         For Each strFile As String In {"AHU-1.vsd", "AHU-2.vsd"}
             Assert.Equal({"Issued for bid", "03/04/26", ""}, {"Prop.B11", "Prop.B16", "Prop.B12"}.Select(Function(strCell) TitleBlockCell(Path.Combine(DrawingsFolder(), strFile), strCell)).ToArray)
         Next
+    End Sub
+
+    ' J33: the first run creates the TOC drawing from the TOC template (save dialog in the project
+    ' tree); Update writes all pages, by page number, into its TOC shape, saves it and keeps its path in ProjDB.
+    <Fact>
+    Public Sub J33_TableOfContentsDrawingIsMadeAndFilled()
+        Dim frm As frmProjectExplorer = OpenProject("J33")
+        Dim objAnswer As New MessageBoxAnswer("OK")
+        WhileShown(Of frmTableOfContents)(
+            Sub(dlg)
+                ' Activation (which Xvfb without a window manager never gives) finds the drawing.
+                GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dlg, New Object() {EventArgs.Empty})
+                dlg.txtProjectNumber.Text = "P-33"
+                dlg.cbxFormatString.Text = "&s&tPage &p"
+                dlg.btnSelectAll.PerformClick()
+                dlg.btnUpdate.PerformClick()
+                dlg.btnClose.PerformClick()
+            End Sub, Sub() WhileShown(Of frmProjectTreeFileOpenSave)(Sub(dlgSave) dlgSave.btnOK.PerformClick(),
+                Sub() WhileShown(Of frmVsdSelector)(AddressOf SelectAllFiles, Sub() frm.mnuToolsTableOfContents.PerformClick())))
+
+        Assert.Empty(objAnswer.Texts)
+        objAnswer.Dispose()
+        Dim strToc As String = Path.Combine(mstrRoot, "Table of Contents.vsd")
+        Assert.Equal("P-33", TitleBlockCell(strToc, "Prop.ProjectNumber", "Table of Contents"))
+        Assert.Equal("AHU-2" & vbTab & "Page 3" & vbTab & "AHU-1" & vbTab & "Page 7" & vbTab & vbCrLf, TitleBlockCell(strToc, "Prop.TOC", "Table of Contents"))
+        Assert.Equal("Table of Contents.vsd", Rows("SELECT * FROM ProjectParameters WHERE ParameterName = 'TocVsdRelativePath'").Single()("ParameterValue"))
     End Sub
 
 End Class
