@@ -209,4 +209,21 @@ Public Class ToolsJobsTests
         Assert.Equal("Table of Contents.vsd", Rows("SELECT * FROM ProjectParameters WHERE ParameterName = 'TocVsdRelativePath'").Single()("ParameterValue"))
     End Sub
 
+    ' J35: with the project's valve schedule selected, the legend is made as a copy of the
+    ' ValveDetails template in the save dialog's folder, headed with the project name.
+    <Fact>
+    Public Sub J35_ValveLegendDrawingIsMadeFromTheTemplate()
+        Dim frm As frmProjectExplorer = OpenProject("J35")
+        File.Copy(AppPath() & "Templates\Schedules\Valve Schedule.xls", Path.Combine(mstrRoot, "02Schedules", "Valve Schedule.xls"))
+        Popup(frm.mnuTools)
+        Assert.True(frm.mnuToolsValveLegend.Enabled)
+        Using objAnswer As New MessageBoxAnswer("Yes")
+            WhileShown(Of frmProjectTreeFileOpenSave)(Sub(dlgSave) dlgSave.btnOK.PerformClick(),
+                Sub() WhileShown(Of frmVsdSelector)(AddressOf SelectAllFiles, Sub() frm.mnuToolsValveLegend.PerformClick()))
+            Assert.Equal({"Do you wish to include the system names under each piping detail?"}, objAnswer.Texts.ToArray)
+        End Using
+        Dim strLegend As String = Directory.GetFiles(mstrRoot, "Valve Legend.vsd", SearchOption.AllDirectories).Single
+        Assert.Equal("J35", TitleBlockCell(strLegend, "User.JobName", "Sheet.1"))
+    End Sub
+
 End Class
