@@ -66,29 +66,6 @@ Public Class ExcelTests
     End Sub
 
     <Fact>
-    Public Sub ReportDefinitionGivesRecordSourceAndFiltersAsTheReportingEngineReadsThem()
-        Dim dseRpt As New DseReport
-        dseRpt.TemplateFileName = Path.Combine(mstrApp, "Reports\Part Index.xls")
-        dseRpt.LoadTemplate(Nothing)
-        Dim xnRoot As DseXNode = dseRpt.GetSection("X").Root
-        Dim xnSource As DseXNode = xnRoot.GetNodeByName("RecordSource")
-        Assert.Equal("<RecordSource>", xnSource.Name)
-        Assert.Equal("FROM qryDsrePartIndex", xnSource.Children.Cast(Of DseXNode).Single(Function(x) x.Name = "From").Value)
-        Assert.Equal("", xnSource.Children.Cast(Of DseXNode).Single(Function(x) x.Name = "Where").Value)
-        Assert.Equal("D", xnRoot.GetNodeByName("Field").Children.Cast(Of DseXNode).Single(Function(x) x.Name = "SourceType").Value)
-
-        Dim strCache As String = Path.Combine(Path.GetTempPath(), "Part Index.xml")
-        Assert.Equal("", xnRoot.WriteToXmlFile(strCache))
-        Dim strErr As String = Nothing
-        Dim xnCached As DseXNode = DseXNode.LoadFromXmlFile(strCache, strErr)
-        Assert.Equal("", strErr)
-        Assert.Equal("<Queries>", xnCached.Children(2).Name)
-        Assert.Equal("qryDsrePartIndex", xnCached.Children(2).Children(1).Children(1).Value)
-        dseRpt.xlTemplate.Application.Quit()
-        File.Delete(strCache)
-    End Sub
-
-    <Fact>
     Public Sub CsvReportBecomesOneFormattedSheetSavedAsWorkbook()
         Dim strError As String = ""
         Directory.CreateDirectory(Path.Combine(mstrApp, "Temp"))

@@ -1,6 +1,7 @@
 Imports System.Data
 Imports System.Windows.Forms
 Imports Aldenor.Applications.DesignerSuite
+Imports Excel = Microsoft.Office.Interop.Excel
 
 ' Jobs J28-J40: the Tools menu's handlers on the main window, opened behind the licence on a
 ' project from the Default Profile with two stand-in drawings (systems AHU-1 and AHU-2).
@@ -224,6 +225,35 @@ Public Class ToolsJobsTests
         End Using
         Dim strLegend As String = Directory.GetFiles(mstrRoot, "Valve Legend.vsd", SearchOption.AllDirectories).Single
         Assert.Equal("J35", TitleBlockCell(strLegend, "User.JobName", "Sheet.1"))
+    End Sub
+
+    ' The workbook a report left open in the Excel stand-in (closed here): its first sheet's cells
+    ' from row intFirst, columns 1 to intColumns joined by "|", up to the first empty row.
+    Private Shared Function OpenedReport(ByVal intFirst As Integer, ByVal intColumns As Integer) As String()
+        Dim xlApp As Excel.Application = Excel.Application.GetRunningInstances(False).Single(Function(a) a.Visible)
+        Dim ws As Excel.Worksheet = xlApp.Workbooks(1).Worksheets(1)
+        Dim listRows As New List(Of String)
+        While ws.Cells(intFirst + listRows.Count, 1).Text <> ""
+            Dim intRow As Integer = intFirst + listRows.Count
+            listRows.Add(String.Join("|", Enumerable.Range(1, intColumns).Select(Function(intCol) ws.Cells(intRow, intCol).Text)))
+        End While
+        xlApp.Quit()
+        Return listRows.ToArray
+    End Function
+
+    ' J36: the Part Index report over all files rebuilds the part index from the scanned parts and
+    ' fills a workbook from its template, one line per part with its pages.
+    <Fact>
+    Public Sub J36_ReportingEngineFillsThePartIndexWorkbook()
+        Dim frm As frmProjectExplorer = OpenProject("J36")
+        WhileShown(Of frmDsreReporting)(
+            Sub(dlg)
+                dlg.optSelectAll.Checked = True
+                dlg.lbxReports.SelectedItem = "Part Index"
+                dlg.btnRunReport.PerformClick()
+                dlg.btnClose.PerformClick()
+            End Sub, Sub() frm.mnuToolsDsre.PerformClick())
+        Assert.Equal({"B215+LF24-SR|3|Valve assembly, 1/2 in. with LF24-SR|BEL", "MA-418|7|Actuator, 2-position, 24 Vac, spring return|TAC"}, OpenedReport(5, 4).Take(2).ToArray)
     End Sub
 
 End Class
