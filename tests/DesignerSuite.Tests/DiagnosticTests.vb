@@ -27,10 +27,15 @@ Public Class DiagnosticTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As frmProjectExplorer In Application.OpenForms.OfType(Of frmProjectExplorer).ToList()
+            If gDsGlobals.Project.IsProjectOpen Then frm.mnuFileCloseProject.PerformClick()
+            frm.Close()
+        Next
         mtmr.Dispose()
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             frm.Dispose()
         Next
+        Directory.SetCurrentDirectory(mstrApp)
     End Sub
 
     ' Message boxes are read and answered with button mintButton (0: OK); other modal dialogs get the
