@@ -119,15 +119,14 @@ Public Class DiagnosticTests
         GetType(DsForDrawings).GetField("mvisApplication", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
     End Sub
 
-    ' A drawing of one page open in the Visio stand-in, loaded as the drawing program loads it
-    ' (DsForDrawings.Document_OnLoad with a project of the shipped template).
+    ' A drawing of one page in a project made from the Default Profile, open in the Visio stand-in and
+    ' loaded as the drawing program loads it (DsForDrawings.Document_OnLoad).
     Private Function OpenDrawing(ByVal strShapesXml As String) As Visio.Document
-        Dim strFolder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-        Directory.CreateDirectory(strFolder)
-        File.Copy(mstrApp & "Templates\Databases\Project Explorer.mdb", Path.Combine(strFolder, "Plant.ds2"))
-        File.WriteAllText(Path.Combine(strFolder, "Plans.vsd"), "<VisioDocument><Masters/><Pages><Page ID=""0"" Name=""Page-1"">" & strShapesXml & "</Page></Pages></VisioDocument>")
-        Dim visDoc As Visio.Document = New Visio.Application().Documents.Open(Path.Combine(strFolder, "Plans.vsd"))
-        Call New DsForDrawings().Document_OnLoad(visDoc, Path.Combine(strFolder, "Plant.ds2"), mstrApp, mstrApp & "Db\Parts.mdb")
+        Dim strDs2 As String = NewProject("DiagnosticDrawing")
+        Dim strFile As String = Path.Combine(Path.GetDirectoryName(strDs2), "01Drawings", "Plans.vsd")
+        File.WriteAllText(strFile, "<VisioDocument><Masters/><Pages><Page ID=""0"" Name=""Page-1"">" & strShapesXml & "</Page></Pages></VisioDocument>")
+        Dim visDoc As Visio.Document = New Visio.Application().Documents.Open(strFile)
+        Assert.Equal("", New DsForDrawings().Document_OnLoad(visDoc, strDs2, mstrApp, mstrApp & "Db\Parts.mdb"))
         Return visDoc
     End Function
 
@@ -436,7 +435,7 @@ Public Class DiagnosticTests
     Public Sub J58_CallShapeFunction()
         Dim visDoc As Visio.Document = OpenDrawing("<Shape ID=""1"" Name=""Actuator""><Cell N=""Prop.DiagnosticPartNumber"" F=""&quot;ma-418&quot;""/></Shape>")
         visDoc.Application.ActiveWindow.Select(visDoc.Pages(1).Shapes.ItemFromID(1), CShort(Visio.VisSelectArgs.visSelect))
-        Dim frmMain As frmProjectExplorer = MainWindow(Path.Combine(Path.GetDirectoryName(visDoc.FullName), "Plant.ds2"))
+        Dim frmMain As frmProjectExplorer = MainWindow(Path.Combine(Path.GetTempPath(), "DesignerSuiteTests", "DiagnosticDrawing", "DiagnosticDrawing.ds2"))
         Dim strDefault As String = ""
         mqueDialogs.Enqueue(Sub(f)
                                 Dim txt As TextBox = f.Controls.OfType(Of TextBox).Single()
@@ -444,6 +443,7 @@ Public Class DiagnosticTests
                                 CType(f.AcceptButton, Button).PerformClick()
                             End Sub)
         frmMain.mnuToolsShapeTest.PerformClick()
+        Assert.Empty(mlstMessages)
         Assert.Equal("PartProperties", strDefault)
         Assert.Equal("Actuator, 2-position, 24 Vac, spring return", Cell(visDoc.Pages(1).Shapes.ItemFromID(1), "Prop.Description"))
 
