@@ -9,30 +9,6 @@ Imports Aldenor.Licensing
 ' through the forms that use them.
 Public Class NetLicTests
 
-    ' Starts the server stand-in on a free port and points the DownloadServerRoot setting at it.
-    Private Shared Function StartDownloadServer() As Process
-        Dim objListener As New TcpListener(IPAddress.Loopback, 0)
-        objListener.Start()
-        Dim intPort As Integer = CType(objListener.LocalEndpoint, IPEndPoint).Port
-        objListener.Stop()
-        Dim strRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/download-server"))
-        Dim objServer As Process = Process.Start(New ProcessStartInfo("python3", "-m http.server " & intPort & " --bind 127.0.0.1 --directory """ & strRoot & """") With {.UseShellExecute = False, .RedirectStandardError = True})
-        Dim objConfig As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
-        objConfig.AppSettings.Settings.Remove("DownloadServerRoot")
-        objConfig.AppSettings.Settings.Add("DownloadServerRoot", "http://127.0.0.1:" & intPort & "/")
-        objConfig.Save(ConfigurationSaveMode.Modified)
-        For intTry As Integer = 1 To 50
-            Try
-                Using objClient As New TcpClient("127.0.0.1", intPort)
-                End Using
-                Exit For
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
-        Return objServer
-    End Function
-
     <Fact>
     Public Sub LicenceStandInRefusesAndReadsTheMachineCode()
         Dim objInfo As LicenseInfo = Clapton.GetLicenseInfo()

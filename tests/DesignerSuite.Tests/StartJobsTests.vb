@@ -10,6 +10,11 @@ Public Class StartJobsTests
         Return AppPath() & DsGlobals.DsApplication.INI_FILE_NAME
     End Function
 
+    ' The download dialog's buttons are Protected.
+    Private Shared Function PdfButton(ByVal frm As frmPdfDownload, ByVal strName As String) As Button
+        Return CType(GetType(frmPdfDownload).GetProperty(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Button)
+    End Function
+
     <Fact>
     Public Sub J4_AfterAnUpgradeThePartsDatabaseIsRenewedWithTheSavedMultipliers()
         Dim strCsv As String = AppPath() & "Db\Parts_DiscountMultipliers.csv"
@@ -100,6 +105,128 @@ Public Class StartJobsTests
         Assert.Contains("J9_CrashReportIsWrittenAndShown", strDump)
         Assert.Equal(strDump, strReport)
         File.Delete(AppPath() & "Core Dump.txt")
+    End Sub
+
+    <Fact>
+    Public Sub J2_DownloadAndInstallFetchesTheSetupAndStopsWhenTheUserCancels()
+        StartBehindLicence()
+        Dim objServer As Process = StartDownloadServer()
+        Dim lstTexts As New List(Of String)
+        Try
+            Dim frmCheck As New frmCheckForProgramUpdates
+            WhileShown(Of frmCheckForProgramUpdates)(Sub(frm)
+                                                         Using objAnswer As New MessageBoxAnswer("Cancel")
+                                                             frm.btnDownloadAndInstall.PerformClick()
+                                                             lstTexts.AddRange(objAnswer.Texts)
+                                                         End Using
+                                                         frm.btnRemindMeNextTime.PerformClick()
+                                                     End Sub, Sub() Assert.Equal("", frmCheck.CheckForUpdatedInstall()))
+            frmCheck.Dispose()
+        Finally
+            objServer.Kill()
+        End Try
+        Assert.StartsWith("Designer Suite 2005 will now shut down", lstTexts.Single())
+        Dim strServed As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/download-server/updates.example/Designer Suite 2005/Designer Suite 2005 Setup_v3.8.180.msi"))
+        Assert.Equal(File.ReadAllBytes(strServed), File.ReadAllBytes(gDsGlobals.Application.TempFilePath & "Designer Suite 2005.msi"))
+    End Sub
+
+    <Fact>
+    Public Sub J3_ToolsOptionsCheckForUpdatesReplacesTheSubscribedDatabase()
+        Dim strTarget As String = Path.Combine(NewFolder("J3"), "Parts.mdb")
+        File.WriteAllText(strTarget, "old")
+        StartBehindLicence()
+        Dim objServer As Process = StartDownloadServer()
+        Try
+            With gDsGlobals.Application.IniFile
+                .WriteEntry("PartsDbSubscription", "SubscribeTo", "Remote")
+                .WriteEntry("PartsDbSubscription", "RemoteDatabaseName", "Ixvoto Parts Database")
+                .WriteEntry("PartsDbSubscription", "DestinationDatabase", "Another")
+                .WriteEntry("PartsDbSubscription", "DestinationFileName", strTarget)
+            End With
+            Dim frm As frmProjectExplorer = OpenMainWindow()
+            WhileShown(Of frmOptions)(Sub(frmOpt)
+                                          WhileShown(Of frmCheckForDatabaseUpdates)(Sub(frmUpdate)
+                                                                                        Using New MessageBoxCloser()
+                                                                                            frmUpdate.btnDownloadAndInstall.PerformClick()
+                                                                                        End Using
+                                                                                    End Sub, Sub() Raise(frmOpt, "btnPartsDatabaseCheckForUpdates_Click", EventArgs.Empty))
+                                          frmOpt.Close()
+                                      End Sub, Sub() frm.mnuToolsOptions.PerformClick())
+            frm.Close()
+            Assert.Equal("6.0.2", gDsGlobals.Application.IniFile.ReadEntry("PartsDbSubscription", "RemoteLastVersion", "", False))
+            Dim strReason As String = ""
+            Assert.True(New PartsDb(strTarget).ValidateVersion(6, strReason), strReason)
+        Finally
+            objServer.Kill()
+            File.Delete(Ini())
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J5_BelimoCutSheetsAreOfferedAndFetchedWhenThePartsDatabaseHasBelimo()
+        Dim strPdfFolder As String = NewFolder("J5Pdf")
+        StartBehindLicence()
+        Dim objServer As Process = StartDownloadServer()
+        Try
+            gDsGlobals.Application.IniFile.WriteEntry("pdf", "LocalPath1", strPdfFolder)
+            Assert.True(gDsGlobals.Application.PartsDb.IncludesDatabaseName("BELIMO"))
+            Dim frmPdf As New frmPdfDownload
+            Dim strError As String = ""
+            Assert.True(frmPdf.Initialize("Belimo PDF", "AutoUpdateBelimoCheckAfter", "PDF Manifest-Belimo.csv", "Download Belimo PDF Cutsheets", strError), strError)
+            WhileShown(Of frmPdfDownload)(Sub(frm)
+                                              Using New MessageBoxCloser()
+                                                  PdfButton(frm, "btnDownloadAndInstall").PerformClick()
+                                              End Using
+                                          End Sub, Sub() frmPdf.ShowDialog())
+            frmPdf.Close()
+            Assert.Equal(New String() {"B215-S.pdf", "B215.pdf", "LF24-SR-O.pdf", "LF24-SR.pdf"}, Directory.GetFiles(strPdfFolder).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray())
+            frmPdf = New frmPdfDownload
+            WhileShown(Of frmPdfDownload)(Sub(frm) PdfButton(frm, "btnRemindMeInAWeek").PerformClick(), Sub() If frmPdf.Initialize("TAC PDF", "AutoUpdateCheckAfter", "PDF Manifest.csv", "Download TAC PDF Cutsheets", strError) Then frmPdf.ShowDialog())
+            Assert.True(gDsGlobals.Application.IniFile.ReadDate("PDF Downloads", "AutoUpdateCheckAfter", Date.MinValue) > Now.AddDays(6))
+        Finally
+            objServer.Kill()
+            File.Delete(Ini())
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J6_ReleaseNotesGoToThePdfViewerAndAMissingGuideIsReported()
+        StartBehindLicence()
+        Dim strNotes As String = AppPath() & "Designer Suite 2005 - Release Notes.pdf"
+        File.WriteAllText(strNotes, "%PDF-1.4")
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        Try
+            Using objAnswer As New MessageBoxAnswer("OK")
+                frm.mnuHelpReleaseNotes.PerformClick()
+                frm.mnuHelpUsersGuide.PerformClick()
+                Assert.Equal(New String() {"No program could open the PDF file ('xdg-open' could not be started).", "The file '" & AppPath() & "Designer Suite 2005 - User's Guide.pdf' was not found."}, objAnswer.Texts.ToArray())
+            End Using
+        Finally
+            frm.Close()
+            File.Delete(strNotes)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J1_TheRefusedLicenceLeavesOnlyRegistrationAndExitAndOpensNoProject()
+        StartBehindLicence()
+        gstrCmdArgs = New String() {NewProject("J1")}
+        gDsGlobals.Application.LicenseInfo = Aldenor.Licensing.Clapton.GetLicenseInfo()
+        Dim frm As frmProjectExplorer = OpenMainWindow()
+        Assert.False(gDsGlobals.Project.IsProjectOpen)
+        Popup(frm.mnuFile)
+        Assert.Equal(New MenuItem() {frm.mnuFileUpdateLicense, frm.mnuFileExit}, frm.mnuFile.MenuItems.Cast(Of MenuItem).Where(Function(mnu) mnu.Enabled And mnu.Visible And mnu.Text <> "-").ToArray())
+        Popup(frm.mnuTools)
+        Assert.DoesNotContain(frm.mnuTools.MenuItems.Cast(Of MenuItem), Function(mnu) mnu.Enabled)
+        Dim frmLic As New Aldenor.Licensing.frmLicense
+        Using objAnswer As New MessageBoxAnswer("OK")
+            frmLic.LicenseKey = "1234-5678"
+            WhileShown(Of Aldenor.Licensing.frmLicense)(Sub(frmShown) CType(frmShown.AcceptButton, Button).PerformClick(), Sub() Assert.Equal(DialogResult.Abort, frmLic.ShowDialog()))
+            Assert.Equal("The license key '1234-5678' could not be registered on this machine.", objAnswer.Texts.Single())
+        End Using
+        frmLic.Dispose()
+        Assert.False(Aldenor.Licensing.Clapton.GetLicenseInfo().IsLicensed)
+        frm.Close()
     End Sub
 
 End Class

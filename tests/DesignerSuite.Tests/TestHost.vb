@@ -71,6 +71,30 @@ Friend Module TestHost
         tmr.Dispose()
     End Sub
 
+    ' Starts the server stand-in on a free port and points the DownloadServerRoot setting at it.
+    Public Function StartDownloadServer() As Process
+        Dim objListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        objListener.Start()
+        Dim intPort As Integer = CType(objListener.LocalEndpoint, Net.IPEndPoint).Port
+        objListener.Stop()
+        Dim strRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/download-server"))
+        Dim objServer As Process = Process.Start(New ProcessStartInfo("python3", "-m http.server " & intPort & " --bind 127.0.0.1 --directory """ & strRoot & """") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Dim objConfig As Configuration.Configuration = Configuration.ConfigurationManager.OpenExeConfiguration(Configuration.ConfigurationUserLevel.None)
+        objConfig.AppSettings.Settings.Remove("DownloadServerRoot")
+        objConfig.AppSettings.Settings.Add("DownloadServerRoot", "http://127.0.0.1:" & intPort & "/")
+        objConfig.Save(Configuration.ConfigurationSaveMode.Modified)
+        For intTry As Integer = 1 To 50
+            Try
+                Using objClient As New Net.Sockets.TcpClient("127.0.0.1", intPort)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return objServer
+    End Function
+
     ' Calls a handler of the form that no menu item can reach (label edits, key presses) as the control raises it.
     Public Sub Raise(ByVal frm As Form, ByVal strHandler As String, ByVal e As EventArgs)
         frm.GetType().GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {frm, e})
