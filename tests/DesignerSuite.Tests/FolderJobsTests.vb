@@ -164,7 +164,7 @@ Public Class FolderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J25_OpenASchedulePutsItInExcelAndAnUnknownFileGoesToTheShell()
+    Public Sub J25_OpenAScheduleInExcelADrawingInVisioAndOtherFilesThroughTheShell()
         Dim frm As frmProjectExplorer = OpenOn("J25", "Drawings")
         File.Copy(gDsGlobals.Application.GetTemplateFileName("ValveWizard", False), Path.Combine(Root(), "02Schedules", "Valves.xls"))
         SelectFolder(frm, "Schedules")
@@ -174,6 +174,14 @@ Public Class FolderJobsTests
         Assert.True(xlApp.Visible)
         Assert.Equal("Valves.xls", xlApp.Workbooks.Cast(Of Microsoft.Office.Interop.Excel.Workbook).Single().Name)
         xlApp.Quit()
+        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Plan.vsd"))
+        SelectFolder(frm, "Drawings")
+        frm.lvFileList.Items(0).Selected = True
+        DsVisioDrawing.RemoveDs2005StencilPath()
+        frm.mnuFileListOpen.PerformClick()
+        Using rk As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Visio\Application")
+            Assert.Contains(AppPath() & "Stencils", CStr(rk.GetValue("StencilPath")).Split(";"c))
+        End Using
         File.WriteAllText(Path.Combine(Root(), "03Documents", "Notes.txt"), "")
         SelectFolder(frm, "Documents")
         frm.lvFileList.Items(0).Selected = True
