@@ -2,6 +2,8 @@ Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.Licensing
 Imports System.Windows.Forms
 
+<Assembly: StartInApplicationFolder>
+
 ' What the tests share: the start behind the licence as Main does it, a project made from the
 ' Default Profile as File > New Project makes it, the main window, and driving a modal dialog.
 Friend Module TestHost
@@ -11,7 +13,11 @@ Friend Module TestHost
     End Function
 
     ' gDsGlobals as Main sets it up, then a licensed LicenseInfo set by the test's own call.
+    ' Forms an earlier test left open are disposed first, so their timers can't act on this one.
     Public Function StartBehindLicence(ByVal ParamArray strCmdArgs() As String) As DsGlobals
+        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            frm.Dispose()
+        Next
         modMain.gstrCmdArgs = strCmdArgs
         modMain.gDsGlobals = New DsGlobals(True)
         DsGlobals.Current = gDsGlobals
@@ -54,17 +60,16 @@ Friend Module TestHost
         mnu.GetType().GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
     End Sub
 
-    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop).
+    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop),
+    ' once it is the last form shown (a dialog its Load opens, such as a scan's status, has closed).
     Public Sub WhileShown(Of T As Form)(ByVal actDialog As Action(Of T), ByVal actCall As Action)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is T AndAlso frm.Visible Then
-                                         tmr.Stop()
-                                         actDialog(CType(frm, T))
-                                         Exit For
-                                     End If
-                                 Next
+                                 Dim frm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+                                 If TypeOf frm Is T Then
+                                     tmr.Stop()
+                                     actDialog(CType(frm, T))
+                                 End If
                              End Sub
         tmr.Start()
         actCall()
@@ -101,6 +106,17 @@ Friend Module TestHost
     End Sub
 
 End Module
+
+' Each test begins in the application folder, where Main leaves the current folder (an earlier test
+' that opened a project left it in that project's folder, and the profiles name files relative to it).
+<AttributeUsage(AttributeTargets.Assembly)>
+Friend Class StartInApplicationFolderAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub Before(ByVal methodUnderTest As Reflection.MethodInfo)
+        Directory.SetCurrentDirectory(AppPath())
+    End Sub
+End Class
 
 ' Answers the message boxes shown while it lives with the button named (OK, Yes, Cancel...) and keeps their texts.
 Friend Class MessageBoxAnswer
