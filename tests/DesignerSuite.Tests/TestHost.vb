@@ -2,6 +2,8 @@ Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.Licensing
 Imports System.Windows.Forms
 
+<Assembly: StartInApplicationFolder>
+
 ' What the tests share: the start behind the licence as Main does it, a project made from the
 ' Default Profile as File > New Project makes it, the main window, and driving a modal dialog.
 Friend Module TestHost
@@ -58,22 +60,45 @@ Friend Module TestHost
         mnu.GetType().GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
     End Sub
 
-    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop).
+    ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop),
+    ' once it is the last form shown (a dialog its Load opens, such as a scan's status, has closed).
     Public Sub WhileShown(Of T As Form)(ByVal actDialog As Action(Of T), ByVal actCall As Action)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
-                                 For Each frm As Form In Application.OpenForms
-                                     If TypeOf frm Is T AndAlso frm.Visible Then
-                                         tmr.Stop()
-                                         actDialog(CType(frm, T))
-                                         Exit For
-                                     End If
-                                 Next
+                                 Dim frm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+                                 If TypeOf frm Is T Then
+                                     tmr.Stop()
+                                     actDialog(CType(frm, T))
+                                 End If
                              End Sub
         tmr.Start()
         actCall()
         tmr.Dispose()
     End Sub
+
+    ' Starts the server stand-in on a free port and points the DownloadServerRoot setting at it.
+    Public Function StartDownloadServer() As Process
+        Dim objListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        objListener.Start()
+        Dim intPort As Integer = CType(objListener.LocalEndpoint, Net.IPEndPoint).Port
+        objListener.Stop()
+        Dim strRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/download-server"))
+        Dim objServer As Process = Process.Start(New ProcessStartInfo("python3", "-m http.server " & intPort & " --bind 127.0.0.1 --directory """ & strRoot & """") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Dim objConfig As Configuration.Configuration = Configuration.ConfigurationManager.OpenExeConfiguration(Configuration.ConfigurationUserLevel.None)
+        objConfig.AppSettings.Settings.Remove("DownloadServerRoot")
+        objConfig.AppSettings.Settings.Add("DownloadServerRoot", "http://127.0.0.1:" & intPort & "/")
+        objConfig.Save(Configuration.ConfigurationSaveMode.Modified)
+        For intTry As Integer = 1 To 50
+            Try
+                Using objClient As New Net.Sockets.TcpClient("127.0.0.1", intPort)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return objServer
+    End Function
 
     ' Calls a handler of the form that no menu item can reach (label edits, key presses) as the control raises it.
     Public Sub Raise(ByVal frm As Form, ByVal strHandler As String, ByVal e As EventArgs)
@@ -81,6 +106,17 @@ Friend Module TestHost
     End Sub
 
 End Module
+
+' Each test begins in the application folder, where Main leaves the current folder (an earlier test
+' that opened a project left it in that project's folder, and the profiles name files relative to it).
+<AttributeUsage(AttributeTargets.Assembly)>
+Friend Class StartInApplicationFolderAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub Before(ByVal methodUnderTest As Reflection.MethodInfo)
+        Directory.SetCurrentDirectory(AppPath())
+    End Sub
+End Class
 
 ' Answers the message boxes shown while it lives with the button named (OK, Yes, Cancel...) and keeps their texts.
 Friend Class MessageBoxAnswer
