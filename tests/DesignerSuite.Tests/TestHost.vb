@@ -12,6 +12,9 @@ Friend Module TestHost
 
     ' gDsGlobals as Main sets it up, then a licensed LicenseInfo set by the test's own call.
     Public Function StartBehindLicence(ByVal ParamArray strCmdArgs() As String) As DsGlobals
+        For Each frm As frmProjectExplorer In Application.OpenForms.OfType(Of frmProjectExplorer)()
+            StopFileWatcher(frm)
+        Next
         modMain.gstrCmdArgs = strCmdArgs
         modMain.gDsGlobals = New DsGlobals(True)
         DsGlobals.Current = gDsGlobals
@@ -41,9 +44,16 @@ Friend Module TestHost
         Return strDs2
     End Function
 
+    ' Main ends with its window, but here later tests go on: a window's file watcher and its refresh
+    ' timer are stopped when it closes, or when a test left it open, lest they tick into later tests.
+    Private Sub StopFileWatcher(ByVal frm As frmProjectExplorer)
+        GetType(frmProjectExplorer).GetMethod("CloseFileWatcher", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+    End Sub
+
     ' The main window as Main shows it (a .ds2 in gstrCmdArgs opens on Load).
     Public Function OpenMainWindow() As frmProjectExplorer
         Dim frm As New frmProjectExplorer
+        AddHandler frm.FormClosed, Sub() StopFileWatcher(frm)
         frm.Show()
         Application.DoEvents()
         Return frm
