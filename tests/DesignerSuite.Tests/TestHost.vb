@@ -16,6 +16,7 @@ Friend Module TestHost
     ' Forms an earlier test left open are disposed first, so their timers can't act on this one.
     Public Function StartBehindLicence(ByVal ParamArray strCmdArgs() As String) As DsGlobals
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf frm Is frmProjectExplorer Then StopFileWatcher(CType(frm, frmProjectExplorer))
             frm.Dispose()
         Next
         modMain.gstrCmdArgs = strCmdArgs
@@ -47,9 +48,16 @@ Friend Module TestHost
         Return strDs2
     End Function
 
+    ' Main ends with its window, but here later tests go on: a window's file watcher and its refresh
+    ' timer are stopped when it closes, or when a test left it open, lest they tick into later tests.
+    Private Sub StopFileWatcher(ByVal frm As frmProjectExplorer)
+        GetType(frmProjectExplorer).GetMethod("CloseFileWatcher", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+    End Sub
+
     ' The main window as Main shows it (a .ds2 in gstrCmdArgs opens on Load).
     Public Function OpenMainWindow() As frmProjectExplorer
         Dim frm As New frmProjectExplorer
+        AddHandler frm.FormClosed, Sub() StopFileWatcher(frm)
         frm.Show()
         Application.DoEvents()
         Return frm
