@@ -62,7 +62,7 @@ Namespace Aldenor.Net
             For Each objLink As Match In Regex.Matches(strListing, "href=""([^""]+)""", RegexOptions.IgnoreCase)
                 Dim strName As String = Uri.UnescapeDataString(objLink.Groups(1).Value)
                 Dim objMatch As Match = objPattern.Match(strName)
-                If objMatch.Success AndAlso CompareVersions(objMatch.Groups(1).Value, strBestVersion) > 0 Then
+                If objMatch.Success AndAlso Aldenor.Types.SwString.StrVersionNumberIsLater(strBestVersion, objMatch.Groups(1).Value) Then
                     strBestVersion = objMatch.Groups(1).Value
                     strBestRemoteFile = strName
                     strBestFile = strFilePrefix & "_v" & strBestVersion & "." & strExtension
@@ -85,20 +85,6 @@ Namespace Aldenor.Net
             End Try
             strNewVersion = strBestVersion
             Return objInfo
-        End Function
-
-        ' Compares dotted version numbers part by part; missing parts count as 0.
-        Public Shared Function CompareVersions(ByVal strVersion1 As String, ByVal strVersion2 As String) As Integer
-            Dim strParts1() As String = strVersion1.Split("."c)
-            Dim strParts2() As String = strVersion2.Split("."c)
-            For intIndex As Integer = 0 To Math.Max(strParts1.Length, strParts2.Length) - 1
-                Dim lngPart1 As Long = 0
-                Dim lngPart2 As Long = 0
-                If intIndex < strParts1.Length Then Long.TryParse(strParts1(intIndex), lngPart1)
-                If intIndex < strParts2.Length Then Long.TryParse(strParts2(intIndex), lngPart2)
-                If lngPart1 <> lngPart2 Then Return lngPart1.CompareTo(lngPart2)
-            Next
-            Return 0
         End Function
 
         ' Downloads strFileName from the server's folder into strTargetFile. With blnUnzip the
