@@ -16,6 +16,7 @@ Friend Module TestHost
     ' Forms an earlier test left open are disposed first, so their timers can't act on this one.
     Public Function StartBehindLicence(ByVal ParamArray strCmdArgs() As String) As DsGlobals
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If TypeOf frm Is frmProjectExplorer Then StopFileWatcher(CType(frm, frmProjectExplorer))
             frm.Dispose()
         Next
         modMain.gstrCmdArgs = strCmdArgs
@@ -47,9 +48,16 @@ Friend Module TestHost
         Return strDs2
     End Function
 
+    ' Main ends with its window, but here later tests go on: a window's file watcher and its refresh
+    ' timer are stopped when it closes, or when a test left it open, lest they tick into later tests.
+    Private Sub StopFileWatcher(ByVal frm As frmProjectExplorer)
+        GetType(frmProjectExplorer).GetMethod("CloseFileWatcher", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, Nothing)
+    End Sub
+
     ' The main window as Main shows it (a .ds2 in gstrCmdArgs opens on Load).
     Public Function OpenMainWindow() As frmProjectExplorer
         Dim frm As New frmProjectExplorer
+        AddHandler frm.FormClosed, Sub() StopFileWatcher(frm)
         frm.Show()
         Application.DoEvents()
         Return frm
@@ -75,6 +83,30 @@ Friend Module TestHost
         actCall()
         tmr.Dispose()
     End Sub
+
+    ' Starts the server stand-in on a free port and points the DownloadServerRoot setting at it.
+    Public Function StartDownloadServer() As Process
+        Dim objListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        objListener.Start()
+        Dim intPort As Integer = CType(objListener.LocalEndpoint, Net.IPEndPoint).Port
+        objListener.Stop()
+        Dim strRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/download-server"))
+        Dim objServer As Process = Process.Start(New ProcessStartInfo("python3", "-m http.server " & intPort & " --bind 127.0.0.1 --directory """ & strRoot & """") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Dim objConfig As Configuration.Configuration = Configuration.ConfigurationManager.OpenExeConfiguration(Configuration.ConfigurationUserLevel.None)
+        objConfig.AppSettings.Settings.Remove("DownloadServerRoot")
+        objConfig.AppSettings.Settings.Add("DownloadServerRoot", "http://127.0.0.1:" & intPort & "/")
+        objConfig.Save(Configuration.ConfigurationSaveMode.Modified)
+        For intTry As Integer = 1 To 50
+            Try
+                Using objClient As New Net.Sockets.TcpClient("127.0.0.1", intPort)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return objServer
+    End Function
 
     ' Calls a handler of the form that no menu item can reach (label edits, key presses) as the control raises it.
     Public Sub Raise(ByVal frm As Form, ByVal strHandler As String, ByVal e As EventArgs)
