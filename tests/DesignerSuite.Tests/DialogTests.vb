@@ -221,39 +221,6 @@ Public Class DialogTests
         End Using
     End Sub
 
-    ' J37: Go runs the price update (the body of the main window's Go handler) with the dialog's
-    ' progress bar, closes the dialog and leaves the update's result in ErrorMessage.
-    <Fact>
-    Public Sub GoRunsThePriceUpdateAndCloses()
-        OpenProject("DlgPriceProject", New TreeView)
-        Dim db As New ProjectDb(DsGlobals.Current)
-        Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
-        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdParts (PartNumber) VALUES ('MA-418')"))
-        Using frm As New Global.frmStatus2
-            frm.StatusAllowAbort = True
-            frm.StatusCloseOnAbort = True
-            frm.StatusShowGoButton = True
-            AddHandler frm.btnGo.Click, AddressOf PriceUpdateGo
-            frm.Show()
-            frm.btnGo.PerformClick()
-            Assert.False(frm.Visible)
-            Assert.Equal("", frm.ErrorMessage)
-            Assert.False(frm.StatusAborted)
-        End Using
-        Dim strError As String = ""
-        Assert.Equal("Actuator, 2-position, 24 Vac, spring return", _
-            db.ExecuteDataTable("SELECT Description FROM VsdParts WHERE PartNumber = 'MA-418'", strError).Rows(0)(0))
-    End Sub
-
-    Private Sub PriceUpdateGo(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim objForm As Global.frmStatus2 = Aldenor.Windows.Forms.SwForm.FindParentForm(CType(sender, Button))
-        objForm.StatusShowGoButton = False
-        objForm.StatusAllowAbort = False
-        Dim strError As String = New ProjectDb(DsGlobals.Current).UpdateVsdPartsFromPartsDatabase(0, -1, objForm.pbStatus)
-        objForm.Close()
-        objForm.ErrorMessage = strError
-    End Sub
-
     ' J55: the controller compiler gives each controller's points the next address of their I/O
     ' type and reports a point without one.
     <Fact>

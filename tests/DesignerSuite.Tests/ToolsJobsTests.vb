@@ -256,4 +256,19 @@ Public Class ToolsJobsTests
         Assert.Equal({"B215+LF24-SR|3|Valve assembly, 1/2 in. with LF24-SR|BEL", "MA-418|7|Actuator, 2-position, 24 Vac, spring return|TAC"}, OpenedReport(5, 4).Take(2).ToArray)
     End Sub
 
+    ' J37: after confirming and pressing Update, the scanned parts get the parts database's
+    ' description and price again.
+    <Fact>
+    Public Sub J37_UpdatePricesRefreshesThePartsFromThePartsDatabase()
+        Dim frm As frmProjectExplorer = OpenProject("J37")
+        Dim db As New ProjectDb(gDsGlobals)
+        Assert.Equal("", db.ScanVsdFiles(gDsGlobals.tblFolderTypeTable, False, False, Nothing))
+        Assert.Equal("", db.ExecuteNonQuery("UPDATE VsdParts SET Description = 'old', ListPrice = 1"))
+        Using objAnswer As New MessageBoxAnswer("OK")
+            WhileShown(Of frmStatus2)(Sub(dlg) dlg.btnGo.PerformClick(), Sub() frm.mnuToolsUpdatePricesForParts.PerformClick())
+            Assert.Equal("Part Pricing and Descriptions Updated.", objAnswer.Texts.Last)
+        End Using
+        Assert.Equal("Actuator, 2-position, 24 Vac, spring return|150", Rows("SELECT * FROM VsdParts WHERE PartNumber = 'MA-418'").Select(Function(dr) dr("Description") & "|" & dr("ListPrice")).Single)
+    End Sub
+
 End Class
