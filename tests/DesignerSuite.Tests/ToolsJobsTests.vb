@@ -228,12 +228,12 @@ Public Class ToolsJobsTests
     End Sub
 
     ' The workbook a report left open in the Excel stand-in (closed here): its first sheet's cells
-    ' from row intFirst, columns 1 to intColumns joined by "|", up to the first empty row.
+    ' from row intFirst, columns 1 to intColumns joined by "|", up to the first empty second column.
     Private Shared Function OpenedReport(ByVal intFirst As Integer, ByVal intColumns As Integer) As String()
         Dim xlApp As Excel.Application = Excel.Application.GetRunningInstances(False).Single(Function(a) a.Visible)
         Dim ws As Excel.Worksheet = xlApp.Workbooks(1).Worksheets(1)
         Dim listRows As New List(Of String)
-        While ws.Cells(intFirst + listRows.Count, 1).Text <> ""
+        While ws.Cells(intFirst + listRows.Count, 2).Text <> ""
             Dim intRow As Integer = intFirst + listRows.Count
             listRows.Add(String.Join("|", Enumerable.Range(1, intColumns).Select(Function(intCol) ws.Cells(intRow, intCol).Text)))
         End While
@@ -269,6 +269,37 @@ Public Class ToolsJobsTests
             Assert.Equal("Part Pricing and Descriptions Updated.", objAnswer.Texts.Last)
         End Using
         Assert.Equal("Actuator, 2-position, 24 Vac, spring return|150", Rows("SELECT * FROM VsdParts WHERE PartNumber = 'MA-418'").Select(Function(dr) dr("Description") & "|" & dr("ListPrice")).Single)
+    End Sub
+
+    ' J38: the PDFs of the project's parts found in the application's Pdf folder are listed; all
+    ' are copied to a folder with the PDF File List workbook made from the PdfReport template.
+    <Fact>
+    Public Sub J38_PdfFileReportCopiesThePdfsAndTheList()
+        Dim frm As frmProjectExplorer = OpenProject("J38")
+        Directory.CreateDirectory(AppPath() & "Pdf")
+        For Each strPdf As String In {"F-27292.pdf", "F-26642.pdf", "B215.pdf"}
+            File.WriteAllText(AppPath() & "Pdf\" & strPdf, "%PDF-1.4")
+        Next
+        Dim strCopies As String = NewFolder("J38 Copies")
+        Dim astrListed() As String = Nothing
+        Using objAnswer As New MessageBoxAnswer("OK")
+            WhileShown(Of frmPdfReports)(
+                Sub(dlg)
+                    astrListed = dlg.lvPdfFiles.Items.Cast(Of ListViewItem).Select(Function(lvi) lvi.Text).ToArray
+                    dlg.btnSelectAll.PerformClick()
+                    dlg.optActionCopy.Checked = True
+                    Dim txtFolder As TextBox = dlg.fnbCopyToFolder.Controls.OfType(Of TextBox).Single
+                    txtFolder.Text = strCopies
+                    GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(txtFolder, New Object() {EventArgs.Empty})
+                    dlg.chkGenerateReport.Checked = True
+                    dlg.btnPrintCopy.PerformClick()
+                    dlg.Close()
+                End Sub, Sub() frm.mnuToolsPdfFiles.PerformClick())
+            Assert.Equal({"B215.pdf", "F-25512.pdf", "F-26642.pdf", "F-27292.pdf"}, astrListed.OrderBy(Function(str) str).ToArray)
+            Assert.Equal({"Files Copied Successfully"}, objAnswer.Texts.ToArray)
+        End Using
+        Assert.Equal({"B215.pdf", "F-26642.pdf", "F-27292.pdf", "PDF File List.xls"}, Directory.GetFiles(strCopies).Select(Function(str) Path.GetFileName(str)).OrderBy(Function(str) str).ToArray)
+        Assert.Contains("B215.PDF|B215+LF24-SR", OpenedReport(5, 2))
     End Sub
 
 End Class
