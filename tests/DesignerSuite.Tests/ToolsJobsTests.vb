@@ -302,4 +302,70 @@ Public Class ToolsJobsTests
         Assert.Contains("B215.PDF|B215+LF24-SR", OpenedReport(5, 2))
     End Sub
 
+    ' The part numbers and one more column a finder lists.
+    Private Shared Function Listed(ByVal lv As ListView, ByVal intColumn As Integer) As String()
+        Return lv.Items.Cast(Of ListViewItem).Select(Function(lvi) lvi.Text & "|" & lvi.SubItems(intColumn).Text).ToArray
+    End Function
+
+    ' J28: each Browse Parts Lists item opens its finder browse-only on the shipped parts database;
+    ' a search lists the parts matching (the valve finder also shows the part's symbol).
+    <Fact>
+    Public Sub J28_BrowsePartsListsSearchThePartsDatabase()
+        Dim frm As frmProjectExplorer = OpenProject("J28")
+        Dim listFound As New List(Of String)
+        WhileShown(Of frmDsPartFindAny)(
+            Sub(dlg)
+                dlg.cboMfg.SelectedItem = "BEL"
+                dlg.txtDescription.Text = "actuator"
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 3))
+                listFound.Add(dlg.btnOK.Visible.ToString)
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsAll.PerformClick())
+        WhileShown(Of frmDsPartFindSensor)(
+            Sub(dlg)
+                dlg.cboIoPoints.SelectedItem = "2"
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 4))
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsSensors.PerformClick())
+        WhileShown(Of frmDsPartFindActuator2)(
+            Sub(dlg)
+                dlg.cboSignal.SelectedItem = "Proportional"
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 5))
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsActuators.PerformClick())
+        WhileShown(Of frmDsPartFindValve)(
+            Sub(dlg)
+                dlg.cboSize.SelectedItem = "3/4"""
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 6))
+                dlg.lvParts.Items(0).Selected = True
+                listFound.Add((dlg.picValve.Image IsNot Nothing).ToString)
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsValves.PerformClick())
+        Assert.Equal({"LF24-SR|195.00", "False", "TS-5721-850|AI/AI", "LF24-SR|Proportional", "VF-7213-418-4-04|4", "VB-7213-0-4-04|4", "True"}, listFound.ToArray)
+    End Sub
+
+    ' J34: the valve schedule manager (modeless) writes the valves drawn in the project into a
+    ' new schedule made from the template, which then opens as a schedule.
+    <Fact>
+    Public Sub J34_ValveScheduleManagerWritesTheProjectsValves()
+        Dim frm As frmProjectExplorer = OpenProject("J34")
+        frm.mnuToolsValveSchedule.PerformClick()
+        Dim dlg As frmDsScheduleManagerValves = Application.OpenForms.OfType(Of frmDsScheduleManagerValves).Single
+        dlg.btnUpdate.PerformClick()
+        dlg.btnOpen.PerformClick()
+        Dim xlOpened As Excel.Application = Excel.Application.GetRunningInstances(False).Single(Function(a) a.Visible)
+        Assert.Equal("Valve Schedule.xls", xlOpened.Workbooks(1).Name)
+        xlOpened.Quit()
+        dlg.Close()
+        Dim xlApp As New Excel.Application
+        Dim ws As Excel.Worksheet = xlApp.Workbooks.Open(Path.Combine(mstrRoot, "Valve Schedule.xls")).Worksheets(1)
+        Dim astrRows As String() = Enumerable.Range(2, 3).Select(Function(intRow) String.Join("|", Enumerable.Range(1, 5).Select(Function(intCol) ws.Cells(intRow, intCol).Text))).ToArray
+        xlApp.Quit()
+        Assert.Equal({"A1|1|B215+LF24-SR|Valve assembly, 1/2 in. with LF24-SR|1/2""", "A1|1|VB-7213-0-4-04|Valve body, 3/4 in., 2-way, NPT, Cv 4.0|3/4""", "||||"}, astrRows)
+    End Sub
+
 End Class
