@@ -34,6 +34,10 @@ Module modProjectFunctions
 				"All Files (*.*)|*.*|Designer Suite Projects (*.ds2)|*.ds2", True)
 			If strFileName = "" Then Return False
 		End If
+		If Not FileExists(strFileName) Then
+			MessageBox.Show("That project file was moved or no longer exists.", "Project File Not Found", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+			Return False
+		End If
 
 		'' Close project if currently open
 		If gDsGlobals.Project.IsProjectOpen Then

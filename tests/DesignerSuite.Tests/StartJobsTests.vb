@@ -76,8 +76,8 @@ Public Class StartJobsTests
         End Try
     End Sub
 
-    ' A .ds2 as the first argument opens on the main window's Load; a file that is no project shows
-    ' the code's message and opens nothing.
+    ' A .ds2 as the first argument opens on the main window's Load; one whose project has gone
+    ' gets the code's message and opens nothing.
     <Fact>
     Public Sub J10_AProjectFileOnTheCommandLineOpensOnTheMainWindowsLoad()
         StartBehindLicence()
@@ -89,12 +89,10 @@ Public Class StartJobsTests
         Assert.Equal("J10Cmd", frm.tvProjectTree.Nodes(0).Text)
         frm.Close()
         StartBehindLicence()
-        Dim strNotAProject As String = Path.Combine(NewFolder("J10Notes"), "Notes.ds2")
-        File.WriteAllText(strNotAProject, "meeting notes")
-        gstrCmdArgs = New String() {strNotAProject}
+        gstrCmdArgs = New String() {Path.Combine(NewFolder("J10Gone"), "Moved", "Moved.ds2")}
         Using objAnswer As New MessageBoxAnswer("OK")
             frm = OpenMainWindow()
-            Assert.Equal("Unable to read Project Properties", objAnswer.Texts.Single())
+            Assert.Equal("That project file was moved or no longer exists.", objAnswer.Texts.Single())
         End Using
         Assert.Equal(0, frm.tvProjectTree.Nodes.Count)
         frm.Close()
