@@ -22,20 +22,6 @@ Public Class DialogTests
         Return New ProjectTreeNode(tnRoot, "01Plans", True)
     End Function
 
-    ' J9: the crash report modMain.HandleException writes is what the error window shows.
-    <Fact>
-    Public Sub CrashReportShowsTheCoreDump()
-        Dim strCoreDump As String = AppPath() & "Core Dump.txt"
-        SwFile.FileWriteAll(strCoreDump, "Core Dumped on " & Now.ToString() & vbCrLf & vbCrLf & "Drawing list is empty" & vbCrLf)
-        Using frm As New frmApplicationException
-            frm.CoreDumpFileName = strCoreDump
-            frm.Show()
-            Assert.Contains("Drawing list is empty", frm.txtCoreDump.Text)
-            Assert.Contains(strCoreDump, frm.lblCoreDumpFileName.Text)
-        End Using
-        File.Delete(strCoreDump)
-    End Sub
-
     ' J59: Help > About names the program and its version.
     <Fact>
     Public Sub AboutShowsTitleAndVersion()

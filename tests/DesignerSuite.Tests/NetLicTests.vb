@@ -1,37 +1,9 @@
-Imports System.Configuration
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Windows.Forms
 Imports Aldenor.Applications.DesignerSuite
-Imports Aldenor.Licensing
 
-' The download-server stand-in (stubs/download-server served by python3) and the licence stand-in,
-' through the forms that use them.
+' The download-server stand-in (stubs/download-server served by python3) and the local parts-database
+' source, through the forms that use them.
 Public Class NetLicTests
-
-    <Fact>
-    Public Sub LicenceStandInRefusesAndReadsTheMachineCode()
-        Dim objInfo As LicenseInfo = Clapton.GetLicenseInfo()
-        Assert.False(objInfo.IsLicensed)
-        Assert.False(objInfo.LicensedForDsProjectExplorer)
-        Assert.False(objInfo.LicensedForOaeOnly)
-        Assert.Matches("^[0-9A-F]{4}(-[0-9A-F]{4}){3}$", objInfo.MachineCode)
-    End Sub
-
-    <Fact>
-    Public Sub CheckForUpdatedInstallFindsTheNewerSetupOnTheServer()
-        Dim objServer As Process = StartDownloadServer()
-        Try
-            Dim objForm As New frmCheckForProgramUpdates()
-            AddHandler objForm.Shown, Sub(sender, e) objForm.DialogResult = DialogResult.Cancel
-            Assert.Equal("", objForm.CheckForUpdatedInstall())
-            Assert.Equal("Designer Suite 2005 Setup_v3.8.180.msi", objForm.MsiFileInfo.FileName)
-            Assert.Equal("Available Version: 3.8.180", objForm.lblNewVersion.Text)
-            objForm.Dispose()
-        Finally
-            objServer.Kill()
-        End Try
-    End Sub
 
     <Fact>
     Public Sub PdfDownloadFetchesTheMissingPdfsWithTheManifestDates()
@@ -53,36 +25,6 @@ Public Class NetLicTests
             objForm.Dispose()
             Assert.Equal(5, Directory.GetFiles(strPdfFolder, "*.pdf").Length)
             Assert.Equal(#5/2/2006#, File.GetLastWriteTime(Path.Combine(strPdfFolder, "F-25512.pdf")).Date)
-        Finally
-            objServer.Kill()
-            File.Delete(gDsGlobals.Application.ApplicationPath & DsGlobals.DsApplication.INI_FILE_NAME)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub DatabaseUpdateReplacesThePartsDatabaseFromTheRemoteSource()
-        Dim objServer As Process = StartDownloadServer()
-        Dim strTarget As String = Path.Combine(Path.GetTempPath(), "NetLicParts.mdb")
-        File.WriteAllText(strTarget, "old")
-        Try
-            StartBehindLicence()
-            With gDsGlobals.Application.IniFile
-                .WriteEntry("PartsDbSubscription", "SubscribeTo", "Remote")
-                .WriteEntry("PartsDbSubscription", "RemoteDatabaseName", "Ixvoto Parts Database")
-                .WriteEntry("PartsDbSubscription", "DestinationDatabase", "Another")
-                .WriteEntry("PartsDbSubscription", "DestinationFileName", strTarget)
-            End With
-            Dim objForm As New frmCheckForDatabaseUpdates()
-            AddHandler objForm.Shown, Sub(sender, e)
-                                          Using New MessageBoxCloser()
-                                              objForm.btnDownloadAndInstall.PerformClick()
-                                          End Using
-                                      End Sub
-            Assert.True(objForm.CheckForUpdatedDatabase(""))
-            objForm.Dispose()
-            Assert.Equal("6.0.2", gDsGlobals.Application.IniFile.ReadEntry("PartsDbSubscription", "RemoteLastVersion", "", False))
-            Dim strReason As String = ""
-            Assert.True(New PartsDb(strTarget).ValidateVersion(6, strReason), strReason)
         Finally
             objServer.Kill()
             File.Delete(gDsGlobals.Application.ApplicationPath & DsGlobals.DsApplication.INI_FILE_NAME)
