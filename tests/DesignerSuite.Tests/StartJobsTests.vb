@@ -272,6 +272,7 @@ Public Class StartJobsTests
                                           End Sub, Sub() frmPdf.ShowDialog())
             frmPdf.Close()
             Assert.Equal(New String() {"B215-S.pdf", "B215.pdf", "LF24-SR-O.pdf", "LF24-SR.pdf"}, Directory.GetFiles(strPdfFolder).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s, StringComparer.Ordinal).ToArray())
+            Assert.Equal(#6/1/2006#, File.GetLastWriteTime(Path.Combine(strPdfFolder, "B215.pdf")).Date)
             frmPdf = New frmPdfDownload
             WhileShown(Of frmPdfDownload)(Sub(frm) PdfButton(frm, "btnRemindMeInAWeek").PerformClick(), Sub() If frmPdf.Initialize("TAC PDF", "AutoUpdateCheckAfter", "PDF Manifest.csv", "Download TAC PDF Cutsheets", strError) Then frmPdf.ShowDialog())
             Assert.True(gDsGlobals.Application.IniFile.ReadDate("PDF Downloads", "AutoUpdateCheckAfter", Date.MinValue) > Now.AddDays(6))
