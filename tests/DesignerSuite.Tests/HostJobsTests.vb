@@ -86,7 +86,7 @@ Public Class HostJobsTests
 
         Dim strOutside As String = Path.Combine(Path.GetTempPath(), "HostJ61 Outside.vsd")
         File.Copy(Drawing(strDs2), strOutside, True)
-        Using objBoxes As New MessageBoxAnswerer
+        Using objBoxes As New MessageBoxAnswer("OK")
             Assert.StartsWith("'" & strOutside & "' is not in the project folder", New DsForDrawings().Document_Scan(Open(strOutside), strDs2, AppPath(), ""))
             Assert.Equal(1, objBoxes.Texts.Count)
         End Using
@@ -110,7 +110,7 @@ Public Class HostJobsTests
         Dim strDs2 As String = NewProject("HostJ63")
         Dim visDoc As Visio.Document = Open(Drawing(strDs2))
         SelectShapes(visDoc, 2)
-        Using objBoxes As New MessageBoxAnswerer
+        Using objBoxes As New MessageBoxAnswer("OK")
             Assert.Equal("", CallDs5(visDoc, "ValveSchedule.Open", strDs2))
             Assert.Equal({"The following feature was not found: 'ValveSchedule.Open'"}, objBoxes.Texts.ToArray)
 
@@ -125,7 +125,7 @@ Public Class HostJobsTests
         Dim strDs2 As String = NewProject("HostJ65")
         Dim visDoc As Visio.Document = Open(Drawing(strDs2))
         SelectShapes(visDoc, 3)
-        Using objBoxes As New MessageBoxAnswerer
+        Using objBoxes As New MessageBoxAnswer("OK")
             WhileShown(Of frmDsPartProperties)(Sub(frm)
                                                    Assert.Equal("MA-418", frm.txtPartNumber.Text)
                                                    frm.txtPartNumber.Text = "LF-99"
@@ -163,7 +163,7 @@ Public Class HostJobsTests
     Public Sub J68_SmartCloneNeedsASelectionAndGroupsSeveralShapes()
         Dim strDs2 As String = NewProject("HostJ68Group")
         Dim visDoc As Visio.Document = Open(Drawing(strDs2))
-        Using objBoxes As New MessageBoxAnswerer
+        Using objBoxes As New MessageBoxAnswer("OK")
             Assert.Equal("", CallDs5(visDoc, "SmartClone.Right", strDs2))
             Assert.Equal(3, visDoc.Pages(1).Shapes.Count)
             SelectShapes(visDoc, 2, 3)
@@ -198,30 +198,4 @@ Public Class HostJobsTests
         Assert.Equal(intParts, New Aldenor.Data.SwDbConnection(AppPath() & "Db\Parts.mdb").ExecuteDataTable("SELECT * FROM Parts", "Parts", "").Rows.Count)
     End Sub
 
-End Class
-
-' Answers the message boxes shown meanwhile with their first button (OK) and keeps their texts.
-Friend Class MessageBoxAnswerer
-    Implements IDisposable
-
-    Public ReadOnly Texts As New List(Of String)
-    Private WithEvents mtmr As New Timer With {.Interval = 100}
-
-    Public Sub New()
-        mtmr.Start()
-    End Sub
-
-    Private Sub mtmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr.Tick
-        Const PRIVATE_FIELD As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
-                Texts.Add(CStr(frm.GetType().GetField("msgbox_text", PRIVATE_FIELD).GetValue(frm)))
-                CType(frm.GetType().GetField("buttons", PRIVATE_FIELD).GetValue(frm), Button())(0).PerformClick()
-            End If
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mtmr.Dispose()
-    End Sub
 End Class
