@@ -69,12 +69,14 @@ Friend Module TestHost
     End Sub
 
     ' Runs actDialog on the first T form shown while actCall runs (from a timer, inside its modal loop),
-    ' once it is the last form shown (a dialog its Load opens, such as a scan's status, has closed).
+    ' once it is the last form shown (a dialog its Load opens, such as a scan's status, has closed) and
+    ' its Load is over (Mono's shown_raised; a Load that pumps messages lets the timer tick inside it).
     Public Sub WhileShown(Of T As Form)(ByVal actDialog As Action(Of T), ByVal actCall As Action)
+        Dim fldShown As Reflection.FieldInfo = GetType(Form).GetField("shown_raised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
                                  Dim frm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
-                                 If TypeOf frm Is T Then
+                                 If TypeOf frm Is T AndAlso CBool(fldShown.GetValue(frm)) Then
                                      tmr.Stop()
                                      actDialog(CType(frm, T))
                                  End If
