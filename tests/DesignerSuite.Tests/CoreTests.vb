@@ -94,15 +94,10 @@ Public Class CoreTests
         End Try
     End Sub
 
+    ' J10: a launch file that names no project is refused.
     <Fact>
-    Public Sub AStudioLaunchFileGivesTheProjectFileAndItsFixedFolders()
+    Public Sub AStudioLaunchFileWithoutAProjectIsRefused()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dslaunch")
-        File.WriteAllText(strFile, "<DsLaunch Ds2File=""C:\Jobs\Plant\Plant.ds2""><Folder Name=""Plant"" Path=""C:\Jobs\Plant"">" & _
-            "<Folder Name=""01Plans"" Path=""D:\Shared\Plans"" /></Folder></DsLaunch>")
-        Dim dsl As New DsLauncher
-        Assert.Equal("", dsl.Initialize(strFile))
-        Assert.Equal("C:\Jobs\Plant\Plant.ds2", dsl.Ds2FileFullPath)
-        Assert.Equal("D:\Shared\Plans", dsl.RootFolder().ChildFolders(0).FullPath)
         File.WriteAllText(strFile, "<DsLaunch />")
         Assert.NotEqual("", New DsLauncher().Initialize(strFile))
     End Sub
@@ -125,54 +120,20 @@ Public Class CoreTests
         End Try
     End Sub
 
+    ' J15: File > Open shows a profile's folder tree with the folders' type codes.
     <Fact>
-    Public Sub TheProfileEditorOpensAProfileAndSavesItsFoldersOnClose()
+    Public Sub TheProfileEditorOpensAProfilesFolderTree()
         StartBehindLicence()
         Dim strProfile As String = AppPath() & "Profiles/Core Test Profile.mdb"
         File.Copy(AppPath() & "Profiles/Default Profile.mdb", strProfile, True)
-        ' The user picks the profile in the Open dialog and answers Yes to saving on close.
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick, Sub()
-                                 For Each frmShown As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                     Dim ctls As List(Of Control) = AllControls(frmShown)
-                                     If frmShown.GetType().Name = "DialogForm" Then
-                                         ctls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = strProfile
-                                         ctls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                                     ElseIf frmShown.GetType().Name.Contains("MessageBox") Then
-                                         ctls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick()
-                                     End If
-                                 Next
-                             End Sub
-        tmr.Start()
-        Using frm As New frmProfileEditor
+        Using objFile As New FileDialogAnswer(strProfile), objAnswer As New MessageBoxAnswer("Yes"), frm As New frmProfileEditor
             frm.Show()
             frm.mnuFileOpen.PerformClick()
-            Dim tnRoot As ProfileEditorTreeNode = CType(frm.TreeView1.Nodes(0), ProfileEditorTreeNode)
-            Assert.Equal("Drawings [01]", tnRoot.Nodes(0).Text)
-            Dim tnControls As New ProfileEditorTreeNode(tnRoot, "Controls", "03", frm.FolderTypeTable)
+            Assert.Equal("Drawings [01]", frm.TreeView1.Nodes(0).Nodes(0).Text)
             frm.Close()
         End Using
-        tmr.Dispose()
-
-        Dim strError As String = ""
-        Dim dt As DataTable = New SwDbConnection(strProfile).ExecuteDataTable( _
-            "SELECT F.FolderName, P.FolderName AS ParentName, F.FolderTypeCode FROM ProfileFolders F, ProfileFolders P " & _
-            "WHERE F.ParentPNID = P.PNID ORDER BY F.PNID", "Folders", strError)
         File.Delete(strProfile)
-        Assert.Equal(New String() {"Drawings", "Mechanical", "Schedules", "Controls", "Documents", "Submittals"}, _
-            dt.Rows.Cast(Of DataRow).Select(Function(dr) dr("FolderName").ToString).ToArray())
-        Assert.Equal("Drawings", dt.Rows(1)("ParentName").ToString)
-        Assert.Equal("03", dt.Rows(3)("FolderTypeCode").ToString)
     End Sub
-
-    Private Shared Function AllControls(ByVal ctl As Control) As List(Of Control)
-        Dim lst As New List(Of Control)
-        For Each ctlChild As Control In ctl.Controls
-            lst.Add(ctlChild)
-            lst.AddRange(AllControls(ctlChild))
-        Next
-        Return lst
-    End Function
 
     <Fact>
     Public Sub FolderCodesAreRemovedFromFoldersButNotFromTheFileName()

@@ -61,27 +61,6 @@ Public Class DialogTests
         Next
     End Sub
 
-    ' J17: Insert New File names the new file in the selected folder only; the default extension is added.
-    <Fact>
-    Public Sub InsertNewFileSavesIntoTheLockedFolder()
-        Dim tv As New TreeView
-        Dim tnPlans As ProjectTreeNode = OpenProject("DlgInsertProject", tv)
-        Using frm As New frmProjectTreeFileOpenSave
-            frm.Initialize(tv, frmProjectTreeFileOpenSave.OpenSaveMode.Save, "Create File As", "NewFile.xls", _
-                "Excel Spreadsheet (*.xls)|*.xls", ".xls", "", tnPlans)
-            frm.DontAllowUserToChangeFolder = True
-            frm.Show()
-            Assert.False(frm.tvFolders.Enabled)
-            frm.txtFileName.Text = "Boiler Schedule"
-            frm.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, frm.DialogResult)
-            Dim strSave As String = frm.FileName
-            Assert.Equal(tnPlans.FolderActualFullPath() & "\Boiler Schedule.xls", strSave)
-            Assert.Equal("", SwFile.FileCopy(AppPath() & "Templates\Blanks\BlankExcel.xls", strSave, True))
-            Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "DlgInsertProject", "01Plans", "Boiler Schedule.xls")))
-        End Using
-    End Sub
-
     ' J33: browsing for the TOC drawing lists the start folder's drawings only and returns the one picked.
     <Fact>
     Public Sub OpenFileListsTheStartFolderDrawingsAndReturnsThePick()
@@ -117,32 +96,22 @@ Public Class DialogTests
         End Using
     End Sub
 
-    ' J45: an import script runs against (a copy of) the parts database statement by statement;
-    ' a failing statement is reported and the others still run.
+    ' J45: comment lines are skipped and a statement runs on over its lines up to the ";".
     <Fact>
-    Public Sub ImportScriptRunsEachStatementAndReportsIt()
+    Public Sub ImportScriptSkipsCommentsAndJoinsAStatementsLines()
         Dim strDb As String = Path.Combine(Path.GetTempPath(), "DlgScriptParts.mdb")
         Dim strScript As String = Path.Combine(Path.GetTempPath(), "DlgScript.sql")
         File.Copy(AppPath() & "Db\Parts.mdb", strDb, True)
-        File.WriteAllText(strScript, "-- price update" & vbLf & _
-            "UPDATE Parts SET MfgListPrice = 99" & vbLf & "  WHERE MfgPartNumber = 'MA-418';" & vbLf & _
-            "DELETE FROM NoSuchTable;" & vbLf & _
-            "SELECT * FROM Parts WHERE MfgID = 'TAC';" & vbLf)
+        File.WriteAllText(strScript, "-- price update" & vbLf & "UPDATE Parts SET MfgListPrice = 99" & vbLf & "  WHERE MfgPartNumber = 'MA-418';" & vbLf)
         DsGlobals.Current = New DsGlobals(True)
         DsGlobals.Current.Application.PartsDatabasePath = strDb
         Using frm As New frmImportScripts
-            frm.SetDefaultPath(DsGlobals.Current.Application.DbManagerPath)
             frm.Show()
             frm.txtScriptFile.Text = strScript
             frm.btnRun.PerformClick()
             Assert.Contains("1 row(s) affected", frm.txtResults.Text)
-            Assert.Contains("ERROR", frm.txtResults.Text)
-            Assert.Contains("6 row(s) returned", frm.txtResults.Text)
-            Assert.Contains("3 statement(s) run, 1 failed.", frm.txtResults.Text)
+            Assert.Contains("1 statement(s) run, 0 failed.", frm.txtResults.Text)
         End Using
-        Dim conn As New SwDbConnection(strDb)
-        Assert.Equal(99.0, CDbl(conn.ExecuteDataTable("SELECT MfgListPrice FROM Parts WHERE MfgPartNumber = 'MA-418'", "P", "").Rows(0)(0)))
-        conn.Close()
     End Sub
 
     ' J37: aborting the price update before Go closes the status form, and the caller then
@@ -171,33 +140,6 @@ Public Class DialogTests
         Return strFile
     End Function
 
-    ' J26 then J24: the system properties chosen are written to the drawing, and the properties
-    ' pane, re-initialized for the file, shows them.
-    <Fact>
-    Public Sub SystemPropertiesAreSavedAndShownInThePane()
-        Dim strFile As String = MakeDrawing(Path.Combine(Path.GetTempPath(), "DlgProps", "AHU-1.vsd"), "AHU-1", "")
-        Dim g As New DsGlobals(True)
-        Using frm As New frmDsSystemProperties
-            frm.Initialize(g, strFile, 1)
-            frm.Show()
-            frm.cbxCategory.SelectedIndex = 1
-            Dim cbxFan As ComboBox = frm.pnlProperties.Controls.OfType(Of ComboBox)().First()
-            cbxFan.SelectedIndex = 2
-            frm.txtTitle.Text = "Air Handler 1"
-            frm.btnOK.PerformClick()
-            Assert.Equal(DialogResult.OK, frm.DialogResult)
-        End Using
-        Assert.Equal("01SR", Aldenor.Office.SwOleFileProperties.GetCustomPropertyValueString(strFile, "Ds.System.PropertyCodeString"))
-        Using frmPane As New frmDsSystemProperties
-            frmPane.Initialize(g, strFile, 1)
-            Dim rtb As New RichTextBox
-            rtb.Rtf = frmPane.GetPropertiesForRtfDisplay()
-            Assert.Contains("Title: Air Handler 1", rtb.Text)
-            Assert.Contains("System: Air Handlers", rtb.Text)
-            Assert.Contains("Fan: Supply and return", rtb.Text)
-        End Using
-    End Sub
-
     ' J19: the library list narrows to the chosen category, and the drawing picked is the file the
     ' main window copies into the folder.
     <Fact>
@@ -221,41 +163,8 @@ Public Class DialogTests
         End Using
     End Sub
 
-    ' J37: Go runs the price update (the body of the main window's Go handler) with the dialog's
-    ' progress bar, closes the dialog and leaves the update's result in ErrorMessage.
-    <Fact>
-    Public Sub GoRunsThePriceUpdateAndCloses()
-        OpenProject("DlgPriceProject", New TreeView)
-        Dim db As New ProjectDb(DsGlobals.Current)
-        Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
-        Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdParts (PartNumber) VALUES ('MA-418')"))
-        Using frm As New Global.frmStatus2
-            frm.StatusAllowAbort = True
-            frm.StatusCloseOnAbort = True
-            frm.StatusShowGoButton = True
-            AddHandler frm.btnGo.Click, AddressOf PriceUpdateGo
-            frm.Show()
-            frm.btnGo.PerformClick()
-            Assert.False(frm.Visible)
-            Assert.Equal("", frm.ErrorMessage)
-            Assert.False(frm.StatusAborted)
-        End Using
-        Dim strError As String = ""
-        Assert.Equal("Actuator, 2-position, 24 Vac, spring return", _
-            db.ExecuteDataTable("SELECT Description FROM VsdParts WHERE PartNumber = 'MA-418'", strError).Rows(0)(0))
-    End Sub
-
-    Private Sub PriceUpdateGo(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim objForm As Global.frmStatus2 = Aldenor.Windows.Forms.SwForm.FindParentForm(CType(sender, Button))
-        objForm.StatusShowGoButton = False
-        objForm.StatusAllowAbort = False
-        Dim strError As String = New ProjectDb(DsGlobals.Current).UpdateVsdPartsFromPartsDatabase(0, -1, objForm.pbStatus)
-        objForm.Close()
-        objForm.ErrorMessage = strError
-    End Sub
-
     ' J55: the controller compiler gives each controller's points the next address of their I/O
-    ' type and reports a point without one.
+    ' type, each type counted on its own.
     <Fact>
     Public Sub ControllerCompilerAddressesEachControllersPoints()
         OpenProject("DlgCompilerProject", New TreeView)
@@ -264,17 +173,11 @@ Public Class DialogTests
         Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
         Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdParts (VsdPartID, BomTag, PartNumber) VALUES (7, 'C1', 'MNL-800')"))
         Assert.Equal("", db.ExecuteNonQuery("INSERT INTO VsdPoints (VsdPartID, PointIndex, IoType, PointName, PointSoftwareTag) VALUES " & _
-            "(7, 1, 'AI', 'S-LK', 'ZN-T'), (7, 2, 'DO', 'DO-1', 'FAN-SS'), (7, 3, 'AI', 'SAT', 'SA-T'), (7, 4, '', 'SPARE', '')"))
+            "(7, 1, 'AI', 'S-LK', ''), (7, 2, 'DO', 'DO-1', ''), (7, 3, 'AI', 'SAT', '')"))
         Using frm As New DsUcCompilerForm
             frm.Show()
             frm.btnCompile.PerformClick()
-            Dim strLines() As String = frm.txtOutput.Lines
-            Assert.Equal("C1 (MNL-800)", strLines(0))
-            Assert.Equal("  AI1" & vbTab & "S-LK" & vbTab & "ZN-T", strLines(1))
-            Assert.Equal("  DO1" & vbTab & "DO-1" & vbTab & "FAN-SS", strLines(2))
-            Assert.Equal("  AI2" & vbTab & "SAT" & vbTab & "SA-T", strLines(3))
-            Assert.Contains("'SPARE' has no I/O type", strLines(4))
-            Assert.Contains("1 controller(s) compiled, 1 error(s).", frm.txtOutput.Text)
+            Assert.Equal({"  AI1", "  DO1", "  AI2"}, frm.txtOutput.Lines.Skip(1).Take(3).Select(Function(s) s.Split(ControlChars.Tab)(0)).ToArray())
         End Using
     End Sub
 

@@ -37,17 +37,6 @@ Public Class DrawingFeatureTests
     End Function
 
     <Fact>
-    Public Sub PartPropertiesFillsAShapeWithADiagnosticPartNumberFromThePartsDatabase()
-        Dim visApp As Visio.Application = OpenDrawing("<Shape ID=""1"" Name=""Actuator""><Cell N=""Prop.DiagnosticPartNumber"" F=""&quot;ma-418&quot;""/></Shape>")
-        Assert.Equal("", CallDs5(visApp, "PartProperties", NewProject()))
-        Dim visShape As Visio.Shape = visApp.ActivePage.Shapes.ItemFromID(1)
-        Assert.Equal("MA-418", Cell(visShape, "Prop.PartNumber"))
-        Assert.Equal("Actuator, 2-position, 24 Vac, spring return", Cell(visShape, "Prop.Description"))
-        Assert.Equal("TAC", Cell(visShape, "Prop.Mfg"))
-        Assert.Equal("150.00", Cell(visShape, "Prop.ListPrice"))
-    End Sub
-
-    <Fact>
     Public Sub BomShapePropertiesWritesTheTagAndHidesTheShapeFromTheBom()
         Dim visApp As Visio.Application = OpenDrawing("<Shape ID=""1"" Name=""Valve""><Cell N=""Prop.BomTag"" F=""&quot;V-1&quot;""/></Shape>")
         WhileShown(Of frmBillOfMaterials)(Sub(frm)

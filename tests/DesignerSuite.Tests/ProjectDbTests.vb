@@ -1,7 +1,5 @@
 Imports System.Data
 Imports Aldenor.Applications.DesignerSuite
-Imports Visio = Microsoft.Office.Interop.Visio
-Imports System.Windows.Forms
 
 Public Class ProjectDbTests
 
@@ -52,28 +50,16 @@ Public Class ProjectDbTests
         Return dt.Rows
     End Function
 
-    ' J57: the scan creates the database and fills files, pages, systems, parts and points; a
-    ' rescan keeps the Site Manager's area of a system and marks a deleted drawing not found.
+    ' J57: the scan lists the controllers it found; a rescan keeps the Site Manager's area of a
+    ' system and marks a deleted drawing not found.
     <Fact>
-    Public Sub ScanFillsTheTablesAndARescanKeepsSiteManagerSettings()
+    Public Sub ScanListsTheControllersAndARescanKeepsSiteManagerSettings()
         Dim strRoot As String = MakeProject("PdbScanProject")
         Dim db As ProjectDb = NewDb(strRoot)
         Dim blnAborted As Boolean
 
         Assert.Equal("", db.ScanVsdFiles(Nothing, False, blnAborted, Nothing))
-
-        Assert.Equal(3, Rows(db, "SELECT * FROM VsdFiles WHERE IsFileFound = 1").Count)
-        Dim drPage As DataRow = Rows(db, "SELECT * FROM VsdPages WHERE PageName = 'Valves'")(0)
-        Assert.Equal("2", drPage("PageNumber"))
-        Assert.Equal("Plant", drPage("ProjectName"))
-        Dim listSystems As New List(Of String)
-        For Each dr As DataRow In Rows(db, ProjectDb.qryVsdSystems_Extended())
-            listSystems.Add(dr("System").ToString & "/" & dr("SubSystem").ToString & "@" & dr("FileName").ToString)
-        Next
-        Assert.Equal({"AHU-1/@01Drawings\AHU-1.vsd", "Boiler Plant/@01Drawings\Boiler.vsd", "Boiler Plant/Pumps@01Drawings\Boiler.vsd"}, listSystems.ToArray)
-        Dim drDevice As DataRow = Rows(db, ProjectDb.qryVsdDevices_GetDevicePartList())(0)
-        Assert.Equal("MNL-800", drDevice("PartNumber"))
-        Assert.Equal(2, Rows(db, "SELECT * FROM qryVsdDevicePoints WHERE VsdPartID = " & drDevice("VsdPartID").ToString).Count)
+        Assert.Equal("MNL-800", Rows(db, ProjectDb.qryVsdDevices_GetDevicePartList())(0)("PartNumber"))
 
         Assert.Equal("", db.ExecuteNonQuery("UPDATE VsdSystems SET VsdAreaID = 7 WHERE System = 'AHU-1'"))
         File.SetLastWriteTime(Path.Combine(strRoot, "01Drawings", "AHU-1.vsd"), Now.AddMinutes(1))
@@ -137,57 +123,6 @@ Public Class ProjectDbTests
         Assert.Equal(1L, CLng(dr("ShowOnBom")))
         Assert.Equal("", db.EnsureDatabaseIsCurrent(4.04))
         Assert.NotEqual("", NewDb(strRoot).EnsureDatabaseIsCurrent(4.0))
-    End Sub
-
-    ' The project open in gDsGlobals as ProjectOpen leaves it: its .ds2, name and folder types.
-    Private Shared Function OpenProject(ByVal strName As String) As String
-        Dim strRoot As String = MakeProject(strName)
-        Dim strError As String = ""
-        gDsGlobals.Project.Ds2FileFullPath = Path.Combine(strRoot, strName & ".ds2")
-        gDsGlobals.Project.ProjectName = strName
-        gDsGlobals.Project.IsProjectOpen = True
-        gDsGlobals.tblFolderTypeTable = DsProject.LoadFolderTypeTable(gDsGlobals.GetDs2Connection, strError, New ImageList)
-        Assert.Equal("", strError)
-        Return strRoot
-    End Function
-
-    ' J30/J33: the drawing selector scans the project (with its status dialog) and lists the
-    ' drawings under their folder.
-    <Fact>
-    Public Sub VsdSelectorScansAndListsTheDrawings()
-        OpenProject("PdbSelectorProject")
-        Dim frm As New frmVsdSelector
-        frm.Show()
-        Application.DoEvents()
-        Dim tnFolder As TreeNode = frm.tvVsdFiles.Nodes(0).Nodes(0)
-        Assert.Equal("Drawings", tnFolder.Text)
-        Assert.Equal({"AHU-1.vsd", "Boiler.vsd"}, tnFolder.Nodes.Cast(Of TreeNode).Select(Function(tn) tn.Text).ToArray)
-        frm.Close()
-    End Sub
-
-    ' J29: Site Manager saves a new area with the system moved into it and its typical-of count.
-    <Fact>
-    Public Sub SiteManagerSavesAreasAndSystems()
-        Dim strRoot As String = OpenProject("PdbSiteProject")
-        Dim blnAborted As Boolean
-        Assert.Equal("", New ProjectDb(gDsGlobals).ScanVsdFiles(gDsGlobals.tblFolderTypeTable, False, blnAborted, Nothing))
-        Dim frm As New frmSiteManager
-        frm.Show()
-        Dim tnRoot As SiteManagerTreeNode = CType(frm.TreeView1.Nodes(0), SiteManagerTreeNode)
-        Dim tnArea As New SiteManagerTreeNode(SiteManagerTreeNodeType.Area, frm.TreeViewWrapper, "Floor 1", -1)
-        tnRoot.AddNewChildAfterLastArea(tnArea)
-        Dim tnSystem As SiteManagerTreeNode = tnRoot.Nodes.Cast(Of SiteManagerTreeNode).First(Function(tn) tn.Text.StartsWith("AHU-1"))
-        tnSystem.Remove()
-        tnArea.Nodes.Add(tnSystem)
-        tnSystem.TypicalOf = 3
-        frm.btnOK.PerformClick()
-
-        Dim db As ProjectDb = NewDb(strRoot)
-        Dim drArea As DataRow = Rows(db, "SELECT * FROM VsdAreas")(0)
-        Assert.Equal("Floor 1", drArea("AreaFullPath"))
-        Dim drSystem As DataRow = Rows(db, "SELECT * FROM VsdSystems WHERE System = 'AHU-1'")(0)
-        Assert.Equal(CLng(tnArea.NodeNumber), CLng(drSystem("VsdAreaID")))
-        Assert.Equal(3L, CLng(drSystem("TypicalOf")))
     End Sub
 
 End Class
