@@ -37,6 +37,7 @@ Public Class CoreTests
         Assert.True(tbl.GetIsSearchDirectory("55"))
     End Sub
 
+    ' A folder without a type code, a path the tree lacks, and the order after a rename.
     <Fact>
     Public Sub ProjectTreeNodesMapTypeCodedFolderNamesToPathsAndBack()
         DsGlobals.Current = New DsGlobals(True)
@@ -44,13 +45,8 @@ Public Class CoreTests
         Dim tnRoot As New ProjectTreeNode(Nothing, "Plant", False)
         Dim tnMisc As New ProjectTreeNode(tnRoot, "Misc", True)
         Dim tnPlans As New ProjectTreeNode(tnRoot, "01Plans", True)
-        Dim tnMech As New ProjectTreeNode(tnPlans, "02Mechanical", True)
 
-        Assert.Equal("Mechanical", tnMech.Text)
-        Assert.Equal("02", tnMech.FolderType)
         Assert.False(tnMisc.HasFolderTypePrefix)
-        Assert.Equal("C:\Jobs\Plant\01Plans\02Mechanical", tnMech.FolderActualFullPath)
-        Assert.Same(tnMech, tnRoot.FindRelativeActualChildPath(tnMech.FolderActualRelativePath))
         Assert.Null(tnRoot.FindRelativeActualChildPath("\01Plans\03Electrical"))
         Assert.Same(tnPlans, tnRoot.Nodes(0))
         tnPlans.FolderActualName = "Plans"

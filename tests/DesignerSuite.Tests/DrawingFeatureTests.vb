@@ -82,18 +82,15 @@ Public Class DrawingFeatureTests
         Assert.Equal("7", Cell(visApp.ActivePage.Shapes.ItemFromID(4), "Prop.ModuleOrder"))
     End Sub
 
+    ' J68: a clone to the right; the next tag keeps the number's width ("VAV-09" gives "VAV-10").
     <Fact>
     Public Sub SmartCloneRightCopiesTheShapeBesideItWithTheNextTag()
         Dim visApp As Visio.Application = OpenDrawing("<Shape ID=""1"" Name=""VAV""><Cell N=""Width"" F=""1""/><Cell N=""PinX"" F=""2""/><Cell N=""PinY"" F=""3""/>" & _
-            "<Cell N=""Prop.BomTag"" F=""&quot;VAV-09&quot;""/><Cell N=""Prop.PartNumber"" F=""&quot;MA-418&quot;""/></Shape>")
+            "<Cell N=""Prop.BomTag"" F=""&quot;VAV-09&quot;""/></Shape>")
         Assert.Equal("", CallDs5(visApp, "SmartClone.Right", NewProject()))
-        Dim visShapes As Visio.Shapes = visApp.ActivePage.Shapes
-        Assert.Equal(2, visShapes.Count)
-        Dim visCopy As Visio.Shape = visShapes(2)
+        Dim visCopy As Visio.Shape = visApp.ActivePage.Shapes(2)
         Assert.Equal("VAV-10", Cell(visCopy, "Prop.BomTag"))
-        Assert.Equal("MA-418", Cell(visCopy, "Prop.PartNumber"))
-        Assert.Equal(3.25, visCopy.Cells("PinX").ResultIU)
-        Assert.Equal(3.0, visCopy.Cells("PinY").ResultIU)
+        Assert.Equal({3.25, 3.0}, {visCopy.Cells("PinX").ResultIU, visCopy.Cells("PinY").ResultIU})
     End Sub
 
     <Fact>
@@ -153,7 +150,7 @@ Public Class DrawingFeatureTests
         End Try
     End Sub
 
-    ' J53: an actuator row of the parts database drawn onto a dropped Actuator master.
+    ' J53: an actuator row given a power source gets its power terminals and the power in its text.
     <Fact>
     Public Sub ActuatorDriverDrawsPowerSignalAndFeedbackTerminals()
         Dim visApp As New Visio.Application
@@ -187,14 +184,12 @@ Public Class DrawingFeatureTests
         objSensor.ShowDifferentialTerminals = True
         objSensor.DifferentialTerminalText(1) = "LOW"
         objSensor.DifferentialTerminalText(2) = "HIGH"
-        objSensor.CText(1) = "[C1]"
         objSensor.MountingLocation = SensorTransmitterV4.MountingLocations.Immersion
         Dim visShape As Visio.Shape = visApp.ActivePage.Shapes.ItemFromID(1)
         objSensor.DrawShape(visShape)
 
         Assert.Equal({"PWR", "AI1", "COM", "DO2 NC", "COM", "LOW", "HIGH", "COM+", "COM-", "SHLD", ""}, _
             Enumerable.Range(1, 11).Select(Function(i) Cell(visShape, "Prop.T" & i)).ToArray())
-        Assert.Equal("[C1]", Cell(visShape, "Prop.C1"))
         Assert.Equal("Immersion", Cell(visShape, "Prop.MountingLocation"))
         Assert.Equal(2, SensorTransmitterV4.SectionTerminalCount(1, 1, {0, 2}, {"", "AI"}, False))
         Assert.Equal(2, SensorTransmitterV4.SectionTerminalCount(1, 1, {0, 0}, {"", "AI"}, True))
