@@ -368,4 +368,36 @@ Public Class ToolsJobsTests
         Assert.Equal({"A1|1|B215+LF24-SR|Valve assembly, 1/2 in. with LF24-SR|1/2""", "A1|1|VB-7213-0-4-04|Valve body, 3/4 in., 2-way, NPT, Cv 4.0|3/4""", "||||"}, astrRows)
     End Sub
 
+    ' J39: a controller drawn with two points becomes a WorkPlace Tech application in the .wxp
+    ' import file saved; sending to WorkPlace Tech ends in the message that it isn't installed.
+    <Fact>
+    Public Sub J39_WorkPlaceTechImportFileIsSavedAndSendingNeedsWorkPlaceTech()
+        Dim frm As frmProjectExplorer = OpenProject("J39")
+        Dim strPoints As String = ""
+        For Each astrPoint As String() In {({"1", "UI1", "AI", "ZN-T"}), ({"2", "DO1", "DO", "FAN-SS"})}
+            strPoints &= "<Cell N=""Prop.PointName" & astrPoint(0) & """ F=""&quot;" & astrPoint(1) & "&quot;""/><Cell N=""Prop.PointIoType" & astrPoint(0) & _
+                """ F=""&quot;" & astrPoint(2) & "&quot;""/><Cell N=""Prop.PointSoftwareTag" & astrPoint(0) & """ F=""&quot;" & astrPoint(3) & "&quot;""/>"
+        Next
+        File.WriteAllText(Path.Combine(DrawingsFolder(), "Controls.vsd"), "<VisioDocument><DocumentProperties/><Masters/><Pages><Page ID=""0"" Name=""Controls"">" & _
+            "<Shape ID=""1"" Name=""Part""><Cell N=""Prop.PartNumber"" F=""&quot;MNL-800-101&quot;""/><Cell N=""Prop.BomTag"" F=""&quot;C1&quot;""/>" & strPoints & "</Shape></Page></Pages></VisioDocument>")
+        Dim strWxp As String = Path.Combine(mstrRoot, "WptImport.wxp")
+        Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(strWxp)
+            WhileShown(Of frmWptIntegration)(
+                Sub(dlg)
+                    dlg.optSelectAll.Checked = True
+                    dlg.optGenerateXml.Checked = True
+                    dlg.btnGenerateApp.PerformClick()
+                    dlg.optNewProject.Checked = True
+                    dlg.txtNewProjectName.Text = "J39"
+                    dlg.btnGenerateApp.PerformClick()
+                    dlg.btnCancelClose.PerformClick()
+                End Sub, Sub() frm.mnuToolsWorkPlaceTech.PerformClick())
+            Assert.Equal({"File Saved to '" & strWxp & "'.  You can now have WorkPlace Tech run the import script by clicking the Import button in the WorkPlace Tech Open Project dialog and browsing to this file.", _
+                "Unable to Launch WorkPlace Tech:  It is not installed in an expected location.  Please contact Aldenor Technologies."}, objAnswer.Texts.ToArray)
+        End Using
+        Dim xApplication As Xml.Linq.XElement = Xml.Linq.XDocument.Load(strWxp).Root.Elements.Single
+        Assert.Contains("C1", xApplication.ToString)
+        Assert.Contains("ZN-T", xApplication.ToString)
+    End Sub
+
 End Class
