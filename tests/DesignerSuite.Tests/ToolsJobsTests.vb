@@ -271,14 +271,15 @@ Public Class ToolsJobsTests
         Assert.Equal("Actuator, 2-position, 24 Vac, spring return|150", Rows("SELECT * FROM VsdParts WHERE PartNumber = 'MA-418'").Select(Function(dr) dr("Description") & "|" & dr("ListPrice")).Single)
     End Sub
 
-    ' J38: the PDFs of the project's parts found in the application's Pdf folder are listed; all
+    ' J38: the PDFs of the project's parts found in the PDF folder (Options) are listed; all
     ' are copied to a folder with the PDF File List workbook made from the PdfReport template.
     <Fact>
     Public Sub J38_PdfFileReportCopiesThePdfsAndTheList()
         Dim frm As frmProjectExplorer = OpenProject("J38")
-        Directory.CreateDirectory(AppPath() & "Pdf")
+        Dim strPdfs As String = NewFolder("J38 Pdf")
+        gDsGlobals.Application.IniFile.WriteEntry("pdf", "LocalPath1", strPdfs)
         For Each strPdf As String In {"F-27292.pdf", "F-26642.pdf", "B215.pdf"}
-            File.WriteAllText(AppPath() & "Pdf\" & strPdf, "%PDF-1.4")
+            File.WriteAllText(Path.Combine(strPdfs, strPdf), "%PDF-1.4")
         Next
         Dim strCopies As String = NewFolder("J38 Copies")
         Dim astrListed() As String = Nothing
@@ -398,6 +399,38 @@ Public Class ToolsJobsTests
         Dim xApplication As Xml.Linq.XElement = Xml.Linq.XDocument.Load(strWxp).Root.Elements.Single
         Assert.Contains("C1", xApplication.ToString)
         Assert.Contains("ZN-T", xApplication.ToString)
+    End Sub
+
+    ' J40: the Database Manager's import wizard refuses a source that fails the parts database
+    ' version check, then imports a valid source's Parts table into the parts database in use.
+    <Fact>
+    Public Sub J40_DatabaseManagerImportsAValidatedPartsDatabase()
+        Dim frm As frmProjectExplorer = OpenProject("J40")
+        Dim strTarget As String = Path.Combine(mstrRoot, "Parts.mdb")
+        Dim strSource As String = Path.Combine(mstrRoot, "Source.mdb")
+        Dim strBad As String = Path.Combine(mstrRoot, "Bad.mdb")
+        File.Copy(gDsGlobals.Application.PartsDatabasePath, strTarget)
+        File.Copy(gDsGlobals.Application.PartsDatabasePath, strSource)
+        File.Copy(AppPath() & "Profiles\Default Profile.mdb", strBad)
+        gDsGlobals.Application.PartsDatabasePath = strTarget
+        Dim strError As String = ""
+        Call New Aldenor.Data.SwDbConnection(strSource).ExecuteNonQuery("UPDATE Parts SET MfgListPrice = 999 WHERE MfgPartNumber = 'MA-418'", strError)
+        Call New Aldenor.Data.SwDbConnection(strBad).ExecuteNonQuery("CREATE TABLE Parts (MfgID TEXT, MfgPartNumber TEXT)", strError)
+        Using objAnswer As New MessageBoxAnswer("OK")
+            WhileShown(Of Form)(
+                Sub(dlg)
+                    Dim txtSource As TextBox = dlg.Controls.OfType(Of TextBox).Single
+                    Dim btnImport As Button = dlg.Controls.OfType(Of Button).Single(Function(btn) btn.Text = "Import")
+                    txtSource.Text = strBad
+                    btnImport.PerformClick()
+                    txtSource.Text = strSource
+                    btnImport.PerformClick()
+                    dlg.Close()
+                End Sub, Sub() frm.mnuToolsDatabaseManager.PerformClick())
+            Assert.StartsWith("Unable to read the version of the parts database '" & strBad, objAnswer.Texts.Single)
+        End Using
+        Assert.Equal("999", New Aldenor.Data.SwDbConnection(strTarget).ExecuteDataTable("SELECT MfgListPrice FROM Parts WHERE MfgPartNumber = 'MA-418'", "T", strError).Rows(0)(0).ToString)
+        Assert.Equal(strSource, gDsGlobals.Application.IniFile.ReadEntry("DbManager", "LastSourceDatabase", ""))
     End Sub
 
 End Class
