@@ -15,11 +15,11 @@ Public Class StartJobsTests
         End Using
     End Function
 
-    ' The windows titled strTitle once there are intCount of them.
+    ' The windows on screen titled strTitle once there are intCount of them.
     Private Shared Function WindowsNamed(ByVal strTitle As String, ByVal intCount As Integer) As String()
         Dim strWindows() As String = New String() {}
         For intTry As Integer = 1 To 100
-            strWindows = Xdo("search --name """ & strTitle & """").Split(New Char() {ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+            strWindows = Xdo("search --onlyvisible --name """ & strTitle & """").Split(New Char() {ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
             If strWindows.Length = intCount Then Exit For
             Threading.Thread.Sleep(100)
         Next
