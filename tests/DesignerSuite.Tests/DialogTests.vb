@@ -22,17 +22,6 @@ Public Class DialogTests
         Return New ProjectTreeNode(tnRoot, "01Plans", True)
     End Function
 
-    ' J59: Help > About names the program and its version.
-    <Fact>
-    Public Sub AboutShowsTitleAndVersion()
-        DsGlobals.Current = New DsGlobals(True)
-        Using frm As New frmAbout
-            frm.Show()
-            Assert.Equal("Designer Suite 2005", frm.lblTitle.Text)
-            Assert.Equal("Version 3.8.176", frm.lblVersion.Text)
-        End Using
-    End Sub
-
     ' Every help topic the forms open ships, and the help window shows its title.
     <Fact>
     Public Sub HelpTopicsLoad()

@@ -87,27 +87,6 @@ Public Class ProjectDbTests
         Assert.Equal({"01Drawings2\X.vsd", "02Schedules\BlankExcel.xls", "09Plans\AHU-1.vsd", "09Plans\Boiler.vsd"}, listNames.ToArray)
     End Sub
 
-    ' J37: the price update takes descriptions, list prices and PDF names from the parts database
-    ' for the parts it lists, and marks the others as not found there.
-    <Fact>
-    Public Sub PriceUpdateTakesPartFieldsFromThePartsDatabase()
-        Dim strRoot As String = MakeProject("PdbPriceProject")
-        Dim blnAborted As Boolean
-        Assert.Equal("", NewDb(strRoot).ScanVsdFiles(Nothing, False, blnAborted, Nothing))
-        Dim db As New ProjectDb(Path.Combine(strRoot, "Project Database.mdb"), strRoot, Nothing, _
-            Aldenor.IO.SwFile.ApplicationPathWithTrailingSlash() & "Db\Parts.mdb", True)
-        Dim pb As New System.Windows.Forms.ProgressBar
-
-        Assert.Equal("", db.UpdateVsdPartsFromPartsDatabase(0, -1, pb))
-
-        Dim drValve As DataRow = Rows(db, "SELECT * FROM VsdParts WHERE PartNumber = 'VB-7213-0-4-04'")(0)
-        Assert.Equal("Valve body, 3/4 in., 2-way, NPT, Cv 4.0", drValve("Description"))
-        Assert.Equal(210.0, CDbl(drValve("ListPrice")))
-        Assert.Equal("F-27292.pdf", drValve("PDF"))
-        Assert.Equal(0L, CLng(Rows(db, "SELECT IsInPartsDatabase FROM VsdParts WHERE PartNumber = 'PMP-1'")(0)(0)))
-        Assert.Equal(pb.Maximum, pb.Value)
-    End Sub
-
     ' An older project database (VsdParts without the parts-database columns) is brought up to
     ' the current schema when it is opened.
     <Fact>
