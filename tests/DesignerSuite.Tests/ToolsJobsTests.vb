@@ -302,4 +302,102 @@ Public Class ToolsJobsTests
         Assert.Contains("B215.PDF|B215+LF24-SR", OpenedReport(5, 2))
     End Sub
 
+    ' The part numbers and one more column a finder lists.
+    Private Shared Function Listed(ByVal lv As ListView, ByVal intColumn As Integer) As String()
+        Return lv.Items.Cast(Of ListViewItem).Select(Function(lvi) lvi.Text & "|" & lvi.SubItems(intColumn).Text).ToArray
+    End Function
+
+    ' J28: each Browse Parts Lists item opens its finder browse-only on the shipped parts database;
+    ' a search lists the parts matching (the valve finder also shows the part's symbol).
+    <Fact>
+    Public Sub J28_BrowsePartsListsSearchThePartsDatabase()
+        Dim frm As frmProjectExplorer = OpenProject("J28")
+        Dim listFound As New List(Of String)
+        WhileShown(Of frmDsPartFindAny)(
+            Sub(dlg)
+                dlg.cboMfg.SelectedItem = "BEL"
+                dlg.txtDescription.Text = "actuator"
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 3))
+                listFound.Add(dlg.btnOK.Visible.ToString)
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsAll.PerformClick())
+        WhileShown(Of frmDsPartFindSensor)(
+            Sub(dlg)
+                dlg.cboIoPoints.SelectedItem = "2"
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 4))
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsSensors.PerformClick())
+        WhileShown(Of frmDsPartFindActuator2)(
+            Sub(dlg)
+                dlg.cboSignal.SelectedItem = "Proportional"
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 5))
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsActuators.PerformClick())
+        WhileShown(Of frmDsPartFindValve)(
+            Sub(dlg)
+                dlg.cboSize.SelectedItem = "3/4"""
+                dlg.btnSearch.PerformClick()
+                listFound.AddRange(Listed(dlg.lvParts, 6))
+                dlg.lvParts.Items(0).Selected = True
+                listFound.Add((dlg.picValve.Image IsNot Nothing).ToString)
+                dlg.Close()
+            End Sub, Sub() frm.mnuToolsBrowsePartsValves.PerformClick())
+        Assert.Equal({"LF24-SR|195.00", "False", "TS-5721-850|AI/AI", "LF24-SR|Proportional", "VF-7213-418-4-04|4", "VB-7213-0-4-04|4", "True"}, listFound.ToArray)
+    End Sub
+
+    ' J34: the valve schedule manager (modeless) writes the valves drawn in the project into a
+    ' new schedule made from the template, which then opens as a schedule.
+    <Fact>
+    Public Sub J34_ValveScheduleManagerWritesTheProjectsValves()
+        Dim frm As frmProjectExplorer = OpenProject("J34")
+        frm.mnuToolsValveSchedule.PerformClick()
+        Dim dlg As frmDsScheduleManagerValves = Application.OpenForms.OfType(Of frmDsScheduleManagerValves).Single
+        dlg.btnUpdate.PerformClick()
+        dlg.btnOpen.PerformClick()
+        Dim xlOpened As Excel.Application = Excel.Application.GetRunningInstances(False).Single(Function(a) a.Visible)
+        Assert.Equal("Valve Schedule.xls", xlOpened.Workbooks(1).Name)
+        xlOpened.Quit()
+        dlg.Close()
+        Dim xlApp As New Excel.Application
+        Dim ws As Excel.Worksheet = xlApp.Workbooks.Open(Path.Combine(mstrRoot, "Valve Schedule.xls")).Worksheets(1)
+        Dim astrRows As String() = Enumerable.Range(2, 3).Select(Function(intRow) String.Join("|", Enumerable.Range(1, 5).Select(Function(intCol) ws.Cells(intRow, intCol).Text))).ToArray
+        xlApp.Quit()
+        Assert.Equal({"A1|1|B215+LF24-SR|Valve assembly, 1/2 in. with LF24-SR|1/2""", "A1|1|VB-7213-0-4-04|Valve body, 3/4 in., 2-way, NPT, Cv 4.0|3/4""", "||||"}, astrRows)
+    End Sub
+
+    ' J39: a controller drawn with two points becomes a WorkPlace Tech application in the .wxp
+    ' import file saved; sending to WorkPlace Tech ends in the message that it isn't installed.
+    <Fact>
+    Public Sub J39_WorkPlaceTechImportFileIsSavedAndSendingNeedsWorkPlaceTech()
+        Dim frm As frmProjectExplorer = OpenProject("J39")
+        Dim strPoints As String = ""
+        For Each astrPoint As String() In {({"1", "UI1", "AI", "ZN-T"}), ({"2", "DO1", "DO", "FAN-SS"})}
+            strPoints &= "<Cell N=""Prop.PointName" & astrPoint(0) & """ F=""&quot;" & astrPoint(1) & "&quot;""/><Cell N=""Prop.PointIoType" & astrPoint(0) & _
+                """ F=""&quot;" & astrPoint(2) & "&quot;""/><Cell N=""Prop.PointSoftwareTag" & astrPoint(0) & """ F=""&quot;" & astrPoint(3) & "&quot;""/>"
+        Next
+        File.WriteAllText(Path.Combine(DrawingsFolder(), "Controls.vsd"), "<VisioDocument><DocumentProperties/><Masters/><Pages><Page ID=""0"" Name=""Controls"">" & _
+            "<Shape ID=""1"" Name=""Part""><Cell N=""Prop.PartNumber"" F=""&quot;MNL-800-101&quot;""/><Cell N=""Prop.BomTag"" F=""&quot;C1&quot;""/>" & strPoints & "</Shape></Page></Pages></VisioDocument>")
+        Dim strWxp As String = Path.Combine(mstrRoot, "WptImport.wxp")
+        Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(strWxp)
+            WhileShown(Of frmWptIntegration)(
+                Sub(dlg)
+                    dlg.optSelectAll.Checked = True
+                    dlg.optGenerateXml.Checked = True
+                    dlg.btnGenerateApp.PerformClick()
+                    dlg.optNewProject.Checked = True
+                    dlg.txtNewProjectName.Text = "J39"
+                    dlg.btnGenerateApp.PerformClick()
+                    dlg.btnCancelClose.PerformClick()
+                End Sub, Sub() frm.mnuToolsWorkPlaceTech.PerformClick())
+            Assert.Equal({"File Saved to '" & strWxp & "'.  You can now have WorkPlace Tech run the import script by clicking the Import button in the WorkPlace Tech Open Project dialog and browsing to this file.", _
+                "Unable to Launch WorkPlace Tech:  It is not installed in an expected location.  Please contact Aldenor Technologies."}, objAnswer.Texts.ToArray)
+        End Using
+        Dim xApplication As Xml.Linq.XElement = Xml.Linq.XDocument.Load(strWxp).Root.Elements.Single
+        Assert.Contains("C1", xApplication.ToString)
+        Assert.Contains("ZN-T", xApplication.ToString)
+    End Sub
+
 End Class
