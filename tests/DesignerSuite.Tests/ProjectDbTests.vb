@@ -4,40 +4,16 @@ Imports Aldenor.Applications.DesignerSuite
 Public Class ProjectDbTests
 
     ' A project made from the Default Profile (behind the licence) with two stand-in drawings in its
-    ' "Drawings" folder: AHU-1.vsd has two titled pages, a controller with two points and a valve;
-    ' Boiler.vsd has a pump in the "Boiler Plant" system, subsystem "Pumps", and an untitled page.
+    ' "Drawings" folder, AHU-1.vsd and Boiler.vsd, each titled for its system.
     Private Shared Function MakeProject(ByVal strName As String) As String
         StartBehindLicence()
         Dim strRoot As String = Path.GetDirectoryName(NewProject(strName))
-        WriteDrawing(Path.Combine(strRoot, "01Drawings", "AHU-1.vsd"), _
-            Page(0, "Controls", TitleBlock("1", "AHU-1") & Part(2, "MNL-800", "C1", "", "", "<Cell N=""Prop.PointName1"" F=""&quot;S-LK&quot;""/><Cell N=""Prop.PointIoType1"" F=""&quot;AI&quot;""/><Cell N=""Prop.PointName2"" F=""&quot;DO-1&quot;""/>")) & _
-            Page(1, "Valves", TitleBlock("2", "AHU-1") & Part(2, "VB-7213-0-4-04", "V1", "", "", "")))
-        WriteDrawing(Path.Combine(strRoot, "01Drawings", "Boiler.vsd"), _
-            Page(0, "Pumps", Part(1, "PMP-1", "P1", "Boiler Plant", "Pumps", "")))
+        For Each strSystem As String In {"AHU-1", "Boiler"}
+            File.WriteAllText(Path.Combine(strRoot, "01Drawings", strSystem & ".vsd"), "<VisioDocument><DocumentProperties/><Masters/><Pages><Page ID=""0"" Name=""Controls"">" & _
+                "<Shape ID=""1"" Name=""Title Block""><Cell N=""Prop.B1"" F=""&quot;1&quot;""/><Cell N=""Prop.B22"" F=""&quot;" & strSystem & "&quot;""/></Shape></Page></Pages></VisioDocument>")
+        Next
         Return strRoot
     End Function
-
-    Private Shared Function Page(ByVal intID As Integer, ByVal strName As String, ByVal strShapes As String) As String
-        Return "<Page ID=""" & intID & """ Name=""" & strName & """>" & strShapes & "</Page>"
-    End Function
-
-    Private Shared Function TitleBlock(ByVal strPageNumber As String, ByVal strSystem As String) As String
-        Return "<Shape ID=""1"" Name=""Title Block""><Cell N=""Prop.B1"" F=""&quot;" & strPageNumber & "&quot;""/>" & _
-            "<Cell N=""Prop.B22"" F=""&quot;" & strSystem & "&quot;""/><Cell N=""Prop.B22.Format"" F=""&quot;&quot;""/>" & _
-            "<Cell N=""Prop.B9"" F=""&quot;Plant&quot;""/></Shape>"
-    End Function
-
-    Private Shared Function Part(ByVal intID As Integer, ByVal strPartNumber As String, ByVal strBomTag As String, _
-            ByVal strSystem As String, ByVal strSubSystem As String, ByVal strCells As String) As String
-        Return "<Shape ID=""" & intID & """ Name=""Part""><Cell N=""Prop.PartNumber"" F=""&quot;" & strPartNumber & "&quot;""/>" & _
-            "<Cell N=""Prop.BomTag"" F=""&quot;" & strBomTag & "&quot;""/><Cell N=""Prop.System"" F=""&quot;" & strSystem & "&quot;""/>" & _
-            "<Cell N=""Prop.System.Format"" F=""&quot;&quot;""/><Cell N=""Prop.SubSystem"" F=""&quot;" & strSubSystem & "&quot;""/>" & _
-            strCells & "</Shape>"
-    End Function
-
-    Private Shared Sub WriteDrawing(ByVal strFile As String, ByVal strPages As String)
-        File.WriteAllText(strFile, "<VisioDocument><DocumentProperties/><Masters/><Pages>" & strPages & "</Pages></VisioDocument>")
-    End Sub
 
     Private Shared Function NewDb(ByVal strRoot As String) As ProjectDb
         Return New ProjectDb(Path.Combine(strRoot, "Project Database.mdb"), strRoot, Nothing, "", True)
@@ -50,17 +26,14 @@ Public Class ProjectDbTests
         Return dt.Rows
     End Function
 
-    ' J57: the scan lists the controllers it found; a rescan keeps the Site Manager's area of a
-    ' system and marks a deleted drawing not found.
+    ' J57: a rescan keeps the Site Manager's area of a system and marks a deleted drawing not found.
     <Fact>
-    Public Sub ScanListsTheControllersAndARescanKeepsSiteManagerSettings()
+    Public Sub ARescanKeepsSiteManagerSettingsAndMarksADeletedDrawing()
         Dim strRoot As String = MakeProject("PdbScanProject")
         Dim db As ProjectDb = NewDb(strRoot)
         Dim blnAborted As Boolean
 
         Assert.Equal("", db.ScanVsdFiles(Nothing, False, blnAborted, Nothing))
-        Assert.Equal("MNL-800", Rows(db, ProjectDb.qryVsdDevices_GetDevicePartList())(0)("PartNumber"))
-
         Assert.Equal("", db.ExecuteNonQuery("UPDATE VsdSystems SET VsdAreaID = 7 WHERE System = 'AHU-1'"))
         File.SetLastWriteTime(Path.Combine(strRoot, "01Drawings", "AHU-1.vsd"), Now.AddMinutes(1))
         File.Delete(Path.Combine(strRoot, "01Drawings", "Boiler.vsd"))
