@@ -2,11 +2,13 @@ Imports Visio = Microsoft.Office.Interop.Visio
 Imports System.IO
 Imports Aldenor.Data
 Imports Aldenor.IO
+Imports Aldenor.Office
+Imports Excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>
 ''' The project database, "Project Database.mdb" in the project folder: the drawings and schedules
 ''' of the project's search folders (VsdFiles), their pages and title blocks (VsdPages), the part
-''' shapes on them (VsdParts, VsdPoints), their systems (VsdSystems), the Site Manager areas
+''' shapes on them and the valve schedules' lines (VsdParts, VsdPoints), their systems (VsdSystems), the Site Manager areas
 ''' (VsdAreas) and per-project settings (ProjectParameters). DbOpen hands callers a command for
 ''' their own SQL; the scan and the updates here run their SQL with parameters on a connection of
 ''' their own, which makes a missing database when blnCreateIfMissing.
@@ -355,7 +357,7 @@ Public Class ProjectDb
 
   ''' <summary>
   ''' Brings VsdFiles up to date with the drawings and schedules in the project's search folders
-  ''' and scans every drawing changed since its last scan (all of them with blnForce). With a
+  ''' and scans every drawing and valve schedule changed since its last scan (all of them with blnForce). With a
   ''' calling form a status dialog shows the progress and can cancel (blnAborted).
   ''' </summary>
   Public Function ScanVsdFiles(ByVal tblFolderTypeTable As DsFolderTypeTable, ByVal blnForce As Boolean, ByRef blnAborted As Boolean, ByVal frmParent As Form) As String
@@ -365,6 +367,8 @@ Public Class ProjectDb
     mlistFilesToScan = New List(Of String())
     strError = SynchVsdFileTable(blnForce, mlistFilesToScan)
     If strError <> "" OrElse mlistFilesToScan.Count = 0 Then Return Released(strError)
+    ' Drawings before valve schedules: a schedule line takes its system from the drawn part.
+    mlistFilesToScan = mlistFilesToScan.OrderBy(Function(astrFile) Path.GetExtension(astrFile(1)).ToLower).ToList
     If frmParent Is Nothing Then Return Released(ScanFilesCallback(Nothing))
 
     Dim frmStatus As New frmVisioFileStatus
@@ -390,6 +394,10 @@ Public Class ProjectDb
         frmStatus.txtFileName.Text = SwFile.FileSpecFileName(astrFile(1))
         Application.DoEvents()
       End If
+      If astrFile(1).EndsWith(".xls", StringComparison.OrdinalIgnoreCase) Then
+        strError = ScanValveSchedule(astrFile(1), CInt(astrFile(0)))
+        If strError <> "" Then Exit For Else Continue For
+      End If
       Dim visDoc As Visio.Document
       Try
         visDoc = visApp.Documents.OpenEx(mobjSnapshotTreeRoot.MapRelativeFilePathToPhysicalFilePath(astrFile(1)), 2S)
@@ -407,7 +415,7 @@ Public Class ProjectDb
 
   ''' <summary>
   ''' Marks the files of the search folders found (in name order) and the others not found, adds
-  ''' new ones, and lists {FileID, FileName} of the drawings to scan.
+  ''' new ones, and lists {FileID, FileName} of the drawings and valve schedules to scan.
   ''' </summary>
   Private Function SynchVsdFileTable(ByVal blnForce As Boolean, ByVal listToScan As List(Of String())) As String
     Dim strError As String = EnsureDatabaseIsCurrent(DatabaseVersion)
@@ -438,7 +446,8 @@ Public Class ProjectDb
         End If
         Dim blnScanned As Boolean = drFile IsNot Nothing AndAlso Not IsDBNull(drFile("TSLastScanned")) AndAlso _
           FormatDate(DateValue(drFile, "TSFileModified")) = strModified
-        If strRelative.EndsWith(".vsd", StringComparison.OrdinalIgnoreCase) AndAlso (blnForce OrElse Not blnScanned) Then
+        If (blnForce OrElse Not blnScanned) AndAlso (strRelative.EndsWith(".vsd", StringComparison.OrdinalIgnoreCase) OrElse _
+            SwOleFileProperties.GetCustomPropertyValueString(listFound(intIndex), "DsScheduleClassName") = DsSchedule.ValveScheduleClassName) Then
           listToScan.Add(New String() {intFileID.ToString, strRelative})
         End If
       Next
@@ -541,6 +550,51 @@ Public Class ProjectDb
       Return "Unable to scan '" & strRelativeFileName & "': " & ex.Message
     End Try
     Return UpdatePartRows(intFileID, 0, -1, Nothing, False)
+  End Function
+
+  ''' <summary>
+  ''' Writes the lines of a valve schedule workbook (Tag, Qty, Part Number below the heading row of
+  ''' its first sheet) as the file's part rows, one per valve, with the piping detail the parts
+  ''' database gives the valve's body and the system of the drawn part of that tag and part number.
+  ''' </summary>
+  Private Function ScanValveSchedule(ByVal strRelativeFileName As String, ByVal intFileID As Integer) As String
+    Dim strError As String = String.Empty
+    Dim strFile As String = mobjSnapshotTreeRoot.MapRelativeFilePathToPhysicalFilePath(strRelativeFileName)
+    Dim wb As Excel.Workbook = SwExcel.Application.OpenWorkbook(strFile, True, strError)
+    If wb Is Nothing Then Return strError
+    Dim cmdParts As SwDbCommand = If(File.Exists(mstrPartsDbFileName), New SwDbConnection(mstrPartsDbFileName).Open(strError), Nothing)
+    Try
+      Dim ws As Excel.Worksheet = wb.Worksheets(1)
+      Dim intFirstColumn, intLastColumn, intFirstRow, intLastRow As Integer
+      SwExcel.Worksheet.GetUsedArea(ws, intFirstColumn, intLastColumn, intFirstRow, intLastRow)
+      ExecuteOrThrow("BEGIN")
+      ExecuteOrThrow("DELETE FROM VsdParts WHERE VsdFileID = ?", intFileID)
+      For intRow As Integer = 2 To intLastRow
+        Dim strTag As String = ws.Cells(intRow, 1).Text
+        Dim strPartNumber As String = ws.Cells(intRow, 3).Text.Trim
+        If strPartNumber = "" Then Continue For
+        Dim strDetail As String = String.Empty
+        If cmdParts IsNot Nothing Then
+          Dim dt As DataTable = cmdParts.ExecuteDataTable("SELECT ValvePipingDetail FROM Parts_ValveBodies WHERE MfgPartNumber = ? " & _
+            "OR MfgPartNumber IN (SELECT ValvePartBody FROM Parts_ValveAssemblies WHERE MfgPartNumber = ?)", "Bodies", strError, strPartNumber, strPartNumber)
+          If dt Is Nothing Then Throw New ApplicationException(strError)
+          If dt.Rows.Count > 0 Then strDetail = SwDataRow.GetStringValue(dt.Rows(0), "ValvePipingDetail", "", "")
+        End If
+        For intValve As Integer = 1 To Math.Max(CInt(Val(ws.Cells(intRow, 2).Text)), 1)
+          ExecuteOrThrow("INSERT INTO VsdParts (VsdFileID, VsdSystemID, BomTag, PartNumber, ValvePipingDetail) VALUES (?, " & _
+            "(SELECT VsdSystemID FROM VsdParts WHERE BomTag = ? AND PartNumber = ? AND VsdPageID > 0 LIMIT 1), ?, ?, ?)", _
+            intFileID, strTag, strPartNumber, strTag, strPartNumber, strDetail)
+        Next
+      Next
+      ExecuteOrThrow("UPDATE VsdFiles SET TSFileModified = ?, TSLastScanned = ? WHERE FileID = ?", FormatDate(File.GetLastWriteTime(strFile)), Now, intFileID)
+      ExecuteOrThrow("COMMIT")
+    Catch ex As Exception
+      ExecuteNonQuery("ROLLBACK")
+      strError = "Unable to scan '" & strRelativeFileName & "': " & ex.Message
+    End Try
+    If cmdParts IsNot Nothing Then cmdParts.CloseConnection()
+    SwExcel.Application.Quit(wb)
+    Return If(strError <> "", strError, UpdatePartRows(intFileID, 0, -1, Nothing, False))
   End Function
 
   ''' <summary>Adds the page row; collects the page's system and its part shapes.</summary>

@@ -73,9 +73,9 @@ Public Class frmDsScheduleManagerValves
 		If cboSchedule.Items.Count = 0 Then cboSchedule.Items.Add(mobjGlobals.Project.ProjectRootPath & "\Valve Schedule.xls")
 		cboSchedule.SelectedIndex = 0
 
-		' The parts drawn, one line per tag and part number ...
+		' The parts drawn (on a page, unlike the schedules' lines), one line per tag and part number ...
 		dtParts = mobjGlobals.GetProjectDbConnection.ExecuteDataTable("SELECT VsdParts.BomTag, VsdParts.PartNumber, Count(*) AS Qty " & _
-			"FROM VsdParts INNER JOIN VsdFiles ON VsdParts.VsdFileID = VsdFiles.FileID WHERE VsdFiles.IsFileFound = True " & _
+			"FROM VsdParts INNER JOIN VsdFiles ON VsdParts.VsdFileID = VsdFiles.FileID WHERE VsdFiles.IsFileFound = True AND VsdParts.VsdPageID > 0 " & _
 			"GROUP BY VsdParts.BomTag, VsdParts.PartNumber ORDER BY VsdParts.BomTag, VsdParts.PartNumber", "Parts", strError)
 		If dtParts Is Nothing Then Return strError
 

@@ -210,12 +210,18 @@ Public Class ToolsJobsTests
         Assert.Equal("Table of Contents.vsd", Rows("SELECT * FROM ProjectParameters WHERE ParameterName = 'TocVsdRelativePath'").Single()("ParameterValue"))
     End Sub
 
-    ' J35: with the project's valve schedule selected, the legend is made as a copy of the
-    ' ValveDetails template in the save dialog's folder, headed with the project name.
+    ' J35: the valve schedule manager writes the drawn valves into the project's schedule; the
+    ' legend of that schedule, a copy of the ValveDetails template headed with the project name,
+    ' draws its piping detail once, labelled, with the systems of its valves below.
     <Fact>
-    Public Sub J35_ValveLegendDrawingIsMadeFromTheTemplate()
+    Public Sub J35_ValveLegendDrawsTheSchedulesPipingDetailsWithTheirSystems()
         Dim frm As frmProjectExplorer = OpenProject("J35")
-        File.Copy(AppPath() & "Templates\Schedules\Valve Schedule.xls", Path.Combine(mstrRoot, "02Schedules", "Valve Schedule.xls"))
+        Dim strSchedule As String = Path.Combine(mstrRoot, "02Schedules", "Valve Schedule.xls")
+        File.Copy(AppPath() & "Templates\Schedules\Valve Schedule.xls", strSchedule)
+        frm.mnuToolsValveSchedule.PerformClick()
+        Dim dlg As frmDsScheduleManagerValves = Application.OpenForms.OfType(Of frmDsScheduleManagerValves).Single
+        dlg.btnUpdate.PerformClick()
+        dlg.Close()
         Popup(frm.mnuTools)
         Assert.True(frm.mnuToolsValveLegend.Enabled)
         Using objAnswer As New MessageBoxAnswer("Yes")
@@ -225,6 +231,9 @@ Public Class ToolsJobsTests
         End Using
         Dim strLegend As String = Directory.GetFiles(mstrRoot, "Valve Legend.vsd", SearchOption.AllDirectories).Single
         Assert.Equal("J35", TitleBlockCell(strLegend, "User.JobName", "Sheet.1"))
+        Dim xShapes = Xml.Linq.XDocument.Load(strLegend).Root.Element("Pages").Element("Page").Elements("Shape").Where(Function(x) x.@Master <> "")
+        Assert.Equal({"2-Way Valve", "System Text:2-Way Valve", "System Text:AHU-1", "System Text:AHU-2"},
+            xShapes.Select(Function(x) x.@Master & If(x.@Master = "System Text", ":" & x.Elements("Cell").Single(Function(c) c.@N = "User.Text").@F.Trim(""""c), "")).ToArray)
     End Sub
 
     ' The workbook a report left open in the Excel stand-in (closed here): its first sheet's cells

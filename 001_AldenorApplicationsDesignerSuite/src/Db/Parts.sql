@@ -32,15 +32,16 @@ INSERT INTO Parts VALUES
   ('BEL', 'LF24-SR', 195.0, 'Actuator, modulating, 2-10 V, spring return', 'ACT 24V MOD SR', 'BEL', 'A', 'ACT', 'LF24-SR.pdf', '', '', 'LF24-SR-O.pdf', 'BELIMO'),
   ('BEL', 'B215+LF24-SR', 375.0, 'Valve assembly, 1/2 in. with LF24-SR', '1/2" W/LF24-SR CV=4.7', 'BEL', 'A', 'VA2W', 'B215.pdf', '', '', '', 'BELIMO');
 
+-- ValvePipingDetail: the ValveDetails.vss master the valve legend draws for the body and its assemblies.
 CREATE TABLE Parts_ValveBodies (
   MfgID TEXT COLLATE NOCASE, MfgPartNumber TEXT COLLATE NOCASE, DatabaseName TEXT COLLATE NOCASE,
   ValveBodySize INT, ValveBodySizeUnits INT, ValvePattern INT, ValveBodyStyle INT, ValveConnection INT,
   ValveCvRating DOUBLE, ValveBodyMaterial INT, ValveBodyRating INT, ValveBodySsTrim BIT,
-  ValveFlowCharacteristics INT, ValveMediumLiquid BIT, PRIMARY KEY (MfgID, MfgPartNumber));
+  ValveFlowCharacteristics INT, ValveMediumLiquid BIT, ValvePipingDetail TEXT COLLATE NOCASE, PRIMARY KEY (MfgID, MfgPartNumber));
 INSERT INTO Parts_ValveBodies VALUES
-  ('TAC', 'VB-7213-0-4-04', 'TAC', 4, 0, 1, 1, 1, 4.0, 1, 1, 0, 1, 1),
-  ('TAC', 'VB-7213-0-4-06', 'TAC', 5, 0, 1, 1, 1, 6.3, 1, 1, 0, 1, 1),
-  ('BEL', 'B215', 'BELIMO', 2, 0, 1, 2, 1, 4.7, 1, 1, 1, 2, 1);
+  ('TAC', 'VB-7213-0-4-04', 'TAC', 4, 0, 1, 1, 1, 4.0, 1, 1, 0, 1, 1, '2-Way Valve'),
+  ('TAC', 'VB-7213-0-4-06', 'TAC', 5, 0, 1, 1, 1, 6.3, 1, 1, 0, 1, 1, '2-Way Valve'),
+  ('BEL', 'B215', 'BELIMO', 2, 0, 1, 2, 1, 4.7, 1, 1, 1, 2, 1, '2-Way Valve');
 
 CREATE TABLE Parts_Actuators (
   MfgID TEXT COLLATE NOCASE, MfgPartNumber TEXT COLLATE NOCASE, DatabaseName TEXT COLLATE NOCASE,
