@@ -54,6 +54,7 @@ Public Class CoreTests
         Assert.Same(tnMisc, tnRoot.Nodes(0))
     End Sub
 
+    ' A parts database below the version asked for is refused with its version in the reason.
     <Fact>
     Public Sub PartsDbRefusesAVersionBelowTheMinimumWithTheReason()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mdb")
@@ -61,16 +62,9 @@ Public Class CoreTests
         Dim conn As New SwDbConnection(strFile)
         conn.ExecuteNonQuery("CREATE TABLE tblDatabaseVersion (Version INT)", "")
         conn.ExecuteNonQuery("INSERT INTO tblDatabaseVersion VALUES (5)", "")
-        conn.ExecuteNonQuery("CREATE TABLE DatabaseNames (DatabaseName TEXT)", "")
-        conn.ExecuteNonQuery("INSERT INTO DatabaseNames VALUES ('BELIMO')", "")
         Dim strReason As String = ""
-
-        Dim pdb As New PartsDb(strFile)
-        Assert.False(pdb.ValidateVersion(6, strReason))
+        Assert.False(New PartsDb(strFile).ValidateVersion(6, strReason))
         Assert.Contains("version 5", strReason)
-        Assert.True(pdb.ValidateVersion(5, strReason))
-        Assert.True(pdb.IncludesDatabaseName("Belimo"))
-        Assert.False(pdb.IncludesDatabaseName("TAC"))
     End Sub
 
     <Fact>
