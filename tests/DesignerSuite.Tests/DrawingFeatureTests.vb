@@ -37,7 +37,7 @@ Public Class DrawingFeatureTests
     End Function
 
     <Fact>
-    Public Sub BomShapePropertiesWritesTheTagAndHidesTheShapeFromTheBom()
+    Public Sub J64_BomShapePropertiesWritesTheTagAndHidesTheShapeFromTheBom()
         Dim visApp As Visio.Application = OpenDrawing("<Shape ID=""1"" Name=""Valve""><Cell N=""Prop.BomTag"" F=""&quot;V-1&quot;""/></Shape>")
         WhileShown(Of frmBillOfMaterials)(Sub(frm)
                                               Assert.Equal("V-1", frm.txtBomTag.Text)
@@ -51,7 +51,7 @@ Public Class DrawingFeatureTests
     End Sub
 
     <Fact>
-    Public Sub SxwModuleOrderMovesAModuleUpAndRenumbersTheDrawingsModules()
+    Public Sub J66_SxwModuleOrderMovesAModuleUpAndRenumbersTheDrawingsModules()
         Dim visApp As Visio.Application = OpenDrawing( _
             "<Shape ID=""1"" Name=""SXW""/><Shape ID=""2"" Name=""AI-8""><Cell N=""Prop.ModuleOrder"" F=""2""/></Shape>" & _
             "<Shape ID=""3"" Name=""DO-4""><Cell N=""Prop.ModuleOrder"" F=""5""/></Shape><Shape ID=""4"" Name=""UI-16""><Cell N=""Prop.ModuleOrder"" F=""1""/></Shape>")
@@ -66,7 +66,7 @@ Public Class DrawingFeatureTests
     End Sub
 
     <Fact>
-    Public Sub CioModuleOrderOrdersOnlyTheModulesInsideTheController()
+    Public Sub J67_CioModuleOrderOrdersOnlyTheModulesInsideTheController()
         Dim visApp As Visio.Application = OpenDrawing( _
             "<Shape ID=""1"" Name=""CIO""><Shape ID=""2"" Name=""AI-4""><Cell N=""Prop.ModuleOrder"" F=""1""/></Shape>" & _
             "<Shape ID=""3"" Name=""DI-8""><Cell N=""Prop.ModuleOrder"" F=""2""/></Shape></Shape>" & _
@@ -84,7 +84,7 @@ Public Class DrawingFeatureTests
 
     ' J68: a clone to the right; the next tag keeps the number's width ("VAV-09" gives "VAV-10").
     <Fact>
-    Public Sub SmartCloneRightCopiesTheShapeBesideItWithTheNextTag()
+    Public Sub J68_SmartCloneRightCopiesTheShapeBesideItWithTheNextTag()
         Dim visApp As Visio.Application = OpenDrawing("<Shape ID=""1"" Name=""VAV""><Cell N=""Width"" F=""1""/><Cell N=""PinX"" F=""2""/><Cell N=""PinY"" F=""3""/>" & _
             "<Cell N=""Prop.BomTag"" F=""&quot;VAV-09&quot;""/></Shape>")
         Assert.Equal("", CallDs5(visApp, "SmartClone.Right", NewProject()))
@@ -94,7 +94,7 @@ Public Class DrawingFeatureTests
     End Sub
 
     <Fact>
-    Public Sub AutoOvPropertiesWritesTheOverrideTypeAndItsNormalPosition()
+    Public Sub J69_AutoOvPropertiesWritesTheOverrideTypeAndItsNormalPosition()
         Dim visApp As Visio.Application = OpenDrawing("<Shape ID=""1"" Name=""HOA""/>")
         WhileShown(Of DsUcAutoOvShapeForm)(Sub(frm)
                                                frm.txtBomTag.Text = "HOA-1"
@@ -109,7 +109,7 @@ Public Class DrawingFeatureTests
     End Sub
 
     <Fact>
-    Public Sub PanelDevicePropertiesWritesThePanelOfTheDevice()
+    Public Sub J70_PanelDevicePropertiesWritesThePanelOfTheDevice()
         Dim visApp As Visio.Application = OpenDrawing("<Shape ID=""1"" Name=""Relay""><Cell N=""Prop.ShowOnBom"" F=""&quot;FALSE&quot;""/></Shape>")
         WhileShown(Of DsUcPanelDeviceForm)(Sub(frm)
                                                Assert.False(frm.chkShowOnBom.Checked)
@@ -126,7 +126,7 @@ Public Class DrawingFeatureTests
     ' J71: a workbook whose first row names Parts columns is imported into the parts database (the
     ' INI's [database] Parts, here a copy), replacing the part of the same MfgID and part number.
     <Fact>
-    Public Sub WorkbookOnLoadImportsTheWorkbooksPartsIntoThePartsDatabase()
+    Public Sub J71_WorkbookOnLoadImportsTheWorkbooksPartsIntoThePartsDatabase()
         Dim strParts As String = Path.Combine(Path.GetTempPath(), "DrawingFeatureTests Parts.mdb")
         File.Copy(AppPath() & "Db\Parts.mdb", strParts, True)
         Dim strIni As String = AppPath() & DsGlobals.DsApplication.INI_FILE_NAME
