@@ -59,7 +59,7 @@ Public Class frmDsScheduleManagerValves
 		strError = objDb.ScanVsdFiles(mobjGlobals.tblFolderTypeTable, False, blnAborted, Nothing)
 		If strError <> "" Then Return strError
 
-		' The project's valve schedules, else a new one in the project folder.
+		' The project's valve schedules, else a new one.
 		cboSchedule.Items.Clear()
 		dt = mobjGlobals.GetProjectDbConnection.ExecuteDataTable("SELECT FileName FROM VsdFiles WHERE IsFileFound = True ORDER BY DisplayOrder", "VsdFiles", strError)
 		If dt Is Nothing Then Return strError
@@ -70,7 +70,17 @@ Public Class frmDsScheduleManagerValves
 				cboSchedule.Items.Add(strFile)
 			End If
 		Next
-		If cboSchedule.Items.Count = 0 Then cboSchedule.Items.Add(mobjGlobals.Project.ProjectRootPath & "\Valve Schedule.xls")
+		If cboSchedule.Items.Count = 0 Then
+			' A new one goes into the first searched folder that lists workbooks, so the scan (and the Valve Legend) finds it.
+			Dim strFolder As String = mobjGlobals.Project.ProjectRootPath
+			For Each tn As ProjectTreeNode In mobjGlobals.Project.RootTreeNode.Nodes
+				If mobjGlobals.tblFolderTypeTable.GetIsSearchDirectory(tn.FolderType) AndAlso mobjGlobals.tblFolderTypeTable.GetFileNameFilter(tn.FolderType).ToLower.Contains("*.xls") Then
+					strFolder = tn.FolderActualFullPath
+					Exit For
+				End If
+			Next
+			cboSchedule.Items.Add(strFolder & "\Valve Schedule.xls")
+		End If
 		cboSchedule.SelectedIndex = 0
 
 		' The parts drawn (on a page, unlike the schedules' lines), one line per tag and part number ...

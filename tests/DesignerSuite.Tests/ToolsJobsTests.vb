@@ -372,7 +372,7 @@ Public Class ToolsJobsTests
         xlOpened.Quit()
         dlg.Close()
         Dim xlApp As New Excel.Application
-        Dim ws As Excel.Worksheet = xlApp.Workbooks.Open(Path.Combine(mstrRoot, "Valve Schedule.xls")).Worksheets(1)
+        Dim ws As Excel.Worksheet = xlApp.Workbooks.Open(Path.Combine(mstrRoot, "02Schedules", "Valve Schedule.xls")).Worksheets(1)
         Dim astrRows As String() = Enumerable.Range(2, 3).Select(Function(intRow) String.Join("|", Enumerable.Range(1, 5).Select(Function(intCol) ws.Cells(intRow, intCol).Text))).ToArray
         xlApp.Quit()
         Assert.Equal({"A1|1|B215+LF24-SR|Valve assembly, 1/2 in. with LF24-SR|1/2""", "A1|1|VB-7213-0-4-04|Valve body, 3/4 in., 2-way, NPT, Cv 4.0|3/4""", "||||"}, astrRows)
