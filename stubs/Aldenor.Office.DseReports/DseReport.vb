@@ -139,7 +139,7 @@ Namespace Aldenor.Office.DseReports
             End Try
             For Each ws As Excel.Worksheet In xlTemplate.Worksheets
                 If ws.Visible <> Excel.XlSheetVisibility.xlSheetVisible Then
-                    mdicSections(ws.Name) = New DseSection(ws.Name, ws, 1, SectionRowCount(ws))
+                    mdicSections(ws.Name) = New DseSection(ws.Name, ws, 1, LastUsedRow(ws))
                 End If
             Next
             Return ""
@@ -169,7 +169,6 @@ Namespace Aldenor.Office.DseReports
                 If ws.Visible <> Excel.XlSheetVisibility.xlSheetVisible Then ws.Delete()
             Next
             Dim wsReport As Excel.Worksheet = mxlReport.ActiveSheet
-            Dim intRow As Integer = If(wsReport.UsedRange.Value Is Nothing, 1, wsReport.UsedRange.Row + wsReport.UsedRange.Rows.Count)
 
             Dim lstRows As List(Of DataRow) = GetDataRows((enmFlags And DseReportFlags.UseCurrentValueList) <> 0)
             Dim dicBuiltIn As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
@@ -177,7 +176,7 @@ Namespace Aldenor.Office.DseReports
             dicBuiltIn("ReportName") = System.IO.Path.GetFileNameWithoutExtension(TemplateFileName.Replace("\"c, "/"c))
             dicBuiltIn("RecordCount") = CDbl(lstRows.Count)
 
-            Dim objHeader As DseSection = GenerateSection("H", Nothing, dicBuiltIn, intRow)
+            Dim objHeader As DseSection = GenerateSection("H", Nothing, dicBuiltIn)
             RaiseEvent AfterHeaderSectionGenerate(Me, New DseReportRunReportEventArgs(objHeader))
 
             Dim e As New DseReportRunReportEventArgs(GetSection("D"))
@@ -212,11 +211,7 @@ Namespace Aldenor.Office.DseReports
         Public Function GenerateSection(ByVal strName As String, ByVal dr As DataRow, ByVal dicValues As IDictionary) As DseSection
             If mxlReport Is Nothing Then Return Nothing
             Dim wsReport As Excel.Worksheet = mxlReport.ActiveSheet
-            Return GenerateSection(strName, dr, dicValues, If(wsReport.UsedRange.Value Is Nothing, 1, wsReport.UsedRange.Row + wsReport.UsedRange.Rows.Count))
-        End Function
-
-        Private Function GenerateSection(ByVal strName As String, ByVal dr As DataRow, ByVal dicValues As IDictionary, ByVal intRow As Integer) As DseSection
-            Dim wsReport As Excel.Worksheet = mxlReport.ActiveSheet
+            Dim intRow As Integer = LastUsedRow(wsReport) + 1
             Dim objTemplate As DseSection = GetSection(strName)
             If objTemplate Is Nothing OrElse objTemplate.RowCount = 0 Then Return New DseSection(strName, wsReport, intRow, 0)
             Dim wsTemplate As Excel.Worksheet = objTemplate.Worksheet
@@ -269,8 +264,8 @@ Namespace Aldenor.Office.DseReports
             Return False
         End Function
 
-        ' Rows used: the section's sheet from row 1 to its last used row.
-        Private Shared Function SectionRowCount(ByVal ws As Excel.Worksheet) As Integer
+        ' The last used row of a sheet, 0 when it is empty (a section runs from row 1 to it).
+        Private Shared Function LastUsedRow(ByVal ws As Excel.Worksheet) As Integer
             Dim rng As Excel.Range = ws.UsedRange
             If rng.Value Is Nothing Then Return 0
             Return rng.Row + rng.Rows.Count - 1
