@@ -42,8 +42,7 @@ Namespace ADOX
         ''' <summary>Saves the command's SQL as a view; a view of that name already there is an error.</summary>
         Public Sub Append(ByVal strName As String, ByVal objCommand As Object)
             Dim strSql As String = CType(objCommand, ADODB.Command).CommandText
-            Using cmd As New Mono.Data.Sqlite.SqliteCommand("SELECT COUNT(*) FROM sqlite_master WHERE type IN ('view', 'table') AND name = ? COLLATE NOCASE", mcn.SqliteConnection)
-                cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter With {.Value = strName})
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = SwJetSqlite.CreateCommand(mcn.SqliteConnection, "SELECT COUNT(*) FROM sqlite_master WHERE type IN ('view', 'table') AND name = ? COLLATE NOCASE", strName)
                 If CLng(cmd.ExecuteScalar()) > 0 Then Throw New COMException("Object '" & strName & "' already exists.", adErrObjectExists)
             End Using
             mcn.Execute("CREATE VIEW [" & strName & "] AS " & strSql)

@@ -38,14 +38,9 @@ Namespace Aldenor.Data
                 cmd.CommandText = "CREATE TABLE [" & dt.TableName & "] (" & String.Join(", ", lstColumns.Select(Function(c) c & " COLLATE NOCASE")) & ")"
                 cmd.ExecuteNonQuery()
             End Using
+            Dim strInsert As String = "INSERT INTO [" & dt.TableName & "] VALUES (" & String.Join(", ", dt.Columns.Cast(Of DataColumn).Select(Function(c) "?")) & ")"
             For Each row As DataRow In dt.Rows
-                Using cmd As SqliteCommand = cn.CreateCommand()
-                    cmd.CommandText = "INSERT INTO [" & dt.TableName & "] VALUES (" & String.Join(", ", dt.Columns.Cast(Of DataColumn).Select(Function(c) "@p" & c.Ordinal.ToString)) & ")"
-                    For Each col As DataColumn In dt.Columns
-                        Dim obj As Object = row(col)
-                        If TypeOf obj Is Date Then obj = SwJetSqlite.SqliteDate(CDate(obj))
-                        cmd.Parameters.AddWithValue("@p" & col.Ordinal.ToString, obj)
-                    Next
+                Using cmd As SqliteCommand = SwJetSqlite.CreateCommand(cn, strInsert, row.ItemArray)
                     cmd.ExecuteNonQuery()
                 End Using
             Next

@@ -21,9 +21,7 @@ Namespace Aldenor.Data
             Try
                 Using cnSource As SqliteConnection = SwJetSqlite.OpenFile(strSourceFile)
                     dt = SwJetSqlite.ToDataTable(cnSource, strSelect, strTable)
-                    Using cmd As SqliteCommand = cnSource.CreateCommand()
-                        cmd.CommandText = "SELECT sql FROM sqlite_master WHERE type = 'table' AND name = @name COLLATE NOCASE"
-                        cmd.Parameters.AddWithValue("@name", strTable)
+                    Using cmd As SqliteCommand = SwJetSqlite.CreateCommand(cnSource, "SELECT sql FROM sqlite_master WHERE type = 'table' AND name = ? COLLATE NOCASE", strTable)
                         strCreate = TryCast(cmd.ExecuteScalar(), String)
                     End Using
                 End Using
@@ -35,22 +33,18 @@ Namespace Aldenor.Data
                                 strCreate = "CREATE TABLE [" & strTable & "] (" & _
                                     String.Join(", ", dt.Columns.Cast(Of DataColumn).Select(Function(c) "[" & c.ColumnName & "]")) & ")"
                             End If
-                            Execute(cnDest, strCreate, Nothing)
+                            Execute(cnDest, strCreate)
                             lstColumns = TableColumns(cnDest, strTable)
                         End If
-                        Execute(cnDest, "DELETE FROM [" & strTable & "]", Nothing)
+                        Execute(cnDest, "DELETE FROM [" & strTable & "]")
                         Dim lstCopied As List(Of String) = lstColumns.Where(Function(c) dt.Columns.Contains(c)).ToList()
                         Dim strInsert As String = "INSERT INTO [" & strTable & "] (" & _
                             String.Join(", ", lstCopied.Select(Function(c) "[" & c & "]")) & ") VALUES (" & _
-                            String.Join(", ", lstCopied.Select(Function(c, i) "@p" & i.ToString)) & ")"
+                            String.Join(", ", lstCopied.Select(Function(c) "?")) & ")"
                         For Each row As DataRow In dt.Rows
-                            Dim objValues As New List(Of Object)
-                            For Each strColumn As String In lstCopied
-                                Dim obj As Object = row(strColumn)
-                                If TypeOf obj Is Date Then obj = SwJetSqlite.SqliteDate(CDate(obj))
-                                objValues.Add(obj)
-                            Next
-                            Execute(cnDest, strInsert, objValues)
+                            Using cmd As SqliteCommand = SwJetSqlite.CreateCommand(cnDest, strInsert, lstCopied.Select(Function(c) row(c)).ToArray())
+                                cmd.ExecuteNonQuery()
+                            End Using
                         Next
                         trn.Commit()
                     End Using
@@ -74,14 +68,9 @@ Namespace Aldenor.Data
             Return lst
         End Function
 
-        Private Shared Sub Execute(ByVal cn As SqliteConnection, ByVal strSql As String, ByVal objValues As List(Of Object))
+        Private Shared Sub Execute(ByVal cn As SqliteConnection, ByVal strSql As String)
             Using cmd As SqliteCommand = cn.CreateCommand()
                 cmd.CommandText = strSql
-                If objValues IsNot Nothing Then
-                    For i As Integer = 0 To objValues.Count - 1
-                        cmd.Parameters.AddWithValue("@p" & i.ToString, objValues(i))
-                    Next
-                End If
                 cmd.ExecuteNonQuery()
             End Using
         End Sub
