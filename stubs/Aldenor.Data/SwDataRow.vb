@@ -11,7 +11,7 @@ Namespace Aldenor.Data
 
         ''' <summary>The value of a column, or Nothing when the row, column or value is missing.</summary>
         Private Shared Function RawValue(ByVal row As DataRow, ByVal strColumn As String) As Object
-            If row Is Nothing OrElse row.Table Is Nothing OrElse Not row.Table.Columns.Contains(strColumn) Then Return Nothing
+            If Not RawColumnExists(row, strColumn) Then Return Nothing
             Dim obj As Object = row(strColumn)
             If obj Is Nothing OrElse IsDBNull(obj) Then Return Nothing
             Return obj
@@ -19,9 +19,8 @@ Namespace Aldenor.Data
 
         Public Shared Function GetStringValue(ByVal row As DataRow, ByVal strColumn As String, _
                 Optional ByVal strDefaultIfNull As String = "", Optional ByVal strDefaultIfMissing As String = "") As String
-            If row Is Nothing OrElse row.Table Is Nothing OrElse Not row.Table.Columns.Contains(strColumn) Then Return strDefaultIfMissing
             Dim obj As Object = RawValue(row, strColumn)
-            If obj Is Nothing Then Return strDefaultIfNull
+            If obj Is Nothing Then Return If(RawColumnExists(row, strColumn), strDefaultIfNull, strDefaultIfMissing)
             Return Convert.ToString(obj)
         End Function
 
