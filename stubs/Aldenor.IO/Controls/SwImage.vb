@@ -28,12 +28,8 @@ Namespace Aldenor.IO
             colAssemblies.AddRange(AppDomain.CurrentDomain.GetAssemblies())
             For Each asm As Assembly In colAssemblies
                 If asm.IsDynamic Then Continue For
-                For Each strName As String In asm.GetManifestResourceNames()
-                    If strName.Equals(strResourceName, StringComparison.OrdinalIgnoreCase) OrElse _
-                       strName.EndsWith("." & strResourceName, StringComparison.OrdinalIgnoreCase) Then
-                        Return asm.GetManifestResourceStream(strName)
-                    End If
-                Next
+                Dim objStream As Stream = Aldenor.Types.SwReflection.FindResource(asm, strResourceName, "")
+                If objStream IsNot Nothing Then Return objStream
             Next
             Return Nothing
         End Function
