@@ -34,15 +34,12 @@ Namespace Aldenor.Types
                         sb.Append(c, intRun)
                         If c <> "s"c Then blnAfterHour = False
                     Case Else
-                        If Not Char.IsLetter(c) Then
-                            sb.Append("\"c).Append(c)
-                            If intRun > 1 Then
-                                For j As Integer = 2 To intRun
-                                    sb.Append("\"c).Append(c)
-                                Next
-                            End If
-                        Else
+                        If Char.IsLetter(c) Then
                             sb.Append(c, intRun)
+                        Else
+                            For j As Integer = 1 To intRun
+                                sb.Append("\"c).Append(c)
+                            Next
                         End If
                 End Select
                 i += intRun
