@@ -51,14 +51,15 @@ Namespace Aldenor.Types
         Public Sub ShowMessageLog(ByVal strLogFilePath As String, ByVal strHeader As String, ByVal blnAppend As Boolean, ByVal strTitle As String, ByVal blnOpenInViewer As Boolean)
             Dim strText As String = ToText(strHeader)
             If strLogFilePath <> "" Then
+                Dim strPath As String = Aldenor.IO.SwFile.NativePath(strLogFilePath)
                 Try
                     If blnAppend Then
-                        System.IO.File.AppendAllText(Aldenor.IO.SwFile.NativePath(strLogFilePath), strText)
+                        System.IO.File.AppendAllText(strPath, strText)
                     Else
-                        System.IO.File.WriteAllText(Aldenor.IO.SwFile.NativePath(strLogFilePath), strText)
+                        System.IO.File.WriteAllText(strPath, strText)
                     End If
                     If blnOpenInViewer Then
-                        Process.Start(New ProcessStartInfo(Aldenor.IO.SwFile.NativePath(strLogFilePath)) With {.UseShellExecute = True})
+                        Process.Start(New ProcessStartInfo(strPath) With {.UseShellExecute = True})
                         Return
                     End If
                 Catch ex As Exception
