@@ -50,7 +50,6 @@ Namespace Aldenor.Net
         Public Function CheckForUpdatedFileVersion(ByVal strFilePrefix As String, ByVal strExtension As String, _
                                                    ByVal strCurrentVersion As String, ByRef strNewVersion As String, _
                                                    ByRef strError As String, ByVal intTimeout As Integer) As Aldenor.IO.SwFileInfo
-            strError = String.Empty
             Dim strListing As String = String.Empty
             strError = SwNet.DownloadFileAsString(FolderUrl, strListing, Nothing, Nothing, intTimeout)
             If strError <> String.Empty Then Return Nothing
