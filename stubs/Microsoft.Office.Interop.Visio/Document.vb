@@ -168,6 +168,17 @@ Namespace Microsoft.Office.Interop.Visio
 
         ' Reads a stand-in drawing file into a document of app (Nothing for a viewer).
         Friend Shared Function Load(ByVal app As Application, ByVal strFileName As String, ByVal blnReadOnly As Boolean) As Document
+            Dim xRoot As XElement = ReadRoot(strFileName)
+            Dim strFull As String = System.IO.Path.GetFullPath(strFileName)
+            Dim doc As New Document(app, System.IO.Path.GetFileName(strFull))
+            doc.mstrFullName = strFull
+            doc.mblnReadOnly = blnReadOnly
+            doc.ReadXml(xRoot)
+            Return doc
+        End Function
+
+        ' The root element of a stand-in drawing file; a missing file or another file raises the host's error.
+        Friend Shared Function ReadRoot(ByVal strFileName As String) As XElement
             Dim strFull As String = System.IO.Path.GetFullPath(strFileName)
             If Not System.IO.File.Exists(strFull) Then Throw New COMException("File not found: '" & strFileName & "'.")
             Dim xRoot As XElement
@@ -177,11 +188,7 @@ Namespace Microsoft.Office.Interop.Visio
                 Throw New COMException("'" & strFileName & "' is not a drawing file: " & ex.Message)
             End Try
             If xRoot.Name.LocalName <> "VisioDocument" Then Throw New COMException("'" & strFileName & "' is not a drawing file.")
-            Dim doc As New Document(app, System.IO.Path.GetFileName(strFull))
-            doc.mstrFullName = strFull
-            doc.mblnReadOnly = blnReadOnly
-            doc.ReadXml(xRoot)
-            Return doc
+            Return xRoot
         End Function
 
         Friend Sub ReadXml(ByVal xRoot As XElement)
@@ -275,12 +282,14 @@ Namespace Microsoft.Office.Interop.Visio
             Next
             Dim blnReadOnly As Boolean = (Flags And VisOpenSaveArgs.visOpenRO) <> 0 _
                 OrElse (FileName.EndsWith(".vss", StringComparison.OrdinalIgnoreCase) AndAlso (Flags And VisOpenSaveArgs.visOpenRW) = 0)
-            Dim doc As Document = Document.Load(mappApplication, strFull, blnReadOnly)
+            Dim doc As Document
             If FileName.EndsWith(".vst", StringComparison.OrdinalIgnoreCase) Then
                 ' Opening a template makes a new untitled drawing from it.
-                Dim docNew As New Document(mappApplication, NextUntitledName())
-                docNew.ReadXml(XDocument.Load(strFull).Root)
-                doc = docNew
+                Dim xRoot As XElement = Document.ReadRoot(strFull)
+                doc = New Document(mappApplication, NextUntitledName())
+                doc.ReadXml(xRoot)
+            Else
+                doc = Document.Load(mappApplication, strFull, blnReadOnly)
             End If
             Append(doc, (Flags And (VisOpenSaveArgs.visOpenDocked Or VisOpenSaveArgs.visOpenHidden)) = 0)
             Return doc
@@ -292,8 +301,7 @@ Namespace Microsoft.Office.Interop.Visio
             If String.IsNullOrEmpty(FileName) Then
                 doc.Pages.Append(New Page(doc, 0, "Page-1"))
             Else
-                Document.Load(Nothing, FileName, True)
-                doc.ReadXml(XDocument.Load(System.IO.Path.GetFullPath(FileName)).Root)
+                doc.ReadXml(Document.ReadRoot(FileName))
             End If
             Append(doc, True)
             Return doc
