@@ -193,9 +193,7 @@ Namespace Microsoft.Office.Interop.Visio
 
         Friend Sub ReadXml(ByVal xRoot As XElement)
             If xRoot.Element("DocumentProperties") IsNot Nothing Then mxProperties = New XElement(xRoot.Element("DocumentProperties"))
-            For Each xc As XElement In xRoot.Elements("Cell")
-                mshpDocumentSheet.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
-            Next
+            mshpDocumentSheet.ReadCells(xRoot)
             If xRoot.Element("Masters") IsNot Nothing Then
                 For Each xs As XElement In xRoot.Element("Masters").Elements("Shape")
                     mmstsMasters.Add(New Master(CType(Me, Document), Shape.FromXml(CType(Me, Document), xs)))
@@ -218,9 +216,7 @@ Namespace Microsoft.Office.Interop.Visio
                 xPages.Add(pg.ToXml())
             Next
             Dim xRoot As New XElement("VisioDocument", New XElement(mxProperties))
-            For Each c As Cell In mshpDocumentSheet.CellList
-                xRoot.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
-            Next
+            mshpDocumentSheet.WriteCells(xRoot)
             xRoot.Add(xMasters, xPages)
             Dim xdoc As New XDocument(xRoot)
             xdoc.Save(strFileName)

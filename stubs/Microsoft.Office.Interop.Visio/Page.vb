@@ -116,9 +116,7 @@ Namespace Microsoft.Office.Interop.Visio
 
         Friend Shared Function FromXml(ByVal doc As Document, ByVal x As XElement) As Page
             Dim pg As New Page(doc, CInt(If(CStr(x.Attribute("ID")), "0")), If(CStr(x.Attribute("Name")), ""))
-            For Each xc As XElement In x.Elements("Cell")
-                pg.PageSheet.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
-            Next
+            pg.PageSheet.ReadCells(x)
             For Each xs As XElement In x.Elements("Shape")
                 pg.Shapes.Add(Shape.FromXml(doc, xs))
             Next
@@ -127,9 +125,7 @@ Namespace Microsoft.Office.Interop.Visio
 
         Friend Function ToXml() As XElement
             Dim x As New XElement("Page", New XAttribute("ID", mintID), New XAttribute("Name", mstrName))
-            For Each c As Cell In mshpPageSheet.CellList
-                x.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
-            Next
+            mshpPageSheet.WriteCells(x)
             For Each shp As Shape In mshpsShapes
                 x.Add(shp.ToXml())
             Next

@@ -157,12 +157,6 @@ Namespace Microsoft.Office.Interop.Visio
             Return strName.StartsWith("Prop.", StringComparison.OrdinalIgnoreCase) OrElse strName.StartsWith("User.", StringComparison.OrdinalIgnoreCase)
         End Function
 
-        Friend ReadOnly Property CellList() As List(Of Cell)
-            Get
-                Return mlstCellOrder
-            End Get
-        End Property
-
         Friend Property MasterName() As String
             Get
                 Return mstrMasterName
@@ -198,9 +192,7 @@ Namespace Microsoft.Office.Interop.Visio
             Dim shp As New Shape(doc, CInt(If(CStr(x.Attribute("ID")), "0")), If(CStr(x.Attribute("Name")), ""))
             shp.mstrText = If(CStr(x.Attribute("Text")), "")
             shp.mstrMasterName = If(CStr(x.Attribute("Master")), "")
-            For Each xc As XElement In x.Elements("Cell")
-                shp.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
-            Next
+            shp.ReadCells(x)
             For Each xs As XElement In x.Elements("Shape")
                 shp.Shapes.Add(FromXml(doc, xs))
             Next
@@ -211,14 +203,25 @@ Namespace Microsoft.Office.Interop.Visio
             Dim x As New XElement("Shape", New XAttribute("ID", mintID), New XAttribute("Name", mstrName))
             If mstrMasterName <> "" Then x.Add(New XAttribute("Master", mstrMasterName))
             If mstrText <> "" Then x.Add(New XAttribute("Text", mstrText))
-            For Each c As Cell In mlstCellOrder
-                x.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
-            Next
+            WriteCells(x)
             For Each shp As Shape In mshpsShapes
                 x.Add(shp.ToXml())
             Next
             Return x
         End Function
+
+        ' The <Cell N="…" F="…"/> children of x (a shape, page or document element), in file order.
+        Friend Sub ReadCells(ByVal x As XElement)
+            For Each xc As XElement In x.Elements("Cell")
+                AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
+            Next
+        End Sub
+
+        Friend Sub WriteCells(ByVal x As XElement)
+            For Each c As Cell In mlstCellOrder
+                x.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
+            Next
+        End Sub
 
     End Class
 
