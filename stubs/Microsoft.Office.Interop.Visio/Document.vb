@@ -233,37 +233,20 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Documents
-        Implements IEnumerable
+        Inherits VisioCollection(Of Document)
 
-        Private mlstDocuments As New List(Of Document)
         Private mappApplication As Application
         Private mintUntitled As Integer
 
         Friend Sub New(ByVal app As Application)
+            MyBase.New("document", Function(doc) doc.Name)
             mappApplication = app
         End Sub
 
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstDocuments.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Document
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    For Each doc As Document In mlstDocuments
-                        If String.Equals(doc.Name, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) _
-                            OrElse String.Equals(doc.FullName, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) Then Return doc
-                    Next
-                    Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstDocuments.Count Then Throw New COMException("Invalid document index " & intIndex & ".")
-                Return mlstDocuments(intIndex - 1)
-            End Get
-        End Property
+        ' By name or by full name.
+        Friend Overrides Function IsNamed(ByVal doc As Document, ByVal strName As String) As Boolean
+            Return MyBase.IsNamed(doc, strName) OrElse String.Equals(doc.FullName, strName, StringComparison.OrdinalIgnoreCase)
+        End Function
 
         Public Function Open(ByVal FileName As String) As Document
             Return OpenEx(FileName, 0)
@@ -273,7 +256,7 @@ Namespace Microsoft.Office.Interop.Visio
         ' document already open is returned as it is.
         Public Function OpenEx(ByVal FileName As String, ByVal Flags As Short) As Document
             Dim strFull As String = System.IO.Path.GetFullPath(FileName)
-            For Each docOpen As Document In mlstDocuments
+            For Each docOpen As Document In mlstItems
                 If String.Equals(docOpen.FullName, strFull, StringComparison.OrdinalIgnoreCase) Then Return docOpen
             Next
             Dim blnReadOnly As Boolean = (Flags And VisOpenSaveArgs.visOpenRO) <> 0 _
@@ -303,28 +286,24 @@ Namespace Microsoft.Office.Interop.Visio
             Return doc
         End Function
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstDocuments.GetEnumerator()
-        End Function
-
         Private Function NextUntitledName() As String
             mintUntitled += 1
             Return "Drawing" & mintUntitled
         End Function
 
         Private Sub Append(ByVal doc As Document, ByVal blnActivate As Boolean)
-            mlstDocuments.Add(doc)
+            mlstItems.Add(doc)
             doc.Window = New Window(mappApplication, doc)
             If doc.Pages.Count > 0 Then doc.Window.Page = doc.Pages.Item(1)
             If blnActivate Then mappApplication.ActiveWindow = doc.Window
         End Sub
 
         Friend Sub Remove(ByVal doc As Document)
-            mlstDocuments.Remove(doc)
+            mlstItems.Remove(doc)
             If mappApplication.ActiveWindow Is doc.Window Then
                 mappApplication.ActiveWindow = Nothing
-                For intIndex As Integer = mlstDocuments.Count - 1 To 0 Step -1
-                    If mlstDocuments(intIndex).Pages.Count > 0 Then mappApplication.ActiveWindow = mlstDocuments(intIndex).Window : Exit For
+                For intIndex As Integer = mlstItems.Count - 1 To 0 Step -1
+                    If mlstItems(intIndex).Pages.Count > 0 Then mappApplication.ActiveWindow = mlstItems(intIndex).Window : Exit For
                 Next
             End If
         End Sub

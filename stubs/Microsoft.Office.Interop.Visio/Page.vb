@@ -143,35 +143,14 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Pages
-        Implements IEnumerable
+        Inherits VisioCollection(Of Page)
 
-        Private mlstPages As New List(Of Page)
         Private mdocDocument As Document
 
         Friend Sub New(ByVal doc As Document)
+            MyBase.New("page", Function(pg) pg.Name)
             mdocDocument = doc
         End Sub
-
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstPages.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Page
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    For Each pg As Page In mlstPages
-                        If String.Equals(pg.Name, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) Then Return pg
-                    Next
-                    Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstPages.Count Then Throw New COMException("Invalid page index " & intIndex & ".")
-                Return mlstPages(intIndex - 1)
-            End Get
-        End Property
 
         Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Page
             Get
@@ -181,7 +160,7 @@ Namespace Microsoft.Office.Interop.Visio
 
         Public ReadOnly Property ItemFromID(ByVal nID As Integer) As Page
             Get
-                For Each pg As Page In mlstPages
+                For Each pg As Page In mlstItems
                     If pg.ID = nID Then Return pg
                 Next
                 Throw New COMException("Invalid page ID " & nID & ".")
@@ -191,25 +170,21 @@ Namespace Microsoft.Office.Interop.Visio
         ' A new last page "Page-<n>", shown in the document's window.
         Public Function Add() As Page
             Dim intID As Integer = 0
-            For Each pgOld As Page In mlstPages
+            For Each pgOld As Page In mlstItems
                 intID = Math.Max(intID, pgOld.ID + 1)
             Next
-            Dim pg As New Page(mdocDocument, intID, "Page-" & (mlstPages.Count + 1))
+            Dim pg As New Page(mdocDocument, intID, "Page-" & (mlstItems.Count + 1))
             Append(pg)
             If mdocDocument.Window IsNot Nothing Then mdocDocument.Window.Page = pg
             Return pg
         End Function
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstPages.GetEnumerator()
-        End Function
-
         Friend Sub Append(ByVal pg As Page)
-            mlstPages.Add(pg)
+            mlstItems.Add(pg)
         End Sub
 
         Friend Function IndexOf(ByVal pg As Page) As Integer
-            Return mlstPages.IndexOf(pg)
+            Return mlstItems.IndexOf(pg)
         End Function
 
     End Class
@@ -253,29 +228,11 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Masters
-        Implements IEnumerable
+        Inherits VisioCollection(Of Master)
 
-        Private mlstMasters As New List(Of Master)
-
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstMasters.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Master
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    Dim mst As Master = Find(CStr(NameOrIndex))
-                    If mst Is Nothing Then Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                    Return mst
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstMasters.Count Then Throw New COMException("Invalid master index " & intIndex & ".")
-                Return mlstMasters(intIndex - 1)
-            End Get
-        End Property
+        Friend Sub New()
+            MyBase.New("master", Function(mst) mst.Name)
+        End Sub
 
         Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Master
             Get
@@ -283,19 +240,8 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstMasters.GetEnumerator()
-        End Function
-
-        Friend Function Find(ByVal strName As String) As Master
-            For Each mst As Master In mlstMasters
-                If String.Equals(mst.Name, strName, StringComparison.OrdinalIgnoreCase) Then Return mst
-            Next
-            Return Nothing
-        End Function
-
         Friend Sub Add(ByVal mst As Master)
-            mlstMasters.Add(mst)
+            mlstItems.Add(mst)
         End Sub
 
     End Class

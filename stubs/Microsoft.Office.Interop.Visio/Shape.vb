@@ -226,40 +226,20 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Shapes
-        Implements IEnumerable
+        Inherits VisioCollection(Of Shape)
 
-        Private mlstShapes As New List(Of Shape)
         Friend OwnerPage As Page
         Friend OwnerShape As Shape
 
         Friend Sub New(ByVal pg As Page)
+            MyBase.New("shape", Function(shp) shp.Name)
             OwnerPage = pg
         End Sub
 
         Friend Sub New(ByVal shp As Shape)
+            MyBase.New("shape", Function(shpItem) shpItem.Name)
             OwnerShape = shp
         End Sub
-
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstShapes.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Shape
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    For Each shp As Shape In mlstShapes
-                        If String.Equals(shp.Name, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) Then Return shp
-                    Next
-                    Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstShapes.Count Then Throw New COMException("Invalid shape index " & intIndex & ".")
-                Return mlstShapes(intIndex - 1)
-            End Get
-        End Property
 
         Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Shape
             Get
@@ -269,31 +249,27 @@ Namespace Microsoft.Office.Interop.Visio
 
         Public ReadOnly Property ItemFromID(ByVal nID As Integer) As Shape
             Get
-                For Each shp As Shape In mlstShapes
+                For Each shp As Shape In mlstItems
                     If shp.ID = nID Then Return shp
                 Next
                 Throw New COMException("Invalid shape ID " & nID & ".")
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstShapes.GetEnumerator()
-        End Function
-
         Friend Sub Add(ByVal shp As Shape)
             shp.ParentShapes = Me
-            mlstShapes.Add(shp)
+            mlstItems.Add(shp)
         End Sub
 
         Friend Sub Remove(ByVal shp As Shape)
-            mlstShapes.Remove(shp)
+            mlstItems.Remove(shp)
             shp.ParentShapes = Nothing
         End Sub
 
         ' Largest shape ID here and in groups below.
         Friend Function MaxID() As Integer
             Dim intMax As Integer = 0
-            For Each shp As Shape In mlstShapes
+            For Each shp As Shape In mlstItems
                 intMax = Math.Max(intMax, Math.Max(shp.ID, shp.Shapes.MaxID()))
             Next
             Return intMax
