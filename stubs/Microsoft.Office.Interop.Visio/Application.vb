@@ -111,10 +111,6 @@ Namespace Microsoft.Office.Interop.Visio
             mappApplication.ActiveWindow = Me
         End Sub
 
-        Public Sub DeselectAll()
-            mselSelection.Clear()
-        End Sub
-
         ' Flags from VisSelectArgs; visDeselectAll may be added to another flag.
         Public Sub [Select](ByVal SheetObject As Shape, ByVal SelectAction As Short)
             If (SelectAction And VisSelectArgs.visDeselectAll) <> 0 Then mselSelection.Clear()

@@ -7,14 +7,12 @@ Imports System.Text.RegularExpressions
 Namespace Microsoft.Office.Interop.Visio
 
     Public Class Cell
-        Private mshpShape As Shape
         Private mstrName As String
         Private mstrFormula As String
 
         Private Shared ReadOnly mrxNumber As New Regex("^([-+]?(\d+\.?\d*|\.\d+)([eE][-+]?\d+)?)\s*([a-zA-Z]*)$")
 
-        Friend Sub New(ByVal shp As Shape, ByVal strName As String, ByVal strFormula As String)
-            mshpShape = shp
+        Friend Sub New(ByVal strName As String, ByVal strFormula As String)
             mstrName = strName
             mstrFormula = strFormula
         End Sub
@@ -22,12 +20,6 @@ Namespace Microsoft.Office.Interop.Visio
         Public ReadOnly Property Name() As String
             Get
                 Return mstrName
-            End Get
-        End Property
-
-        Public ReadOnly Property Shape() As Shape
-            Get
-                Return mshpShape
             End Get
         End Property
 
@@ -81,13 +73,6 @@ Namespace Microsoft.Office.Interop.Visio
             Set(ByVal value As Double)
                 Result(Nothing) = value
             End Set
-        End Property
-
-        Public ReadOnly Property ResultInt(ByVal Units As Object, ByVal fRound As Short) As Integer
-            Get
-                If fRound = 0 Then Return CInt(Math.Truncate(Result(Units)))
-                Return CInt(Math.Round(Result(Units)))
-            End Get
         End Property
 
         ' True with strText set for a text result, False with dblValue set for a number.

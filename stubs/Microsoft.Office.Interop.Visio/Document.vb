@@ -46,13 +46,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        Public ReadOnly Property Path() As String
-            Get
-                If mstrFullName = "" Then Return ""
-                Return System.IO.Path.GetDirectoryName(mstrFullName) & System.IO.Path.DirectorySeparatorChar
-            End Get
-        End Property
-
         Public ReadOnly Property [ReadOnly]() As Boolean
             Get
                 Return mblnReadOnly
@@ -93,33 +86,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Set
         End Property
 
-        Public Property Title() As String
-            Get
-                Return GetSummary("Title")
-            End Get
-            Set(ByVal value As String)
-                SetSummary("Title", value)
-            End Set
-        End Property
-
-        Public Property Subject() As String
-            Get
-                Return GetSummary("Subject")
-            End Get
-            Set(ByVal value As String)
-                SetSummary("Subject", value)
-            End Set
-        End Property
-
-        Public Property Creator() As String
-            Get
-                Return GetSummary("Author")
-            End Get
-            Set(ByVal value As String)
-                SetSummary("Author", value)
-            End Set
-        End Property
-
         Public Sub Save()
             If mstrFullName = "" Then Throw New COMException("The document '" & mstrName & "' has not been saved yet; use SaveAs.")
             If mblnReadOnly Then Throw New COMException("The document '" & mstrName & "' is open read-only.")
@@ -152,20 +118,6 @@ Namespace Microsoft.Office.Interop.Visio
                 If(mstrFullName = "", mstrName, mstrFullName) & vbTab & pg.Name & vbTab & strPrinter & Environment.NewLine)
         End Sub
 
-        Private Function GetSummary(ByVal strName As String) As String
-            For Each x As XElement In mxProperties.Elements("Summary")
-                If CStr(x.Attribute("Name")) = strName Then Return x.Value
-            Next
-            Return ""
-        End Function
-
-        Private Sub SetSummary(ByVal strName As String, ByVal strValue As String)
-            For Each x As XElement In mxProperties.Elements("Summary")
-                If CStr(x.Attribute("Name")) = strName Then x.Value = If(strValue, "") : Return
-            Next
-            mxProperties.Add(New XElement("Summary", New XAttribute("Name", strName), If(strValue, "")))
-        End Sub
-
         ' Reads a stand-in drawing file into a document of app (Nothing for a viewer).
         Friend Shared Function Load(ByVal app As Application, ByVal strFileName As String, ByVal blnReadOnly As Boolean) As Document
             Dim xRoot As XElement = ReadRoot(strFileName)
@@ -196,7 +148,7 @@ Namespace Microsoft.Office.Interop.Visio
             mshpDocumentSheet.ReadCells(xRoot)
             If xRoot.Element("Masters") IsNot Nothing Then
                 For Each xs As XElement In xRoot.Element("Masters").Elements("Shape")
-                    mmstsMasters.Add(New Master(CType(Me, Document), Shape.FromXml(CType(Me, Document), xs)))
+                    mmstsMasters.Add(New Master(Shape.FromXml(CType(Me, Document), xs)))
                 Next
             End If
             If xRoot.Element("Pages") IsNot Nothing Then

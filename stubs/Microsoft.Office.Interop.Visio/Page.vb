@@ -37,21 +37,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Set
         End Property
 
-        Public Property NameU() As String
-            Get
-                Return Name
-            End Get
-            Set(ByVal value As String)
-                Name = value
-            End Set
-        End Property
-
-        Public ReadOnly Property Index() As Short
-            Get
-                Return CShort(OwnerDocument.Pages.IndexOf(CType(Me, Page)) + 1)
-            End Get
-        End Property
-
         Public ReadOnly Property Shapes() As Shapes
             Get
                 Return mshpsShapes
@@ -71,12 +56,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        Public ReadOnly Property Application() As Application
-            Get
-                Return OwnerDocument.Application
-            End Get
-        End Property
-
         ' Copies the master's shape (or a shape) onto the page with its pin at (x, y). A second
         ' drop of the same master gets the name "<master>.<ID>", as Visio names them.
         Public Function Drop(ByVal ObjectToDrop As Object, ByVal xPos As Double, ByVal yPos As Double) As Shape
@@ -88,7 +67,7 @@ Namespace Microsoft.Office.Interop.Visio
                 strMasterName = mst.Name
                 If OwnerDocument.Masters.Find(mst.Name) Is Nothing Then
                     Dim intMasterID As Integer = 1
-                    OwnerDocument.Masters.Add(New Master(OwnerDocument, shpSource.Clone(OwnerDocument, intMasterID)))
+                    OwnerDocument.Masters.Add(New Master(shpSource.Clone(OwnerDocument, intMasterID)))
                 End If
             ElseIf TypeOf ObjectToDrop Is Shape Then
                 shpSource = CType(ObjectToDrop, Shape)
@@ -152,12 +131,6 @@ Namespace Microsoft.Office.Interop.Visio
             mdocDocument = doc
         End Sub
 
-        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Page
-            Get
-                Return Item(NameUOrIndex)
-            End Get
-        End Property
-
         Public ReadOnly Property ItemFromID(ByVal nID As Integer) As Page
             Get
                 For Each pg As Page In mlstItems
@@ -183,18 +156,12 @@ Namespace Microsoft.Office.Interop.Visio
             mlstItems.Add(pg)
         End Sub
 
-        Friend Function IndexOf(ByVal pg As Page) As Integer
-            Return mlstItems.IndexOf(pg)
-        End Function
-
     End Class
 
     Public Class Master
-        Private mdocDocument As Document
         Private mshpShape As Shape
 
-        Friend Sub New(ByVal doc As Document, ByVal shp As Shape)
-            mdocDocument = doc
+        Friend Sub New(ByVal shp As Shape)
             mshpShape = shp
         End Sub
 
@@ -205,18 +172,6 @@ Namespace Microsoft.Office.Interop.Visio
             Set(ByVal value As String)
                 mshpShape.Name = value
             End Set
-        End Property
-
-        Public ReadOnly Property NameU() As String
-            Get
-                Return mshpShape.Name
-            End Get
-        End Property
-
-        Public ReadOnly Property Document() As Document
-            Get
-                Return mdocDocument
-            End Get
         End Property
 
         Friend ReadOnly Property Shape() As Shape
@@ -233,12 +188,6 @@ Namespace Microsoft.Office.Interop.Visio
         Friend Sub New()
             MyBase.New("master", Function(mst) mst.Name)
         End Sub
-
-        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Master
-            Get
-                Return Item(NameUOrIndex)
-            End Get
-        End Property
 
         Friend Sub Add(ByVal mst As Master)
             mlstItems.Add(mst)

@@ -41,15 +41,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Set
         End Property
 
-        Public Property NameU() As String
-            Get
-                Return mstrName
-            End Get
-            Set(ByVal value As String)
-                mstrName = value
-            End Set
-        End Property
-
         Public Property Text() As String
             Get
                 Return mstrText
@@ -83,14 +74,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        ' The master this shape was dropped from, looked up in its document's masters.
-        Public ReadOnly Property Master() As Master
-            Get
-                If mstrMasterName = "" OrElse OwnerDocument Is Nothing Then Return Nothing
-                Return OwnerDocument.Masters.Find(mstrMasterName)
-            End Get
-        End Property
-
         ' Prop. and User. cells exist only when the shape has those rows; the built-in cells
         ' (Height, PinX, Char.Size, …) always exist, with formula 0 until set.
         Public ReadOnly Property Cells(ByVal localeSpecificCellName As String) As Cell
@@ -101,12 +84,6 @@ Namespace Microsoft.Office.Interop.Visio
                     Throw New COMException("Unexpected end of file. Cell '" & localeSpecificCellName & "' not found on shape '" & mstrName & "'.")
                 End If
                 Return AddCell(localeSpecificCellName, "0")
-            End Get
-        End Property
-
-        Public ReadOnly Property CellsU(ByVal localeIndependentCellName As String) As Cell
-            Get
-                Return Cells(localeIndependentCellName)
             End Get
         End Property
 
@@ -123,12 +100,6 @@ Namespace Microsoft.Office.Interop.Visio
             Get
                 If mcolCells.ContainsKey(localeSpecificCellName) OrElse Not IsRowCell(localeSpecificCellName) Then Return -1
                 Return 0
-            End Get
-        End Property
-
-        Public ReadOnly Property CellExistsU(ByVal localeIndependentCellName As String, ByVal fExistsLocally As Short) As Short
-            Get
-                Return CellExists(localeIndependentCellName, fExistsLocally)
             End Get
         End Property
 
@@ -167,7 +138,7 @@ Namespace Microsoft.Office.Interop.Visio
         End Property
 
         Friend Function AddCell(ByVal strName As String, ByVal strFormula As String) As Cell
-            Dim c As New Cell(Me, strName, strFormula)
+            Dim c As New Cell(strName, strFormula)
             mcolCells(strName) = c
             mlstCellOrder.Add(c)
             Return c
@@ -240,12 +211,6 @@ Namespace Microsoft.Office.Interop.Visio
             MyBase.New("shape", Function(shpItem) shpItem.Name)
             OwnerShape = shp
         End Sub
-
-        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Shape
-            Get
-                Return Item(NameUOrIndex)
-            End Get
-        End Property
 
         Public ReadOnly Property ItemFromID(ByVal nID As Integer) As Shape
             Get

@@ -32,15 +32,4 @@ Namespace Microsoft.Office.Interop.Visio
         visSectionProp = 243
     End Enum
 
-    Public Enum VisUnitCodes
-        visNumber = 32
-        visInches = 65
-        visNoCast = 252
-    End Enum
-
-    Public Enum VisExistsFlags
-        visExistsAnywhere = 0
-        visExistsLocally = 1
-    End Enum
-
 End Namespace
