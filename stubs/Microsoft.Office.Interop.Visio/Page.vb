@@ -77,12 +77,7 @@ Namespace Microsoft.Office.Interop.Visio
             Dim intNextID As Integer = mshpsShapes.MaxID() + 1
             Dim shp As Shape = shpSource.Clone(OwnerDocument, intNextID)
             If strMasterName <> "" Then shp.MasterName = strMasterName
-            For Each shpOther As Shape In mshpsShapes
-                If String.Equals(shpOther.Name, shp.Name, StringComparison.OrdinalIgnoreCase) Then
-                    shp.Name = shp.Name & "." & shp.ID
-                    Exit For
-                End If
-            Next
+            If mshpsShapes.Find(shp.Name) IsNot Nothing Then shp.Name = shp.Name & "." & shp.ID
             shp.Cells("PinX").ResultIU = xPos
             shp.Cells("PinY").ResultIU = yPos
             mshpsShapes.Add(shp)
