@@ -46,13 +46,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        Public ReadOnly Property Path() As String
-            Get
-                If mstrFullName = "" Then Return ""
-                Return System.IO.Path.GetDirectoryName(mstrFullName) & System.IO.Path.DirectorySeparatorChar
-            End Get
-        End Property
-
         Public ReadOnly Property [ReadOnly]() As Boolean
             Get
                 Return mblnReadOnly
@@ -93,33 +86,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Set
         End Property
 
-        Public Property Title() As String
-            Get
-                Return GetSummary("Title")
-            End Get
-            Set(ByVal value As String)
-                SetSummary("Title", value)
-            End Set
-        End Property
-
-        Public Property Subject() As String
-            Get
-                Return GetSummary("Subject")
-            End Get
-            Set(ByVal value As String)
-                SetSummary("Subject", value)
-            End Set
-        End Property
-
-        Public Property Creator() As String
-            Get
-                Return GetSummary("Author")
-            End Get
-            Set(ByVal value As String)
-                SetSummary("Author", value)
-            End Set
-        End Property
-
         Public Sub Save()
             If mstrFullName = "" Then Throw New COMException("The document '" & mstrName & "' has not been saved yet; use SaveAs.")
             If mblnReadOnly Then Throw New COMException("The document '" & mstrName & "' is open read-only.")
@@ -152,22 +118,19 @@ Namespace Microsoft.Office.Interop.Visio
                 If(mstrFullName = "", mstrName, mstrFullName) & vbTab & pg.Name & vbTab & strPrinter & Environment.NewLine)
         End Sub
 
-        Private Function GetSummary(ByVal strName As String) As String
-            For Each x As XElement In mxProperties.Elements("Summary")
-                If CStr(x.Attribute("Name")) = strName Then Return x.Value
-            Next
-            Return ""
-        End Function
-
-        Private Sub SetSummary(ByVal strName As String, ByVal strValue As String)
-            For Each x As XElement In mxProperties.Elements("Summary")
-                If CStr(x.Attribute("Name")) = strName Then x.Value = If(strValue, "") : Return
-            Next
-            mxProperties.Add(New XElement("Summary", New XAttribute("Name", strName), If(strValue, "")))
-        End Sub
-
         ' Reads a stand-in drawing file into a document of app (Nothing for a viewer).
         Friend Shared Function Load(ByVal app As Application, ByVal strFileName As String, ByVal blnReadOnly As Boolean) As Document
+            Dim xRoot As XElement = ReadRoot(strFileName)
+            Dim strFull As String = System.IO.Path.GetFullPath(strFileName)
+            Dim doc As New Document(app, System.IO.Path.GetFileName(strFull))
+            doc.mstrFullName = strFull
+            doc.mblnReadOnly = blnReadOnly
+            doc.ReadXml(xRoot)
+            Return doc
+        End Function
+
+        ' The root element of a stand-in drawing file; a missing file or another file raises the host's error.
+        Friend Shared Function ReadRoot(ByVal strFileName As String) As XElement
             Dim strFull As String = System.IO.Path.GetFullPath(strFileName)
             If Not System.IO.File.Exists(strFull) Then Throw New COMException("File not found: '" & strFileName & "'.")
             Dim xRoot As XElement
@@ -177,21 +140,15 @@ Namespace Microsoft.Office.Interop.Visio
                 Throw New COMException("'" & strFileName & "' is not a drawing file: " & ex.Message)
             End Try
             If xRoot.Name.LocalName <> "VisioDocument" Then Throw New COMException("'" & strFileName & "' is not a drawing file.")
-            Dim doc As New Document(app, System.IO.Path.GetFileName(strFull))
-            doc.mstrFullName = strFull
-            doc.mblnReadOnly = blnReadOnly
-            doc.ReadXml(xRoot)
-            Return doc
+            Return xRoot
         End Function
 
         Friend Sub ReadXml(ByVal xRoot As XElement)
             If xRoot.Element("DocumentProperties") IsNot Nothing Then mxProperties = New XElement(xRoot.Element("DocumentProperties"))
-            For Each xc As XElement In xRoot.Elements("Cell")
-                mshpDocumentSheet.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
-            Next
+            mshpDocumentSheet.ReadCells(xRoot)
             If xRoot.Element("Masters") IsNot Nothing Then
                 For Each xs As XElement In xRoot.Element("Masters").Elements("Shape")
-                    mmstsMasters.Add(New Master(CType(Me, Document), Shape.FromXml(CType(Me, Document), xs)))
+                    mmstsMasters.Add(New Master(Shape.FromXml(CType(Me, Document), xs)))
                 Next
             End If
             If xRoot.Element("Pages") IsNot Nothing Then
@@ -211,9 +168,7 @@ Namespace Microsoft.Office.Interop.Visio
                 xPages.Add(pg.ToXml())
             Next
             Dim xRoot As New XElement("VisioDocument", New XElement(mxProperties))
-            For Each c As Cell In mshpDocumentSheet.CellList
-                xRoot.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
-            Next
+            mshpDocumentSheet.WriteCells(xRoot)
             xRoot.Add(xMasters, xPages)
             Dim xdoc As New XDocument(xRoot)
             xdoc.Save(strFileName)
@@ -230,37 +185,20 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Documents
-        Implements IEnumerable
+        Inherits VisioCollection(Of Document)
 
-        Private mlstDocuments As New List(Of Document)
         Private mappApplication As Application
         Private mintUntitled As Integer
 
         Friend Sub New(ByVal app As Application)
+            MyBase.New("document", Function(doc) doc.Name)
             mappApplication = app
         End Sub
 
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstDocuments.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Document
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    For Each doc As Document In mlstDocuments
-                        If String.Equals(doc.Name, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) _
-                            OrElse String.Equals(doc.FullName, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) Then Return doc
-                    Next
-                    Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstDocuments.Count Then Throw New COMException("Invalid document index " & intIndex & ".")
-                Return mlstDocuments(intIndex - 1)
-            End Get
-        End Property
+        ' By name or by full name.
+        Friend Overrides Function IsNamed(ByVal doc As Document, ByVal strName As String) As Boolean
+            Return MyBase.IsNamed(doc, strName) OrElse String.Equals(doc.FullName, strName, StringComparison.OrdinalIgnoreCase)
+        End Function
 
         Public Function Open(ByVal FileName As String) As Document
             Return OpenEx(FileName, 0)
@@ -270,17 +208,19 @@ Namespace Microsoft.Office.Interop.Visio
         ' document already open is returned as it is.
         Public Function OpenEx(ByVal FileName As String, ByVal Flags As Short) As Document
             Dim strFull As String = System.IO.Path.GetFullPath(FileName)
-            For Each docOpen As Document In mlstDocuments
+            For Each docOpen As Document In mlstItems
                 If String.Equals(docOpen.FullName, strFull, StringComparison.OrdinalIgnoreCase) Then Return docOpen
             Next
             Dim blnReadOnly As Boolean = (Flags And VisOpenSaveArgs.visOpenRO) <> 0 _
                 OrElse (FileName.EndsWith(".vss", StringComparison.OrdinalIgnoreCase) AndAlso (Flags And VisOpenSaveArgs.visOpenRW) = 0)
-            Dim doc As Document = Document.Load(mappApplication, strFull, blnReadOnly)
+            Dim doc As Document
             If FileName.EndsWith(".vst", StringComparison.OrdinalIgnoreCase) Then
                 ' Opening a template makes a new untitled drawing from it.
-                Dim docNew As New Document(mappApplication, NextUntitledName())
-                docNew.ReadXml(XDocument.Load(strFull).Root)
-                doc = docNew
+                Dim xRoot As XElement = Document.ReadRoot(strFull)
+                doc = New Document(mappApplication, NextUntitledName())
+                doc.ReadXml(xRoot)
+            Else
+                doc = Document.Load(mappApplication, strFull, blnReadOnly)
             End If
             Append(doc, (Flags And (VisOpenSaveArgs.visOpenDocked Or VisOpenSaveArgs.visOpenHidden)) = 0)
             Return doc
@@ -292,15 +232,10 @@ Namespace Microsoft.Office.Interop.Visio
             If String.IsNullOrEmpty(FileName) Then
                 doc.Pages.Append(New Page(doc, 0, "Page-1"))
             Else
-                Document.Load(Nothing, FileName, True)
-                doc.ReadXml(XDocument.Load(System.IO.Path.GetFullPath(FileName)).Root)
+                doc.ReadXml(Document.ReadRoot(FileName))
             End If
             Append(doc, True)
             Return doc
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstDocuments.GetEnumerator()
         End Function
 
         Private Function NextUntitledName() As String
@@ -309,18 +244,18 @@ Namespace Microsoft.Office.Interop.Visio
         End Function
 
         Private Sub Append(ByVal doc As Document, ByVal blnActivate As Boolean)
-            mlstDocuments.Add(doc)
+            mlstItems.Add(doc)
             doc.Window = New Window(mappApplication, doc)
             If doc.Pages.Count > 0 Then doc.Window.Page = doc.Pages.Item(1)
             If blnActivate Then mappApplication.ActiveWindow = doc.Window
         End Sub
 
         Friend Sub Remove(ByVal doc As Document)
-            mlstDocuments.Remove(doc)
+            mlstItems.Remove(doc)
             If mappApplication.ActiveWindow Is doc.Window Then
                 mappApplication.ActiveWindow = Nothing
-                For intIndex As Integer = mlstDocuments.Count - 1 To 0 Step -1
-                    If mlstDocuments(intIndex).Pages.Count > 0 Then mappApplication.ActiveWindow = mlstDocuments(intIndex).Window : Exit For
+                For intIndex As Integer = mlstItems.Count - 1 To 0 Step -1
+                    If mlstItems(intIndex).Pages.Count > 0 Then mappApplication.ActiveWindow = mlstItems(intIndex).Window : Exit For
                 Next
             End If
         End Sub

@@ -37,21 +37,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Set
         End Property
 
-        Public Property NameU() As String
-            Get
-                Return Name
-            End Get
-            Set(ByVal value As String)
-                Name = value
-            End Set
-        End Property
-
-        Public ReadOnly Property Index() As Short
-            Get
-                Return CShort(OwnerDocument.Pages.IndexOf(CType(Me, Page)) + 1)
-            End Get
-        End Property
-
         Public ReadOnly Property Shapes() As Shapes
             Get
                 Return mshpsShapes
@@ -71,12 +56,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        Public ReadOnly Property Application() As Application
-            Get
-                Return OwnerDocument.Application
-            End Get
-        End Property
-
         ' Copies the master's shape (or a shape) onto the page with its pin at (x, y). A second
         ' drop of the same master gets the name "<master>.<ID>", as Visio names them.
         Public Function Drop(ByVal ObjectToDrop As Object, ByVal xPos As Double, ByVal yPos As Double) As Shape
@@ -88,7 +67,7 @@ Namespace Microsoft.Office.Interop.Visio
                 strMasterName = mst.Name
                 If OwnerDocument.Masters.Find(mst.Name) Is Nothing Then
                     Dim intMasterID As Integer = 1
-                    OwnerDocument.Masters.Add(New Master(OwnerDocument, shpSource.Clone(OwnerDocument, intMasterID)))
+                    OwnerDocument.Masters.Add(New Master(shpSource.Clone(OwnerDocument, intMasterID)))
                 End If
             ElseIf TypeOf ObjectToDrop Is Shape Then
                 shpSource = CType(ObjectToDrop, Shape)
@@ -98,12 +77,7 @@ Namespace Microsoft.Office.Interop.Visio
             Dim intNextID As Integer = mshpsShapes.MaxID() + 1
             Dim shp As Shape = shpSource.Clone(OwnerDocument, intNextID)
             If strMasterName <> "" Then shp.MasterName = strMasterName
-            For Each shpOther As Shape In mshpsShapes
-                If String.Equals(shpOther.Name, shp.Name, StringComparison.OrdinalIgnoreCase) Then
-                    shp.Name = shp.Name & "." & shp.ID
-                    Exit For
-                End If
-            Next
+            If mshpsShapes.Find(shp.Name) IsNot Nothing Then shp.Name = shp.Name & "." & shp.ID
             shp.Cells("PinX").ResultIU = xPos
             shp.Cells("PinY").ResultIU = yPos
             mshpsShapes.Add(shp)
@@ -116,9 +90,7 @@ Namespace Microsoft.Office.Interop.Visio
 
         Friend Shared Function FromXml(ByVal doc As Document, ByVal x As XElement) As Page
             Dim pg As New Page(doc, CInt(If(CStr(x.Attribute("ID")), "0")), If(CStr(x.Attribute("Name")), ""))
-            For Each xc As XElement In x.Elements("Cell")
-                pg.PageSheet.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
-            Next
+            pg.PageSheet.ReadCells(x)
             For Each xs As XElement In x.Elements("Shape")
                 pg.Shapes.Add(Shape.FromXml(doc, xs))
             Next
@@ -127,9 +99,7 @@ Namespace Microsoft.Office.Interop.Visio
 
         Friend Function ToXml() As XElement
             Dim x As New XElement("Page", New XAttribute("ID", mintID), New XAttribute("Name", mstrName))
-            For Each c As Cell In mshpPageSheet.CellList
-                x.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
-            Next
+            mshpPageSheet.WriteCells(x)
             For Each shp As Shape In mshpsShapes
                 x.Add(shp.ToXml())
             Next
@@ -147,45 +117,18 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Pages
-        Implements IEnumerable
+        Inherits VisioCollection(Of Page)
 
-        Private mlstPages As New List(Of Page)
         Private mdocDocument As Document
 
         Friend Sub New(ByVal doc As Document)
+            MyBase.New("page", Function(pg) pg.Name)
             mdocDocument = doc
         End Sub
 
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstPages.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Page
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    For Each pg As Page In mlstPages
-                        If String.Equals(pg.Name, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) Then Return pg
-                    Next
-                    Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstPages.Count Then Throw New COMException("Invalid page index " & intIndex & ".")
-                Return mlstPages(intIndex - 1)
-            End Get
-        End Property
-
-        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Page
-            Get
-                Return Item(NameUOrIndex)
-            End Get
-        End Property
-
         Public ReadOnly Property ItemFromID(ByVal nID As Integer) As Page
             Get
-                For Each pg As Page In mlstPages
+                For Each pg As Page In mlstItems
                     If pg.ID = nID Then Return pg
                 Next
                 Throw New COMException("Invalid page ID " & nID & ".")
@@ -195,35 +138,25 @@ Namespace Microsoft.Office.Interop.Visio
         ' A new last page "Page-<n>", shown in the document's window.
         Public Function Add() As Page
             Dim intID As Integer = 0
-            For Each pgOld As Page In mlstPages
+            For Each pgOld As Page In mlstItems
                 intID = Math.Max(intID, pgOld.ID + 1)
             Next
-            Dim pg As New Page(mdocDocument, intID, "Page-" & (mlstPages.Count + 1))
+            Dim pg As New Page(mdocDocument, intID, "Page-" & (mlstItems.Count + 1))
             Append(pg)
             If mdocDocument.Window IsNot Nothing Then mdocDocument.Window.Page = pg
             Return pg
         End Function
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstPages.GetEnumerator()
-        End Function
-
         Friend Sub Append(ByVal pg As Page)
-            mlstPages.Add(pg)
+            mlstItems.Add(pg)
         End Sub
-
-        Friend Function IndexOf(ByVal pg As Page) As Integer
-            Return mlstPages.IndexOf(pg)
-        End Function
 
     End Class
 
     Public Class Master
-        Private mdocDocument As Document
         Private mshpShape As Shape
 
-        Friend Sub New(ByVal doc As Document, ByVal shp As Shape)
-            mdocDocument = doc
+        Friend Sub New(ByVal shp As Shape)
             mshpShape = shp
         End Sub
 
@@ -236,18 +169,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Set
         End Property
 
-        Public ReadOnly Property NameU() As String
-            Get
-                Return mshpShape.Name
-            End Get
-        End Property
-
-        Public ReadOnly Property Document() As Document
-            Get
-                Return mdocDocument
-            End Get
-        End Property
-
         Friend ReadOnly Property Shape() As Shape
             Get
                 Return mshpShape
@@ -257,49 +178,14 @@ Namespace Microsoft.Office.Interop.Visio
     End Class
 
     Public Class Masters
-        Implements IEnumerable
+        Inherits VisioCollection(Of Master)
 
-        Private mlstMasters As New List(Of Master)
-
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstMasters.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Master
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    Dim mst As Master = Find(CStr(NameOrIndex))
-                    If mst Is Nothing Then Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                    Return mst
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstMasters.Count Then Throw New COMException("Invalid master index " & intIndex & ".")
-                Return mlstMasters(intIndex - 1)
-            End Get
-        End Property
-
-        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Master
-            Get
-                Return Item(NameUOrIndex)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstMasters.GetEnumerator()
-        End Function
-
-        Friend Function Find(ByVal strName As String) As Master
-            For Each mst As Master In mlstMasters
-                If String.Equals(mst.Name, strName, StringComparison.OrdinalIgnoreCase) Then Return mst
-            Next
-            Return Nothing
-        End Function
+        Friend Sub New()
+            MyBase.New("master", Function(mst) mst.Name)
+        End Sub
 
         Friend Sub Add(ByVal mst As Master)
-            mlstMasters.Add(mst)
+            mlstItems.Add(mst)
         End Sub
 
     End Class

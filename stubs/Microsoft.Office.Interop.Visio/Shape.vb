@@ -41,15 +41,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Set
         End Property
 
-        Public Property NameU() As String
-            Get
-                Return mstrName
-            End Get
-            Set(ByVal value As String)
-                mstrName = value
-            End Set
-        End Property
-
         Public Property Text() As String
             Get
                 Return mstrText
@@ -83,14 +74,6 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        ' The master this shape was dropped from, looked up in its document's masters.
-        Public ReadOnly Property Master() As Master
-            Get
-                If mstrMasterName = "" OrElse OwnerDocument Is Nothing Then Return Nothing
-                Return OwnerDocument.Masters.Find(mstrMasterName)
-            End Get
-        End Property
-
         ' Prop. and User. cells exist only when the shape has those rows; the built-in cells
         ' (Height, PinX, Char.Size, …) always exist, with formula 0 until set.
         Public ReadOnly Property Cells(ByVal localeSpecificCellName As String) As Cell
@@ -101,12 +84,6 @@ Namespace Microsoft.Office.Interop.Visio
                     Throw New COMException("Unexpected end of file. Cell '" & localeSpecificCellName & "' not found on shape '" & mstrName & "'.")
                 End If
                 Return AddCell(localeSpecificCellName, "0")
-            End Get
-        End Property
-
-        Public ReadOnly Property CellsU(ByVal localeIndependentCellName As String) As Cell
-            Get
-                Return Cells(localeIndependentCellName)
             End Get
         End Property
 
@@ -123,12 +100,6 @@ Namespace Microsoft.Office.Interop.Visio
             Get
                 If mcolCells.ContainsKey(localeSpecificCellName) OrElse Not IsRowCell(localeSpecificCellName) Then Return -1
                 Return 0
-            End Get
-        End Property
-
-        Public ReadOnly Property CellExistsU(ByVal localeIndependentCellName As String, ByVal fExistsLocally As Short) As Short
-            Get
-                Return CellExists(localeIndependentCellName, fExistsLocally)
             End Get
         End Property
 
@@ -157,12 +128,6 @@ Namespace Microsoft.Office.Interop.Visio
             Return strName.StartsWith("Prop.", StringComparison.OrdinalIgnoreCase) OrElse strName.StartsWith("User.", StringComparison.OrdinalIgnoreCase)
         End Function
 
-        Friend ReadOnly Property CellList() As List(Of Cell)
-            Get
-                Return mlstCellOrder
-            End Get
-        End Property
-
         Friend Property MasterName() As String
             Get
                 Return mstrMasterName
@@ -173,7 +138,7 @@ Namespace Microsoft.Office.Interop.Visio
         End Property
 
         Friend Function AddCell(ByVal strName As String, ByVal strFormula As String) As Cell
-            Dim c As New Cell(Me, strName, strFormula)
+            Dim c As New Cell(strName, strFormula)
             mcolCells(strName) = c
             mlstCellOrder.Add(c)
             Return c
@@ -198,9 +163,7 @@ Namespace Microsoft.Office.Interop.Visio
             Dim shp As New Shape(doc, CInt(If(CStr(x.Attribute("ID")), "0")), If(CStr(x.Attribute("Name")), ""))
             shp.mstrText = If(CStr(x.Attribute("Text")), "")
             shp.mstrMasterName = If(CStr(x.Attribute("Master")), "")
-            For Each xc As XElement In x.Elements("Cell")
-                shp.AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
-            Next
+            shp.ReadCells(x)
             For Each xs As XElement In x.Elements("Shape")
                 shp.Shapes.Add(FromXml(doc, xs))
             Next
@@ -211,86 +174,67 @@ Namespace Microsoft.Office.Interop.Visio
             Dim x As New XElement("Shape", New XAttribute("ID", mintID), New XAttribute("Name", mstrName))
             If mstrMasterName <> "" Then x.Add(New XAttribute("Master", mstrMasterName))
             If mstrText <> "" Then x.Add(New XAttribute("Text", mstrText))
-            For Each c As Cell In mlstCellOrder
-                x.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
-            Next
+            WriteCells(x)
             For Each shp As Shape In mshpsShapes
                 x.Add(shp.ToXml())
             Next
             Return x
         End Function
 
+        ' The <Cell N="…" F="…"/> children of x (a shape, page or document element), in file order.
+        Friend Sub ReadCells(ByVal x As XElement)
+            For Each xc As XElement In x.Elements("Cell")
+                AddCell(CStr(xc.Attribute("N")), If(CStr(xc.Attribute("F")), ""))
+            Next
+        End Sub
+
+        Friend Sub WriteCells(ByVal x As XElement)
+            For Each c As Cell In mlstCellOrder
+                x.Add(New XElement("Cell", New XAttribute("N", c.Name), New XAttribute("F", c.Formula)))
+            Next
+        End Sub
+
     End Class
 
     Public Class Shapes
-        Implements IEnumerable
+        Inherits VisioCollection(Of Shape)
 
-        Private mlstShapes As New List(Of Shape)
         Friend OwnerPage As Page
         Friend OwnerShape As Shape
 
         Friend Sub New(ByVal pg As Page)
+            MyBase.New("shape", Function(shp) shp.Name)
             OwnerPage = pg
         End Sub
 
         Friend Sub New(ByVal shp As Shape)
+            MyBase.New("shape", Function(shpItem) shpItem.Name)
             OwnerShape = shp
         End Sub
 
-        Public ReadOnly Property Count() As Short
-            Get
-                Return CShort(mlstShapes.Count)
-            End Get
-        End Property
-
-        ' By 1-based index or by name.
-        Default Public ReadOnly Property Item(ByVal NameOrIndex As Object) As Shape
-            Get
-                If TypeOf NameOrIndex Is String Then
-                    For Each shp As Shape In mlstShapes
-                        If String.Equals(shp.Name, CStr(NameOrIndex), StringComparison.OrdinalIgnoreCase) Then Return shp
-                    Next
-                    Throw New COMException("Object name not found: '" & CStr(NameOrIndex) & "'.")
-                End If
-                Dim intIndex As Integer = CInt(NameOrIndex)
-                If intIndex < 1 OrElse intIndex > mlstShapes.Count Then Throw New COMException("Invalid shape index " & intIndex & ".")
-                Return mlstShapes(intIndex - 1)
-            End Get
-        End Property
-
-        Public ReadOnly Property ItemU(ByVal NameUOrIndex As Object) As Shape
-            Get
-                Return Item(NameUOrIndex)
-            End Get
-        End Property
-
         Public ReadOnly Property ItemFromID(ByVal nID As Integer) As Shape
             Get
-                For Each shp As Shape In mlstShapes
+                For Each shp As Shape In mlstItems
                     If shp.ID = nID Then Return shp
                 Next
                 Throw New COMException("Invalid shape ID " & nID & ".")
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mlstShapes.GetEnumerator()
-        End Function
-
         Friend Sub Add(ByVal shp As Shape)
             shp.ParentShapes = Me
-            mlstShapes.Add(shp)
+            mlstItems.Add(shp)
         End Sub
 
         Friend Sub Remove(ByVal shp As Shape)
-            mlstShapes.Remove(shp)
+            mlstItems.Remove(shp)
             shp.ParentShapes = Nothing
         End Sub
 
         ' Largest shape ID here and in groups below.
         Friend Function MaxID() As Integer
             Dim intMax As Integer = 0
-            For Each shp As Shape In mlstShapes
+            For Each shp As Shape In mlstItems
                 intMax = Math.Max(intMax, Math.Max(shp.ID, shp.Shapes.MaxID()))
             Next
             Return intMax
