@@ -21,14 +21,6 @@ Public Class SensorTransmitterV4
   Private Const mcintTerminalCells As Integer = 20
   Private Const mcintTextKeys As Integer = 13
 
-  Private mastrCText(mcintTextKeys) As String
-  Private mablnShowPower(2) As Boolean
-  Private mastrDifferentialTerminalText(2) As String
-  Private mastrIoResistorText(3) As String
-  Private maintRelayConfiguration(3) As Integer
-  Private mastrIoType(3) As String
-  Private maintIoContacts(3) As Integer
-
   Public Configuration As Integer = 1
   Public NumberOfIoPoints As Integer = 1
   Public NumberOfTerminals As Integer
@@ -37,69 +29,13 @@ Public Class SensorTransmitterV4
   Public ShowDifferentialTerminals As Boolean
   Public ShowOnlyTerminals As Boolean
   Public MountingLocation As MountingLocations = MountingLocations.Duct
-
-  Public Property CText(ByVal intKey As Integer) As String
-    Get
-      Return mastrCText(intKey)
-    End Get
-    Set(ByVal Value As String)
-      mastrCText(intKey) = Value
-    End Set
-  End Property
-
-  Public Property ShowPower(ByVal intIndex As Integer) As Boolean
-    Get
-      Return mablnShowPower(intIndex)
-    End Get
-    Set(ByVal Value As Boolean)
-      mablnShowPower(intIndex) = Value
-    End Set
-  End Property
-
-  Public Property DifferentialTerminalText(ByVal intIndex As Integer) As String
-    Get
-      Return mastrDifferentialTerminalText(intIndex)
-    End Get
-    Set(ByVal Value As String)
-      mastrDifferentialTerminalText(intIndex) = Value
-    End Set
-  End Property
-
-  Public Property IoResistorText(ByVal intPoint As Integer) As String
-    Get
-      Return mastrIoResistorText(intPoint)
-    End Get
-    Set(ByVal Value As String)
-      mastrIoResistorText(intPoint) = Value
-    End Set
-  End Property
-
-  Public Property RelayConfiguration(ByVal intRelay As Integer) As Integer
-    Get
-      Return maintRelayConfiguration(intRelay)
-    End Get
-    Set(ByVal Value As Integer)
-      maintRelayConfiguration(intRelay) = Value
-    End Set
-  End Property
-
-  Public Property IoType(ByVal intPoint As Integer) As String
-    Get
-      Return mastrIoType(intPoint)
-    End Get
-    Set(ByVal Value As String)
-      mastrIoType(intPoint) = Value
-    End Set
-  End Property
-
-  Public Property IoContacts(ByVal intPoint As Integer) As Integer
-    Get
-      Return maintIoContacts(intPoint)
-    End Get
-    Set(ByVal Value As Integer)
-      maintIoContacts(intPoint) = Value
-    End Set
-  End Property
+  Public CText(mcintTextKeys) As String
+  Public ShowPower(2) As Boolean
+  Public DifferentialTerminalText(2) As String
+  Public IoResistorText(3) As String
+  Public RelayConfiguration(3) As Integer
+  Public IoType(3) As String
+  Public IoContacts(3) As Integer
 
   ''' <summary>
   ''' Terminals of I/O point intSection (1 to 3). A point listed with contacts has that many. Else
@@ -129,8 +65,8 @@ Public Class SensorTransmitterV4
   Public Sub DrawShape(ByVal visShape As Visio.Shape)
     Dim listTerminals As New List(Of String)
     For intPoint As Integer = 1 To NumberOfIoPoints
-      Dim intCount As Integer = SectionTerminalCount(intPoint, Configuration, maintIoContacts, mastrIoType, IsLoopPowered)
-      Dim strPoint As String = mastrIoType(intPoint) & intPoint.ToString
+      Dim intCount As Integer = SectionTerminalCount(intPoint, Configuration, IoContacts, IoType, IsLoopPowered)
+      Dim strPoint As String = IoType(intPoint) & intPoint.ToString
       For intTerminal As Integer = 1 To intCount
         Dim strText As String
         If intTerminal = 1 AndAlso intPoint = 1 AndAlso intCount > 2 AndAlso Not IsLoopPowered Then
@@ -142,15 +78,15 @@ Public Class SensorTransmitterV4
         End If
         ' A relay in configuration 2 switches normally closed instead of open.
         If (strPoint.StartsWith("DO") OrElse strPoint.StartsWith("BO")) AndAlso strText = strPoint Then
-          strText &= IIf(maintRelayConfiguration(intPoint) = 2, " NC", " NO").ToString
+          strText &= IIf(RelayConfiguration(intPoint) = 2, " NC", " NO").ToString
         End If
-        If strText = strPoint AndAlso mastrIoResistorText(intPoint) <> "" Then strText &= " " & mastrIoResistorText(intPoint)
+        If strText = strPoint AndAlso IoResistorText(intPoint) <> "" Then strText &= " " & IoResistorText(intPoint)
         listTerminals.Add(strText)
       Next
     Next
     If ShowDifferentialTerminals Then
-      listTerminals.Add(mastrDifferentialTerminalText(1) & "")
-      listTerminals.Add(mastrDifferentialTerminalText(2) & "")
+      listTerminals.Add(DifferentialTerminalText(1) & "")
+      listTerminals.Add(DifferentialTerminalText(2) & "")
     End If
     If ShowCommunicationTerminals Then
       listTerminals.AddRange(New String() {"COM+", "COM-", "SHLD"})
@@ -163,10 +99,10 @@ Public Class SensorTransmitterV4
       ds.SetCellStringValue("Prop.T" & intCell.ToString, strText)
     Next
     For intKey As Integer = 1 To mcintTextKeys
-      ds.SetCellStringValue("Prop.C" & intKey.ToString, IIf(ShowOnlyTerminals, "", mastrCText(intKey) & "").ToString)
+      ds.SetCellStringValue("Prop.C" & intKey.ToString, IIf(ShowOnlyTerminals, "", CText(intKey) & "").ToString)
     Next
-    ds.SetCellStringValue("Prop.Power1", IIf(mablnShowPower(1), "24V", "").ToString)
-    ds.SetCellStringValue("Prop.Power2", IIf(mablnShowPower(2), "24V", "").ToString)
+    ds.SetCellStringValue("Prop.Power1", IIf(ShowPower(1), "24V", "").ToString)
+    ds.SetCellStringValue("Prop.Power2", IIf(ShowPower(2), "24V", "").ToString)
     ds.SetCellStringValue("Prop.MountingLocation", MountingLocation.ToString)
   End Sub
 
