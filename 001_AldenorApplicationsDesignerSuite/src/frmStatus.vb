@@ -38,13 +38,13 @@ Namespace Global
             End Set
         End Property
 
-        Public WriteOnly Property StatusAllowAbort() As Boolean
+        Public Overridable WriteOnly Property StatusAllowAbort() As Boolean
             Set(ByVal Value As Boolean)
                 cmdAbort.Visible = Value
             End Set
         End Property
 
-        Private Sub cmdAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAbort.Click
+        Protected Overridable Sub cmdAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAbort.Click
             Me.Close()
         End Sub
 

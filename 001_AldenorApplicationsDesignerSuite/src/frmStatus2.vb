@@ -6,9 +6,9 @@ Imports System.Windows.Forms
 Namespace Global
 
     ''' <summary>
-    ''' A progress form that can also start its job: the caller hooks the Go button's Click, the
-    ''' job moves pbStatus and leaves its error in ErrorMessage. Abort marks the form aborted and,
-    ''' with StatusCloseOnAbort, closes it.
+    ''' A frmStatus that can also start its job: the caller hooks the Go button's Click, the job
+    ''' moves pbStatus and leaves its error in ErrorMessage. Abort marks the form aborted and, with
+    ''' StatusCloseOnAbort, closes it.
     ''' </summary>
     Partial Public Class frmStatus2
 
@@ -22,27 +22,7 @@ Namespace Global
             InitializeComponent()
         End Sub
 
-        Public WriteOnly Property StatusTitle() As String
-            Set(ByVal Value As String)
-                Me.Text = Value
-            End Set
-        End Property
-
-        Public WriteOnly Property StatusHeading() As String
-            Set(ByVal Value As String)
-                lblHeading.Text = Value
-                lblHeading.Refresh()
-            End Set
-        End Property
-
-        Public WriteOnly Property StatusText() As String
-            Set(ByVal Value As String)
-                lblText.Text = Value
-                lblText.Refresh()
-            End Set
-        End Property
-
-        Public WriteOnly Property StatusAllowAbort() As Boolean
+        Public Overrides WriteOnly Property StatusAllowAbort() As Boolean
             Set(ByVal Value As Boolean)
                 cmdAbort.Enabled = Value
             End Set
@@ -81,7 +61,7 @@ Namespace Global
             End Set
         End Property
 
-        Private Sub cmdAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAbort.Click
+        Protected Overrides Sub cmdAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs)
             mvarStatusAborted = True
             cmdAbort.Enabled = False
             If mvarStatusCloseOnAbort Then Me.Close()
