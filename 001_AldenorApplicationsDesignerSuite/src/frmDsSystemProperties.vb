@@ -40,20 +40,14 @@ Partial Public Class frmDsSystemProperties
     ''' </summary>
     Public Sub Initialize(ByVal objGlobals As DsGlobals, ByVal strFileName As String, ByVal intMode As Integer)
         Dim strError As String = ""
-        Dim objProps As New SwOleFileProperties
         Dim cn As New SwDbConnection(DsGlobals.GetPartPropsDbFileName())
         Dim cm As SwDbCommand = cn.Open(strError)
         Dim row As DataRow
 
         mvarFileName = strFileName
         mvarMode = intMode
-        mvarTitle = ""
         mvarCodeString = SwOleFileProperties.GetCustomPropertyValueString(strFileName, PROPERTY_CODE_STRING)
-        If SwOleFileProperties.HasOleFileProperties(strFileName) Then
-            objProps.OpenFile(strFileName, True)
-            mvarTitle = objProps.SummaryProperties.Title
-            objProps.CloseFile()
-        End If
+        mvarTitle = FileTitle(strFileName)
 
         If Not cm Is Nothing Then
             mtblCategories = cm.ExecuteDataTable("SELECT * FROM tblSystemLibraryCategories ORDER BY CategoryDisplayOrder", "Categories", strError)
@@ -78,7 +72,19 @@ Partial Public Class frmDsSystemProperties
         LoadPropertyCombos()
     End Sub
 
-    Private Shared Function CategoryID(ByVal strCodeString As String) As Integer
+    ' The summary Title of the file; "" when it has none.
+    Friend Shared Function FileTitle(ByVal strFileName As String) As String
+        Dim objProps As New SwOleFileProperties
+
+        FileTitle = ""
+        If SwOleFileProperties.HasOleFileProperties(strFileName) Then
+            objProps.OpenFile(strFileName, True)
+            FileTitle = objProps.SummaryProperties.Title
+            objProps.CloseFile()
+        End If
+    End Function
+
+    Friend Shared Function CategoryID(ByVal strCodeString As String) As Integer
         CategoryID = Val(Aldenor.Types.SwString.StrLeft(strCodeString, 2))
     End Function
 

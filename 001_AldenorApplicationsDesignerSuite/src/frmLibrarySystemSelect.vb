@@ -57,7 +57,6 @@ Partial Public Class frmLibrarySystemSelect
         Dim intCategoryID As Integer = Val(CType(cbxCategory.SelectedItem, SwListBoxItem).ValueText)
         Dim strFile As String
         Dim strTitle As String
-        Dim objProps As New SwOleFileProperties
         Dim lvi As ListViewItem
 
         lvSystems.Items.Clear()
@@ -68,13 +67,8 @@ Partial Public Class frmLibrarySystemSelect
 
         For Each strFile In System.IO.Directory.GetFiles(mvarLibraryPath, "*.vsd")
             If intCategoryID = 0 OrElse _
-               Val(Aldenor.Types.SwString.StrLeft(SwOleFileProperties.GetCustomPropertyValueString(strFile, frmDsSystemProperties.PROPERTY_CODE_STRING), 2)) = intCategoryID Then
-                strTitle = ""
-                If SwOleFileProperties.HasOleFileProperties(strFile) Then
-                    objProps.OpenFile(strFile, True)
-                    strTitle = objProps.SummaryProperties.Title
-                    objProps.CloseFile()
-                End If
+               frmDsSystemProperties.CategoryID(SwOleFileProperties.GetCustomPropertyValueString(strFile, frmDsSystemProperties.PROPERTY_CODE_STRING)) = intCategoryID Then
+                strTitle = frmDsSystemProperties.FileTitle(strFile)
                 If strTitle = "" Then strTitle = SwFile.FileSpecFilePrefix(strFile)
                 lvi = lvSystems.Items.Add(strTitle)
                 lvi.SubItems.Add(System.IO.Path.GetFileName(strFile))
