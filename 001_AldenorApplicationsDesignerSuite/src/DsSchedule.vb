@@ -1,6 +1,4 @@
-Imports Aldenor.IO
 Imports Aldenor.Office
-Imports Aldenor.Windows.Forms
 Imports Excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>

@@ -1,4 +1,3 @@
-Imports Aldenor.Data
 Imports Visio = Microsoft.Office.Interop.Visio
 
 ''' <summary>

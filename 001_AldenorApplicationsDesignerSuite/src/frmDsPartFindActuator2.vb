@@ -1,8 +1,6 @@
 #Region "Imports"
 
 Imports Aldenor.Data
-Imports Aldenor.IO
-Imports Aldenor.Windows.Forms
 
 #End Region
 

@@ -3,7 +3,6 @@
 Imports Aldenor.Data
 Imports Aldenor.IO
 Imports Aldenor.Types
-Imports Aldenor.Windows.Forms
 
 #End Region
 

@@ -1,5 +1,4 @@
 Imports Aldenor.Data
-Imports Aldenor.Types
 Imports Excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>
