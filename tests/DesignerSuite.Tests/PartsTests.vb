@@ -1,6 +1,5 @@
 Imports System.Windows.Forms
 Imports Aldenor.Applications.DesignerSuite
-Imports Excel = Microsoft.Office.Interop.Excel
 
 Public Class PartsTests
 

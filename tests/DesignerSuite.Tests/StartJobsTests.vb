@@ -1,5 +1,4 @@
 Imports Aldenor.Applications.DesignerSuite
-Imports System.Data
 Imports System.Windows.Forms
 
 ' J1-J10: the steps Main runs around the main window. Main itself runs in its own process up to

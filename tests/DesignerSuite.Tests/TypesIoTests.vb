@@ -1,7 +1,5 @@
-Imports System.Windows.Forms
 Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.IO
-Imports Excel = Microsoft.Office.Interop.Excel
 
 ' Profile choice of J11 (new project) and J15 (profile editor, New): the dialogs list the
 ' Profiles\*.mdb files by name, and the name chosen leads back to the profile's file.
