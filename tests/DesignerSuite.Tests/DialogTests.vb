@@ -1,13 +1,7 @@
 Imports System.Windows.Forms
 Imports Aldenor.Applications.DesignerSuite
-Imports Aldenor.Data
-Imports Aldenor.IO
 
 Public Class DialogTests
-
-    Private Shared Function AppPath() As String
-        Return SwFile.ApplicationPathWithTrailingSlash()
-    End Function
 
     ' A project folder with a typed sub-folder, open in DsGlobals.Current as the main window has it.
     Private Shared Function OpenProject(ByVal strName As String, ByVal tv As TreeView) As ProjectTreeNode
