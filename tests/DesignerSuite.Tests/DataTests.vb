@@ -53,23 +53,3 @@ Public Class DataTests
 
 End Class
 
-' Closes the message boxes a handler shows at its end, so a test can run the handler through.
-Friend Class MessageBoxCloser
-    Implements IDisposable
-
-    Private WithEvents mtmr As New System.Windows.Forms.Timer With {.Interval = 200}
-
-    Public Sub New()
-        mtmr.Start()
-    End Sub
-
-    Private Sub mtmr_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mtmr.Tick
-        For Each frm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
-            If frm.GetType().Name.Contains("MessageBox") Then frm.Close()
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        mtmr.Dispose()
-    End Sub
-End Class

@@ -20,7 +20,7 @@ Public Class NetLicTests
             End With
             Dim objForm As New frmCheckForDatabaseUpdates()
             AddHandler objForm.Shown, Sub(sender, e)
-                                          Using New MessageBoxCloser()
+                                          Using New MessageBoxAnswer("OK")
                                               objForm.btnDownloadAndInstall.PerformClick()
                                           End Using
                                       End Sub

@@ -55,7 +55,7 @@ Public Class ProjectJobsTests
         Dim frm As frmProjectExplorer = OpenMainWindow()
         frm.MruAddFile(Path.Combine(NewFolder("J12Moved"), "Gone.ds2"))
         frm.MruPopulateMenu()
-        Using New MessageBoxCloser()
+        Using New MessageBoxAnswer("OK")
             frm.mnuFile.MenuItems(frm.mnuFileMruSeparator.Index + 1).PerformClick()
         End Using
         Assert.False(gDsGlobals.Project.IsProjectOpen)

@@ -237,7 +237,7 @@ Public Class StartJobsTests
             Dim frm As frmProjectExplorer = OpenMainWindow()
             WhileShown(Of frmOptions)(Sub(frmOpt)
                                           WhileShown(Of frmCheckForDatabaseUpdates)(Sub(frmUpdate)
-                                                                                        Using New MessageBoxCloser()
+                                                                                        Using New MessageBoxAnswer("OK")
                                                                                             frmUpdate.btnDownloadAndInstall.PerformClick()
                                                                                         End Using
                                                                                     End Sub, Sub() Raise(frmOpt, "btnPartsDatabaseCheckForUpdates_Click", EventArgs.Empty))
@@ -265,7 +265,7 @@ Public Class StartJobsTests
             Dim strError As String = ""
             Assert.True(frmPdf.Initialize("Belimo PDF", "AutoUpdateBelimoCheckAfter", "PDF Manifest-Belimo.csv", "Download Belimo PDF Cutsheets", strError), strError)
             WhileShown(Of frmPdfDownload)(Sub(frm)
-                                              Using New MessageBoxCloser()
+                                              Using New MessageBoxAnswer("OK")
                                                   PdfButton(frm, "btnDownloadAndInstall").PerformClick()
                                               End Using
                                           End Sub, Sub() frmPdf.ShowDialog())

@@ -130,7 +130,7 @@ Public Class ToolsJobsTests
                     End Sub, Sub() dlg.cmdRenumber.PerformClick())
                 dlg.chkUpdateTitleBlockProperties.Checked = True
                 dlg.txtProjectNumber.Text = "P-30"
-                Using New MessageBoxCloser()
+                Using New MessageBoxAnswer("OK")
                     dlg.btnUpdate.PerformClick()
                 End Using
             End Sub, Sub() WhileShown(Of frmVsdSelector)(AddressOf SelectAllFiles, Sub() frm.mnuToolsPageWizard.PerformClick()))
