@@ -4,16 +4,10 @@ Imports Aldenor.Data
 ' The Jet SQL of the first commit's callers, run unchanged on the shipped databases (SQLite underneath).
 Public Class DataTests
 
-    Private Shared Function ShippedCopy(ByVal strRelative As String) As String
-        Dim strCopy As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".mdb")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strRelative), strCopy)
-        Return strCopy
-    End Function
-
     <Fact>
     Public Sub DateLiteralIsStoredAndReadAsDate()
         ' modProjectFunctions.ProjectPropertiesSave/Load: a #date# value in tblProperties of a new .ds2.
-        Dim cmd As SwDbCommand = New SwDbConnection(ShippedCopy("Templates\Databases\Project Explorer.mdb")).Open("")
+        Dim cmd As SwDbCommand = New SwDbConnection(CopyOf(AppPath() & "Templates\Databases\Project Explorer.mdb")).Open("")
         Dim strError As String = Nothing
         cmd.ExecuteNonQuery("INSERT INTO tblProperties (strName, dtCreatedOn) VALUES ('Job', #12/15/2026#)", strError)
         Assert.Equal("", strError)
@@ -25,7 +19,7 @@ Public Class DataTests
     <Fact>
     Public Sub DiscountMultiplierUpdateMatchesTextWithoutCase()
         ' frmCheckForJustUpdated: UPDATE ... WHERE VendorID/DiscountCode as the user typed them.
-        Dim conn As New SwDbConnection(ShippedCopy("Db\Parts.mdb"))
+        Dim conn As New SwDbConnection(CopyOf(AppPath() & "Db\Parts.mdb"))
         Dim strError As String = Nothing
         Assert.Equal(1, conn.ExecuteNonQuery("UPDATE DiscountMultipliers SET DiscountMultiplier = 0.6 WHERE VendorID = 'bel' AND DiscountCode = 'a'", strError))
         Dim dt As DataTable = conn.ExecuteDataTable("SELECT * FROM DiscountMultipliers ORDER BY VendorID, DiscountCode", "Multipliers", strError)

@@ -69,12 +69,6 @@ Public Class DiagnosticTests
         Return Application.OpenForms.OfType(Of T).Last()
     End Function
 
-    Private Shared Function CopyOf(ByVal strFile As String) As String
-        Dim strCopy As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & Path.GetExtension(strFile))
-        File.Copy(strFile, strCopy)
-        Return strCopy
-    End Function
-
     Private Shared Function Rows(ByVal strDb As String, ByVal strSql As String) As DataTable
         Dim strError As String = ""
         Dim dt As DataTable = New SwDbConnection(strDb).ExecuteDataTable(strSql, "T", strError)

@@ -27,6 +27,13 @@ Friend Module TestHost
         Return gDsGlobals
     End Function
 
+    ' A copy of the file under a new name in the temp folder, for a test to change.
+    Public Function CopyOf(ByVal strFile As String) As String
+        Dim strCopy As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & Path.GetExtension(strFile))
+        File.Copy(strFile, strCopy)
+        Return strCopy
+    End Function
+
     ' A new, empty folder under the temp folder.
     Public Function NewFolder(ByVal strName As String) As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "DesignerSuiteTests", strName)
