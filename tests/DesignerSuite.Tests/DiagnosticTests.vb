@@ -3,7 +3,6 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Aldenor.Applications.DesignerSuite
 Imports Aldenor.Data
-Imports Aldenor.IO
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports Visio = Microsoft.Office.Interop.Visio
 
@@ -14,7 +13,6 @@ Imports Visio = Microsoft.Office.Interop.Visio
 Public Class DiagnosticTests
     Implements IDisposable
 
-    Private ReadOnly mstrApp As String = SwFile.ApplicationPathWithTrailingSlash()
     Private ReadOnly mlstMessages As New List(Of String)
     Private ReadOnly mqueDialogs As New Queue(Of Action(Of Form))
     Private mintButton As Integer
@@ -35,7 +33,7 @@ Public Class DiagnosticTests
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             frm.Dispose()
         Next
-        Directory.SetCurrentDirectory(mstrApp)
+        Directory.SetCurrentDirectory(AppPath())
     End Sub
 
     ' Message boxes are read and answered with button mintButton (0: OK); other modal dialogs get the
@@ -77,7 +75,7 @@ Public Class DiagnosticTests
     End Function
 
     Private Function TacRows(ByVal strTable As String) As String()
-        Return Rows(mstrApp & "TAC.db", "SELECT * FROM " & strTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(1))).ToArray()
+        Return Rows(AppPath() & "TAC.db", "SELECT * FROM " & strTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(1))).ToArray()
     End Function
 
     ' A workbook in the Excel stand-in's format: each sheet is "Name;row;row", cells of a row split by "|".
@@ -120,7 +118,7 @@ Public Class DiagnosticTests
         Dim strFile As String = Path.Combine(Path.GetDirectoryName(strDs2), "01Drawings", "Plans.vsd")
         File.WriteAllText(strFile, "<VisioDocument><Masters/><Pages><Page ID=""0"" Name=""Page-1"">" & strShapesXml & "</Page></Pages></VisioDocument>")
         Dim visDoc As Visio.Document = New Visio.Application().Documents.Open(strFile)
-        Assert.Equal("", New DsForDrawings().Document_OnLoad(visDoc, strDs2, mstrApp, mstrApp & "Db\Parts.mdb"))
+        Assert.Equal("", New DsForDrawings().Document_OnLoad(visDoc, strDs2, AppPath(), AppPath() & "Db\Parts.mdb"))
         Return visDoc
     End Function
 
@@ -132,7 +130,7 @@ Public Class DiagnosticTests
     ' holds one assembly whose actuator is missing; one PDF the parts name is not in the PDF folder.
     <Fact>
     Public Sub J46_ValidatePartsDatabase()
-        Dim strParts As String = CopyOf(mstrApp & "Db\Parts.mdb")
+        Dim strParts As String = CopyOf(AppPath() & "Db\Parts.mdb")
         Dim strError As String = ""
         Call New SwDbConnection(strParts).ExecuteNonQuery("INSERT INTO Parts_ValveAssemblies (MfgID, MfgPartNumber, DatabaseName, ValvePartBody, ValvePartActuator) VALUES ('TAC', 'VF-7213-999-4-04', 'TAC', 'VB-7213-0-4-04', 'MA-999')", strError)
         Dim strPdfFolder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
@@ -169,7 +167,7 @@ Public Class DiagnosticTests
     ' them with the code's own error text. A price workbook that is not there clears nothing.
     <Fact>
     Public Sub J47_DsVsTacPricing()
-        Dim strTac As String = CopyOf(mstrApp & "TAC.db")
+        Dim strTac As String = CopyOf(AppPath() & "TAC.db")
         Try
             Dim frm As frmDatabaseValidation = OpenTool(Of frmDatabaseValidation)(Function(w) w.mnuToolsValidateDatabase)
             Dim strPricingTool As String = frm.fnbTacPricingToolXls.FileName
@@ -180,12 +178,12 @@ Public Class DiagnosticTests
 
             frm.btnRunTacPricingReports.PerformClick()
             frm.btnRunDsTacMergedReport.PerformClick()
-            Assert.Equal({"MA-418", "VB-7213-0-4-04"}, {Sheet(mstrApp & "Temp\PartsInBoth.xls").Cells(2, 1).Value, Sheet(mstrApp & "Temp\PartsInBoth.xls").Cells(3, 2).Value})
-            Assert.Equal("MNB-1000", Sheet(mstrApp & "Temp\PartsOnlyInTacPricing (New Parts).xls").Cells(2, 3).Value)
-            Assert.Equal("TS-5711-850", Sheet(mstrApp & "Temp\PartsOnlyInDs (Obsolete Parts).xls").Cells(2, 2).Value)
-            Assert.Equal("TS-5711-850", Sheet(mstrApp & "Temp\PartsMergedTacAndDs (All Parts).xls").Cells(4, 1).Value)
+            Assert.Equal({"MA-418", "VB-7213-0-4-04"}, {Sheet(AppPath() & "Temp\PartsInBoth.xls").Cells(2, 1).Value, Sheet(AppPath() & "Temp\PartsInBoth.xls").Cells(3, 2).Value})
+            Assert.Equal("MNB-1000", Sheet(AppPath() & "Temp\PartsOnlyInTacPricing (New Parts).xls").Cells(2, 3).Value)
+            Assert.Equal("TS-5711-850", Sheet(AppPath() & "Temp\PartsOnlyInDs (Obsolete Parts).xls").Cells(2, 2).Value)
+            Assert.Equal("TS-5711-850", Sheet(AppPath() & "Temp\PartsMergedTacAndDs (All Parts).xls").Cells(4, 1).Value)
             frm.btnRunDsSoccTaskRates.PerformClick()
-            Assert.Contains("Actuators,1,Min,0.50,0.25,0.00,0.00,0.00,0.00,1.00,", File.ReadAllText(mstrApp & "Temp/PartReport.csv"))
+            Assert.Contains("Actuators,1,Min,0.50,0.25,0.00,0.00,0.00,0.00,1.00,", File.ReadAllText(AppPath() & "Temp/PartReport.csv"))
 
             SaveBook(strPricingTool, "Summary;Total|||MA-418|All parts|152", _
                 "Actuators;Category|Supplier||Part Number|Description|List Price;Valve Actuators|TAC||MA-418|Actuator, 2-position|152")
@@ -198,7 +196,7 @@ Public Class DiagnosticTests
             Assert.Contains("Cannot import table 'PartsDs'", mlstMessages.Last())
             Assert.Empty(TacRows("PartsDs"))
         Finally
-            File.Copy(strTac, mstrApp & "TAC.db", True)
+            File.Copy(strTac, AppPath() & "TAC.db", True)
         End Try
     End Sub
 
@@ -206,7 +204,7 @@ Public Class DiagnosticTests
     ' catalog stand-in and the code's own error text ends the import. A missing workbook deletes nothing.
     <Fact>
     Public Sub J48_ImportPriceListsToSql()
-        Dim strTac As String = CopyOf(mstrApp & "TAC.db")
+        Dim strTac As String = CopyOf(AppPath() & "TAC.db")
         Try
             Dim frm As frmDatabaseImportToSql = OpenTool(Of frmDatabaseImportToSql)(Function(w) w.mnuToolsImportToSql)
             File.Delete(frm.fnbPelcoPriceList.FileName.Replace("\", "/"))
@@ -220,7 +218,7 @@ Public Class DiagnosticTests
             Assert.Contains("Cannot import table 'PartsSecurity'", mlstMessages.Last())
             Assert.Empty(TacRows("PartsSecurity"))
         Finally
-            File.Copy(strTac, mstrApp & "TAC.db", True)
+            File.Copy(strTac, AppPath() & "TAC.db", True)
         End Try
     End Sub
 
@@ -252,9 +250,9 @@ Public Class DiagnosticTests
         mqueDialogs.Enqueue(Sub(f)
                                 Dim frm As frmFenratraTopPartsUtilities = CType(f, frmFenratraTopPartsUtilities)
                                 SaveBook(frm.fnbFenratraTopPartsXls.FileName.Replace("\", "/"), "FENRATRA Top Parts;MfgID|MfgPartNumber|VendorPrice|IsNewPart;TAC|MA-418|67.5|x;TAC|MA-999|10|")
-                                File.Copy(mstrApp & "Db\Parts.mdb", frm.fnbDsPartsDatabase.FileName.Replace("\", "/"), True)
+                                File.Copy(AppPath() & "Db\Parts.mdb", frm.fnbDsPartsDatabase.FileName.Replace("\", "/"), True)
                                 Directory.CreateDirectory(Path.GetDirectoryName(frm.fnbMaxExport.FileName.Replace("\", "/")))
-                                File.Copy(mstrApp & "Db\Parts.mdb", frm.fnbMaxExport.FileName.Replace("\", "/"), True)
+                                File.Copy(AppPath() & "Db\Parts.mdb", frm.fnbMaxExport.FileName.Replace("\", "/"), True)
                                 Call New SwDbConnection(frm.fnbMaxExport.FileName).ExecuteNonQuery("CREATE TABLE MaxInventory (INV_ITEM_NO TEXT, UNIT_COST DOUBLE); INSERT INTO MaxInventory VALUES ('MA-418', 60)", "")
                                 frm.btnValidate.PerformClick()
                                 strValidate = File.ReadAllText(frm.fnbOutputCsv.FileName.Replace("\", "/"))
@@ -280,13 +278,13 @@ Public Class DiagnosticTests
         Assert.StartsWith("Unable to query table", mlstMessages.Last())
 
         Directory.CreateDirectory(Path.GetDirectoryName(strLicenses.Replace("\", "/")))
-        File.Copy(mstrApp & "Db\DS2002 Licenses.mdb", strLicenses.Replace("\", "/"), True)
+        File.Copy(AppPath() & "Db\DS2002 Licenses.mdb", strLicenses.Replace("\", "/"), True)
         frm.fnbLicenseDatabase.FileName = strLicenses
         frm.chkTotalByCompany.Checked = True
         frm.dtpExpiresAfter.Checked = False
-        Dim astrBefore() As String = Directory.GetFiles(mstrApp & "Reports/Admin", "License Account Totals *.xls")
+        Dim astrBefore() As String = Directory.GetFiles(AppPath() & "Reports/Admin", "License Account Totals *.xls")
         frm.btnRunReport.PerformClick()
-        Dim ws As Excel.Worksheet = Sheet(Directory.GetFiles(mstrApp & "Reports/Admin", "License Account Totals *.xls").Except(astrBefore).Single())
+        Dim ws As Excel.Worksheet = Sheet(Directory.GetFiles(AppPath() & "Reports/Admin", "License Account Totals *.xls").Except(astrBefore).Single())
         Assert.Equal(1, mlstMessages.Count)
         Assert.Equal({"Northwind Controls", "2", "1 companies"}, {ws.Cells(5, 2).Text, ws.Cells(5, 5).Text, ws.Cells(7, 1).Text})
     End Sub
@@ -329,7 +327,7 @@ Public Class DiagnosticTests
     <Fact>
     Public Sub J54_SensorV4DrawingTest()
         NoDrawingProgram()
-        gDsGlobals.Application.PartsDatabasePath = CopyOf(mstrApp & "Db\Parts.mdb")
+        gDsGlobals.Application.PartsDatabasePath = CopyOf(AppPath() & "Db\Parts.mdb")
         Call New SwDbConnection(gDsGlobals.Application.PartsDatabasePath).ExecuteNonQuery("INSERT INTO Parts_Sensors (MfgPartNumber, NumberOfTerminals, NumberOfIoPoints, Configuration, IoType1, IoContacts1, ShapeTermText1, ShapeTermText3) VALUES ('TS-9999', 5, 1, 1, 'AI', 2, 'T1', 'T3')", "")
         Dim frmMain As frmProjectExplorer = MainWindow()
         Dim blnOkShown As Boolean = True
@@ -381,12 +379,12 @@ Public Class DiagnosticTests
     Public Sub J50_ValveDescriptionUpdateReports()
         Dim frmMain As frmProjectExplorer = MainWindow()
         File.Delete("C:/Temp/Valve Body Descriptions.csv")
-        gDsGlobals.Application.PartsDatabasePath = mstrApp & "Db\NoSuch.mdb"
+        gDsGlobals.Application.PartsDatabasePath = AppPath() & "Db\NoSuch.mdb"
         frmMain.mnuToolsDescriptionUpdateReport.PerformClick()
         Assert.Contains("NoSuch.mdb", mlstMessages.Last())
         Assert.False(File.Exists("C:/Temp/Valve Body Descriptions.csv"))
 
-        gDsGlobals.Application.PartsDatabasePath = mstrApp & "Db\Parts.mdb"
+        gDsGlobals.Application.PartsDatabasePath = AppPath() & "Db\Parts.mdb"
         frmMain.mnuToolsDescriptionUpdateReport.PerformClick()
         Assert.Equal("File written to C:\Temp\Valve Assemblies Descriptions.csv", mlstMessages.Last())
         Assert.Contains("VB-7213-0-4-04, Valve body  3/4 in.  2-way  NPT  Cv 4.0, 3/4"" VALVE CV=4, 3/4"" 2W STR SCREWED GLOB VALVE BODY CV=4, 3/4"" 2W STR GLOB CV=4", File.ReadAllText("C:/Temp/Valve Body Descriptions.csv"))
