@@ -122,10 +122,6 @@ Public Class DiagnosticTests
         Return visDoc
     End Function
 
-    Private Shared Function Cell(ByVal visShape As Visio.Shape, ByVal strName As String) As String
-        Return visShape.Cells(strName).ResultStr("")
-    End Function
-
     ' J46: the valve, signal range, PDF and pre-obsolete reports on a copy of the parts database that
     ' holds one assembly whose actuator is missing; one PDF the parts name is not in the PDF folder.
     <Fact>

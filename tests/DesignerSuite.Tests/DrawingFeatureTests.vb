@@ -28,10 +28,6 @@ Public Class DrawingFeatureTests
         Return visApp
     End Function
 
-    Private Shared Function Cell(ByVal visShape As Visio.Shape, ByVal strName As String) As String
-        Return visShape.Cells(strName).ResultStr("")
-    End Function
-
     Private Shared Function CallDs5(ByVal visApp As Visio.Application, ByVal strFeature As String, ByVal strDs2 As String) As String
         Return New DsForDrawings().CallDs5(visApp, strFeature, strDs2, AppPath(), AppPath() & "Db\Parts.mdb")
     End Function

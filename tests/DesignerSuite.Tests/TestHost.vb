@@ -34,6 +34,11 @@ Friend Module TestHost
         Return strCopy
     End Function
 
+    ' The text of a drawing shape's cell.
+    Public Function Cell(ByVal visShape As Microsoft.Office.Interop.Visio.Shape, ByVal strName As String) As String
+        Return visShape.Cells(strName).ResultStr("")
+    End Function
+
     ' A new, empty folder under the temp folder.
     Public Function NewFolder(ByVal strName As String) As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "DesignerSuiteTests", strName)
