@@ -198,7 +198,6 @@ Module modProjectFunctions
 		' GetDirectories throws if the folder is missing or cannot be read. The exception is not
 		' caught here.
 		Dim asfp As String() = System.IO.Directory.GetDirectories(tnParent.FolderActualFullPath)
-		Array.Sort(asfp)
 		For Each strSubFolderActualPath In asfp
 			strSubFolderActualName = FileSpecFileName(strSubFolderActualPath)
 			' Only subfolders that are not already under the node are added and descended into.
