@@ -173,7 +173,7 @@ Public Class DsFolderTypeTable
         mconnDatabase.Close(blnWasOpen)
     End Sub
 
-    Private Shared Function ImageKey(ByVal strCode As String, ByVal intType As FolderImageType) As String
+    Friend Shared Function ImageKey(ByVal strCode As String, ByVal intType As FolderImageType) As String
         Return mcstrFolderTypeImagePrefix & strCode & "_" & CInt(intType).ToString
     End Function
 

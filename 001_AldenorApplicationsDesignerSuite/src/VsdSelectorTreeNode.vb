@@ -27,8 +27,8 @@ Public Class VsdSelectorTreeNode
             strCode = strFolderName.Substring(0, 2)
         End If
         Text = Mid(strFolderName, 3)
-        ImageKey = DsFolderTypeTable.mcstrFolderTypeImagePrefix & strCode & "_" & CInt(DsFolderTypeTable.FolderImageType.Closed).ToString
-        SelectedImageKey = DsFolderTypeTable.mcstrFolderTypeImagePrefix & strCode & "_" & CInt(DsFolderTypeTable.FolderImageType.Open).ToString
+        ImageKey = DsFolderTypeTable.ImageKey(strCode, DsFolderTypeTable.FolderImageType.Closed)
+        SelectedImageKey = DsFolderTypeTable.ImageKey(strCode, DsFolderTypeTable.FolderImageType.Open)
         AddToParent(tnParent)
     End Sub
 
