@@ -459,13 +459,6 @@ Public Class ProjectDb
     Return String.Empty
   End Function
 
-  ''' <summary>The file name without folder and extension: "01Plans\AHU-1.vsd" gives "AHU-1".</summary>
-  Private Shared Function FileTitle(ByVal strPath As String) As String
-    Dim strName As String = Mid(strPath, InStrRev(strPath.Replace("/"c, "\"c), "\") + 1)
-    If InStrRev(strName, ".") > 0 Then strName = Left(strName, InStrRev(strName, ".") - 1)
-    Return strName
-  End Function
-
   Private Function IsScanException(ByVal strRelative As String) As Boolean
     For Each strException As String In mlistScanExceptionFileNames
       If String.Compare(strException, strRelative, True) = 0 Then Return True
@@ -535,7 +528,7 @@ Public Class ProjectDb
         If frmStatus IsNot Nothing Then frmStatus.txtPageNumber.Text = visPage.Name : Application.DoEvents()
         ScanPage(visPage, intFileID, intPageIndex, dictSystems, listParts)
       Next
-      If dictSystems.Count = 0 Then dictSystems(FileTitle(strRelativeFileName) & vbTab) = True
+      If dictSystems.Count = 0 Then dictSystems(SwFile.FileSpecFilePrefix(strRelativeFileName) & vbTab) = True
 
       Dim dictSystemIDs As Dictionary(Of String, Integer) = SaveSystems(intFileID, dictSystems)
       For Each aobjPart As Object() In listParts
@@ -626,7 +619,7 @@ Public Class ProjectDb
       Dim strSubSystem As String = dsShape.GetCellStringValue(DsCellNames.Part.SubSystem).Trim
       Dim blnImplied As Boolean = False
       If strSystem = "" Then strSystem = strPageSystem
-      If strSystem = "" Then strSystem = FileTitle(visPage.Document.Name) : blnImplied = True
+      If strSystem = "" Then strSystem = SwFile.FileSpecFilePrefix(visPage.Document.Name) : blnImplied = True
       If Not dictSystems.ContainsKey(strSystem & vbTab) Then dictSystems(strSystem & vbTab) = blnImplied
       If strSubSystem <> "" Then dictSystems(strSystem & vbTab & strSubSystem) = blnImplied
       listParts.Add(New Object() {dsShape, intPageID, strSystem & vbTab & strSubSystem})
