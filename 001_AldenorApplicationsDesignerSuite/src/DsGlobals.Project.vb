@@ -40,9 +40,7 @@ Partial Public Class DsGlobals
         ''' </summary>
         Public ReadOnly Property ProjectRootPath() As String
             Get
-                Dim intSlash As Integer = mvarDs2FileFullPath.Replace("/", "\").LastIndexOf("\"c)
-                If intSlash < 0 Then Return ""
-                Return mvarDs2FileFullPath.Substring(0, intSlash)
+                Return Aldenor.IO.SwFile.FileSpecPath(mvarDs2FileFullPath, False)
             End Get
         End Property
 
