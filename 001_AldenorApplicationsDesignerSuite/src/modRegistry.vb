@@ -25,7 +25,6 @@ Module modRegistry
         ' Creates the key if it is missing, through the runtime's own registry.
         Try
             r = ERROR_SUCCESS
-            lngResult = lngKeyHandle
             Using objKey As Microsoft.Win32.RegistryKey = IIf(lngHive = HKEY_CURRENT_USER, Microsoft.Win32.Registry.CurrentUser, Microsoft.Win32.Registry.LocalMachine).CreateSubKey(strKeyPath)
                 objKey.SetValue(strEntry, strValue, Microsoft.Win32.RegistryValueKind.String)
             End Using
