@@ -40,15 +40,7 @@ Public Class PartPropsDb
             "CREATE TABLE IF NOT EXISTS tblSystemLibraryPropertyValues (CategoryID INTEGER, PropertyID INTEGER, PropertyValue TEXT COLLATE NOCASE, " & _
                 "PropertyValueDisplayText TEXT COLLATE NOCASE, PropertyValueDisplayOrder INTEGER)"}
         Dim strError As String = ""
-        ' An empty file is an empty database to the data layer.
-        If Not System.IO.File.Exists(mvarFileName) Then
-            Try
-                System.IO.File.WriteAllBytes(mvarFileName, New Byte() {})
-            Catch ex As Exception
-                Return ex.Message
-            End Try
-        End If
-        Dim conn As New SwDbConnection(mvarFileName)
+        Dim conn As New SwDbConnection(mvarFileName) With {.CreateIfMissing = True}
         Dim cmd As SwDbCommand = conn.Open(strError)
         If cmd Is Nothing Then Return strError
         For Each strSql As String In astrTables
