@@ -17,8 +17,7 @@ Public Class DsUcPanelDeviceForm
     txtBomTag.Text = mdsShape.GetCellStringValue(DsCellNames.Part.BomTag)
     cbxSystem.Text = mdsShape.GetCellStringValue(DsCellNames.Part.System)
     txtPanelName.Text = mdsShape.GetCellStringValue(PanelNameCellName)
-    Dim strShowOnBom As String = mdsShape.GetCellStringValue(DsCellNames.Part.ShowOnBom).Trim.ToUpper
-    chkShowOnBom.Checked = Not (strShowOnBom = "0" OrElse strShowOnBom = "FALSE" OrElse strShowOnBom = "NO")
+    chkShowOnBom.Checked = mdsShape.IsShownOnBom()
   End Sub
 
   Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

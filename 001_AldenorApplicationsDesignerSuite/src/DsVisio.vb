@@ -88,6 +88,12 @@ Public Class DsShape
     Return mvarShape.Cells(strCellName).ResultStr("")
   End Function
 
+  ' A part is on the bill of materials unless its Prop.ShowOnBom says 0, FALSE or NO.
+  Public Function IsShownOnBom() As Boolean
+    Dim strShowOnBom As String = GetCellStringValue(DsCellNames.Part.ShowOnBom).Trim.ToUpper
+    Return Not (strShowOnBom = "0" OrElse strShowOnBom = "FALSE" OrElse strShowOnBom = "NO")
+  End Function
+
   Public Function GetCellIntegerValue(ByVal strCellName As String) As Integer
     Dim intValue As Integer
     Integer.TryParse(GetCellStringValue(strCellName).Trim, intValue)

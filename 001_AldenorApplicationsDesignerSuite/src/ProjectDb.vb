@@ -655,7 +655,6 @@ Public Class ProjectDb
   ''' <summary>Adds one part row {shape, page ID, system key} and the device points its shape carries.</summary>
   Private Sub SavePart(ByVal intFileID As Integer, ByVal aobjPart As Object(), ByVal dictSystemIDs As Dictionary(Of String, Integer))
     Dim dsShape As DsShape = CType(aobjPart(0), DsShape)
-    Dim strShowOnBom As String = dsShape.GetCellStringValue(DsCellNames.Part.ShowOnBom).Trim.ToUpper
     Dim strPoint As String = DsCellNames.Part.PointPrefix
     ExecuteOrThrow("INSERT INTO VsdParts (VsdFileID, VsdPageID, VsdSystemID, ShapeID, BomTag, PartNumber, Description, Mfg, Vendor, " & _
       "ValvePipingDetail, ShowOnBom, IsDevice) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", _
@@ -663,7 +662,7 @@ Public Class ProjectDb
       dsShape.GetCellStringValue(DsCellNames.Part.BomTag), dsShape.GetCellStringValue(DsCellNames.Part.PartNumber).Trim, _
       dsShape.GetCellStringValue(DsCellNames.Part.Description), dsShape.GetCellStringValue(DsCellNames.Part.Mfg), _
       dsShape.GetCellStringValue(DsCellNames.Part.Vendor), dsShape.GetCellStringValue(DsCellNames.Part.ValvePipingDetail), _
-      Not (strShowOnBom = "0" OrElse strShowOnBom = "FALSE" OrElse strShowOnBom = "NO"), dsShape.CellExists(strPoint & "Name1"))
+      dsShape.IsShownOnBom(), dsShape.CellExists(strPoint & "Name1"))
     Dim intPartID As Integer = LastInsertID()
     Dim intIndex As Integer = 1
     While dsShape.CellExists(strPoint & "Name" & intIndex.ToString)

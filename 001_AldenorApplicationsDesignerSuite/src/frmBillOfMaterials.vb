@@ -19,8 +19,7 @@ Public Class frmBillOfMaterials
     grpReport.Visible = False
     txtBomTag.Text = mdsShape.GetCellStringValue(DsCellNames.Part.BomTag)
     txtDescription.Text = mdsShape.GetCellStringValue(DsCellNames.Part.Description)
-    Dim strShowOnBom As String = mdsShape.GetCellStringValue(DsCellNames.Part.ShowOnBom).Trim.ToUpper
-    chkShowOnBom.Checked = Not (strShowOnBom = "0" OrElse strShowOnBom = "FALSE" OrElse strShowOnBom = "NO")
+    chkShowOnBom.Checked = mdsShape.IsShownOnBom()
     Return String.Empty
   End Function
 
