@@ -1,8 +1,9 @@
 ''' <summary>
-''' Tags of the main toolbar buttons that only work while a project is open.
+''' Tags of the main toolbar buttons that only work while a project is open: Show Preview, Show All
+''' Files and Start Reporting Engine.
 ''' </summary>
 Public Enum DsImageIndexes
-    NewFolder = 20
-    ProjectSetup = 21
-    Find = 22
+    NewFolder = frmProjectExplorer.ToolbarButtonTags.ShowPreview
+    ProjectSetup = frmProjectExplorer.ToolbarButtonTags.ShowAllFiles
+    Find = frmProjectExplorer.ToolbarButtonTags.ReportingEngine
 End Enum

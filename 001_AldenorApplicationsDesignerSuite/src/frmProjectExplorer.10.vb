@@ -598,7 +598,7 @@ RenameNonSubFolderXIT:
 
                 'Start Watching the new directory
                 FileWatcher = New System.IO.FileSystemWatcher
-                FileWatcher.Path = strFolderName
+                FileWatcher.Path = strFolderName.Replace("\"c, System.IO.Path.DirectorySeparatorChar)
                 FileWatcher.NotifyFilter = _
                     System.IO.NotifyFilters.LastWrite Or _
                     System.IO.NotifyFilters.LastAccess Or _

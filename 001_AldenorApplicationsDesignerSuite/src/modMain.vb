@@ -247,15 +247,7 @@ Module modMain
 
 		' OnApplicationExit below runs only if Run returns or its exception is caught. An uncaught
 		' exception in the untrapped branch skips the registry restore.
-		If gDsGlobals.Application.TrapExceptions Then
-			Try
-				Application.Run(objForm)
-			Catch ex
-				HandleException(ex)
-			End Try
-		Else
-			Application.Run(objForm)
-		End If
+		RunMainWindow(objForm)
 
 		If DisplayStartupMarkers Then
 			MsgBox("M")
@@ -345,6 +337,21 @@ Module modMain
 			UnzipDs2005Mdb = ex.Message
 		End Try
 	End Function
+
+	' Runs the main window. With TrapExceptions, what it throws, in its message loop's handlers too,
+	' goes to HandleException.
+	Friend Sub RunMainWindow(ByVal objForm As Form)
+		If gDsGlobals.Application.TrapExceptions Then
+			AddHandler Application.ThreadException, Sub(sender, e) HandleException(e.Exception)
+			Try
+				Application.Run(objForm)
+			Catch ex As Exception
+				HandleException(ex)
+			End Try
+		Else
+			Application.Run(objForm)
+		End If
+	End Sub
 
 	Public Sub HandleException(ByVal ex As Exception)
 

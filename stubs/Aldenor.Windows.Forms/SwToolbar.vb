@@ -27,13 +27,10 @@ Namespace Aldenor.Windows.Forms
             Return btn
         End Function
 
-        ' Finds the button by its Tag; a value of another type than the Tags is taken as the button's image index.
-        Public Shared Function GetButton(ByVal tbr As ToolBar, ByVal objTagOrImageIndex As Object) As ToolBarButton
+        ' Finds the button whose Tag has the value given, as an enum of any type or an integer.
+        Public Shared Function GetButton(ByVal tbr As ToolBar, ByVal objTag As Object) As ToolBarButton
             For Each btn As ToolBarButton In tbr.Buttons
-                If btn.Tag IsNot Nothing AndAlso btn.Tag.Equals(objTagOrImageIndex) Then Return btn
-            Next
-            For Each btn As ToolBarButton In tbr.Buttons
-                If btn.Style <> ToolBarButtonStyle.Separator AndAlso btn.ImageIndex = CInt(objTagOrImageIndex) Then Return btn
+                If btn.Tag IsNot Nothing AndAlso CLng(btn.Tag) = CLng(objTag) Then Return btn
             Next
             ' A button this toolbar does not have: a detached one, so enabling it changes nothing on screen.
             Return New ToolBarButton

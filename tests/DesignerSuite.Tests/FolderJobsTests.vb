@@ -143,8 +143,27 @@ Public Class FolderJobsTests
         frm.Close()
     End Sub
 
+    ' A toolbar button as the user finds it, by its tooltip.
+    Private Shared Function Button(ByVal frm As frmProjectExplorer, ByVal strToolTip As String) As ToolBarButton
+        Return frm.tbrToolbar.Buttons.Cast(Of ToolBarButton).Single(Function(btn) btn.ToolTipText = strToolTip)
+    End Function
+
+    ' A click on a toolbar button: a toggle flips, then the toolbar raises ButtonClick.
+    Private Shared Sub Click(ByVal frm As frmProjectExplorer, ByVal btn As ToolBarButton)
+        If btn.Style = ToolBarButtonStyle.ToggleButton Then btn.Pushed = Not btn.Pushed
+        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tbrToolbar, New Object() {New ToolBarButtonClickEventArgs(btn)})
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub WaitFor(ByVal fnDone As Func(Of Boolean))
+        Dim dtEnd As Date = Now.AddSeconds(5)
+        Do While Not fnDone() AndAlso Now < dtEnd
+            Application.DoEvents()
+        Loop
+    End Sub
+
     <Fact>
-    Public Sub J24_FolderListFollowsTheTypeFilterAllFilesAndPreviewsTheDrawing()
+    Public Sub J24_FolderListFollowsTheTypeFilterAllFilesTheDiskAndPreviewsTheDrawing()
         Dim frm As frmProjectExplorer = OpenOn("J24", "Submittals")
         File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Plan.vsd"))
         File.WriteAllText(Path.Combine(Root(), "01Drawings", "Notes.txt"), "")
@@ -154,12 +173,36 @@ Public Class FolderJobsTests
         Popup(frm.mnuView)
         frm.mnuViewAllFiles.PerformClick()
         Assert.Equal(2, frm.lvFileList.Items.Count)
+        Assert.True(Button(frm, "Show All Files").Pushed)
+        Click(frm, Button(frm, "Show All Files"))
+        Assert.Equal(1, frm.lvFileList.Items.Count)
+        Assert.False(frm.mnuViewAllFiles.Checked)
+        File.Copy(Path.Combine(Root(), "01Drawings", "Plan.vsd"), Path.Combine(Root(), "01Drawings", "Riser.vsd"))
+        WaitFor(Function() frm.lvFileList.Items.Count = 2)
+        Assert.Equal(New String() {"Plan.vsd", "Riser.vsd"}, frm.lvFileList.Items.Cast(Of ListViewItem).Select(Function(lvi) lvi.Text))
         frm.lvFileList.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = "Plan.vsd").Selected = True
-        Dim dtEnd As Date = Now.AddSeconds(5)
-        Do While (frm.msVisioViewer Is Nothing OrElse Not frm.msVisioViewer.Visible) AndAlso Now < dtEnd
-            Application.DoEvents()
-        Loop
+        WaitFor(Function() frm.msVisioViewer IsNot Nothing AndAlso frm.msVisioViewer.Visible)
         Assert.Equal(Root() & "\01Drawings\Plan.vsd", frm.msVisioViewer.SRC)
+        Click(frm, Button(frm, "Show Preview"))
+        Assert.False(frm.msVisioViewer.Visible Or frm.mnuViewFilePreview.Checked)
+        frm.mnuViewFilePreview.PerformClick()
+        Assert.True(frm.msVisioViewer.Visible And Button(frm, "Show Preview").Pushed)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub J24_ToolbarTogglesAndReportingEngineWorkWhileAProjectIsOpen()
+        Dim frm As frmProjectExplorer = OpenOn("J24Toolbar", "Drawings")
+        Dim strTips() As String = {"Show Preview", "Show All Files", "Start Reporting Engine"}
+        Assert.All(strTips, Sub(strTip) Assert.True(Button(frm, strTip).Enabled))
+        Dim blnShown As Boolean
+        WhileShown(Of frmDsreReporting)(Sub(frmReports)
+                                            blnShown = True
+                                            frmReports.Close()
+                                        End Sub, Sub() Click(frm, Button(frm, "Start Reporting Engine")))
+        Assert.True(blnShown)
+        frm.mnuFileCloseProject.PerformClick()
+        Assert.All(strTips, Sub(strTip) Assert.False(Button(frm, strTip).Enabled))
         frm.Close()
     End Sub
 

@@ -178,22 +178,25 @@ Public Class StartJobsTests
         End Try
     End Sub
 
+    ' J9: what a handler throws while the main window runs is written to Core Dump.txt and shown.
     <Fact>
     Public Sub J9_CrashReportIsWrittenAndShown()
         StartBehindLicence()
+        Dim frm As New frmProjectExplorer
+        Dim blnThrown As Boolean
+        AddHandler frm.Paint, Sub()
+                                  If blnThrown Then Exit Sub
+                                  blnThrown = True
+                                  Throw New InvalidOperationException("Pump curve missing")
+                              End Sub
         Dim strReport As String = ""
-        Try
-            Throw New InvalidOperationException("Pump curve missing")
-        Catch ex As InvalidOperationException
-            WhileShown(Of frmApplicationException)(Sub(frm)
-                                                       strReport = frm.txtCoreDump.Text
-                                                       frm.btnClose.PerformClick()
-                                                   End Sub, Sub() HandleException(ex))
-        End Try
-        Application.DoEvents()
+        WhileShown(Of frmApplicationException)(Sub(frmReport)
+                                                   strReport = frmReport.txtCoreDump.Text
+                                                   frmReport.btnClose.PerformClick()
+                                               End Sub, Sub() RunMainWindow(frm))
         Dim strDump As String = File.ReadAllText(AppPath() & "Core Dump.txt")
         Assert.Contains("Pump curve missing", strDump)
-        Assert.Contains("J9_CrashReportIsWrittenAndShown", strDump)
+        Assert.Contains("StartJobsTests", strDump)
         Assert.Equal(strDump, strReport)
         File.Delete(AppPath() & "Core Dump.txt")
     End Sub
