@@ -180,7 +180,7 @@ Partial Public Class frmDatabaseValidation
         If optValidatePdfsValveParts.Checked Then
             strSqlRoot = "SELECT Parts.MfgPartNumber, PdfSubmittal, PdfInstall, PdfOther FROM Parts_Actuators LEFT JOIN Parts ON Parts_Actuators.MfgPartNumber = Parts.MfgPartNumber "
 
-            If strDatabaseName <> String.Empty Then strSqlRoot = strSqlRoot & " WHERE DatabaseName = " & SwString.StrSql(strDatabaseName)
+            If strDatabaseName <> String.Empty Then strSqlRoot = strSqlRoot & " WHERE Parts_Actuators.DatabaseName = " & SwString.StrSql(strDatabaseName)
 
             strSqlRoot = strSqlRoot & " ORDER BY Parts_Actuators.MfgPartNumber"
             dt = cmd.ExecuteDataTable(strSqlRoot, "Parts", strSql)
@@ -189,7 +189,7 @@ Partial Public Class frmDatabaseValidation
 
             strSqlRoot = "SELECT Parts.MfgPartNumber, PdfSubmittal, PdfInstall, PdfOther FROM Parts_ValveBodies LEFT JOIN Parts ON Parts_ValveBodies.MfgPartNumber = Parts.MfgPartNumber "
 
-            If strDatabaseName <> String.Empty Then strSqlRoot = strSqlRoot & " WHERE DatabaseName = " & SwString.StrSql(strDatabaseName)
+            If strDatabaseName <> String.Empty Then strSqlRoot = strSqlRoot & " WHERE Parts_ValveBodies.DatabaseName = " & SwString.StrSql(strDatabaseName)
 
             strSqlRoot = strSqlRoot & "ORDER BY Parts_ValveBodies.MfgPartNumber"
             dt = cmd.ExecuteDataTable(strSqlRoot, "Parts", strSql)
@@ -198,7 +198,7 @@ Partial Public Class frmDatabaseValidation
 
             strSqlRoot = "SELECT Parts.MfgPartNumber, PdfSubmittal, PdfInstall, PdfOther FROM Parts_ValveAssemblies LEFT JOIN Parts ON Parts_ValveAssemblies.MfgPartNumber = Parts.MfgPartNumber "
 
-            If strDatabaseName <> String.Empty Then strSqlRoot = strSqlRoot & " WHERE DatabaseName = " & SwString.StrSql(strDatabaseName)
+            If strDatabaseName <> String.Empty Then strSqlRoot = strSqlRoot & " WHERE Parts_ValveAssemblies.DatabaseName = " & SwString.StrSql(strDatabaseName)
 
             strSqlRoot = strSqlRoot & "ORDER BY Parts_ValveAssemblies.MfgPartNumber"
             dt = cmd.ExecuteDataTable(strSqlRoot, "Parts", strSql)

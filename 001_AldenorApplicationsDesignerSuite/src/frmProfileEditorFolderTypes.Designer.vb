@@ -38,6 +38,7 @@ Partial Class frmProfileEditorFolderTypes
         '
         'btnClose
         '
+        Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnClose.Location = New System.Drawing.Point(348, 272)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.TabIndex = 0

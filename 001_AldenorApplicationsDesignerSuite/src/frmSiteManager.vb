@@ -374,6 +374,8 @@ BeforeDelete(CType(e.SelectedNode, SiteManagerTreeNode))
 End Sub
 
 Private Sub txtTypicalOf_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTypicalOf.Validated
+' A disabled box (an area selected) holds no value to take; Mono validates it on close too.
+If Not txtTypicalOf.Enabled Then Exit Sub
 Dim tnSelected As SiteManagerTreeNode = TreeViewSelectedNode()
 ' The wrapper accepts positive integers only, and MaxLength 5 keeps the value at or
 ' below 99999, so CInt fits.

@@ -450,10 +450,10 @@ Module modProjectFunctions
 							Dim strFileDestFolderFile As String
 							For Each drFile In dtProfileFiles.Rows
 								strFileSrcFolderFile = GetStringValue(drFile, "FileName", "", "")
-								' The profile stores a full source path, and only its file name is
-								' kept for the copy.
+								' The profile stores a full source path (the shipped profiles one from the
+								' application folder), and only its file name is kept for the copy.
 								strFileDestFolderFile = strFolderPath & "\" & FileSpecFileName(strFileSrcFolderFile)
-								strErr = FileCopy(strFileSrcFolderFile, strFileDestFolderFile, True)
+								strErr = FileCopy(Path.Combine(ApplicationPathWithTrailingSlash(), strFileSrcFolderFile), strFileDestFolderFile, True)
 								If strErr <> "" Then
 									strErr = ""
 								End If

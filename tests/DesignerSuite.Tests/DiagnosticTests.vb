@@ -154,6 +154,10 @@ Public Class DiagnosticTests
         Assert.Contains("F-27292.PDF,2,1,0,0,0," & Path.Combine(strPdfFolder, "F-27292.pdf"), strPdfReport)
         Assert.Contains("F-26642-I.PDF,1,0,1,0,1,", strPdfReport)
         Assert.Equal({"F-27292.PDF," & Date.Today.ToShortDateString()}, File.ReadAllLines("C:/Temp/PDF Manifest.csv"))
+        frm.optValidatePdfsValveParts.Checked = True
+        frm.cbxPdfValidateDatabaseName.SelectedItem = "BELIMO"
+        frm.btnValidatePartPdfs.PerformClick()
+        Assert.Equal({"B215-S.PDF", "LF24-SR-O.PDF"}, File.ReadAllLines("C:/Temp/PDF Validation.csv").Skip(1).Select(Function(strLine) strLine.Split(","c)(0)).OrderBy(Function(strPdf) strPdf))
         Assert.Equal({"Assembly, Assembly Obsolete, Body, Body Obsolete, Actuator, Actuator Obsolete", "VF-7213-418-4-04,0,VB-7213-0-4-04,0,MA-418,1"}, File.ReadAllLines("C:/Temp/Valve Pre-Obsolete Report.csv"))
         Assert.DoesNotContain(mlstMessages, Function(s) s.StartsWith("Error"))
     End Sub

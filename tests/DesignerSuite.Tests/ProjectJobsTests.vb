@@ -24,6 +24,16 @@ Public Class ProjectJobsTests
         Assert.Equal("Designer Suite 2005 - Alpha", frm.Text)
         Assert.Equal("Alpha", frm.tvProjectTree.Nodes(0).Text)
         Assert.Equal("City Hall", gDsGlobals.Project.ProjectOwner)
+        ' The second New Project of the session, with the current folder moved by open and close,
+        ' still gets the profile's files.
+        WhileShown(Of frmProjectProperties)(Sub(frmProps) frmProps.btnOk.PerformClick(),
+                                             Sub()
+                                                 Using New FileDialogAnswer(Path.Combine(strFolder, "Beta.ds2"))
+                                                     frm.mnuFileNewProject.PerformClick()
+                                                 End Using
+                                             End Sub)
+        Assert.True(File.Exists(Path.Combine(strFolder, "Beta", "02Schedules", "BlankExcel.xls")))
+        Assert.True(File.Exists(Path.Combine(strFolder, "Beta", "03Documents", "BlankWord.doc")))
         frm.Close()
     End Sub
 
@@ -112,6 +122,8 @@ Public Class ProjectJobsTests
                                             Using New FileDialogAnswer(strProfile, strDs2)
                                                 frmEditor.mnuFileImportFromProject.PerformClick()
                                             End Using
+                                            WhileShown(Of frmProfileEditorFolderTypes)(Sub(dlg) dlg.btnClose.PerformClick(), Sub() frmEditor.mnuEditFolderTypes.PerformClick())
+                                            lstTexts.Add("Enabled: " & frmEditor.Enabled)
                                             Using New MessageBoxAnswer("Yes")
                                                 frmEditor.mnuFileClose.PerformClick()
                                             End Using
@@ -122,7 +134,8 @@ Public Class ProjectJobsTests
                                             frmEditor.Close()
                                         End Sub, Sub() frm.mnuFileProfileEditor.PerformClick())
         frm.Close()
-        Assert.StartsWith("You cannot edit the Default Profile.", lstTexts.Single())
+        Assert.Equal("Enabled: True", lstTexts(0))
+        Assert.StartsWith("You cannot edit the Default Profile.", lstTexts(1))
         Dim strError As String = ""
         Dim dt As DataTable = New Aldenor.Data.SwDbConnection(strProfile).ExecuteDataTable("SELECT FolderTypeCode, FolderName FROM ProfileFolders ORDER BY PNID", "F", strError)
         Assert.Equal(New String() {"00J15", "01Drawings", "01Mechanical", "02Schedules", "03Documents", "04Submittals"}, dt.Rows.Cast(Of DataRow).Select(Function(dr) dr(0) & dr(1)).ToArray())

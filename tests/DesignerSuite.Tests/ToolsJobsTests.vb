@@ -84,6 +84,8 @@ Public Class ToolsJobsTests
         Dim frm As frmProjectExplorer = OpenProject("J29")
         Popup(frm.mnuTools)
         Assert.True(frm.mnuToolsSiteManager.Enabled)
+        ' Cancel before any system is selected leaves the empty Typical Of box alone.
+        WhileShown(Of frmSiteManager)(Sub(dlg) dlg.btnCancel.PerformClick(), Sub() frm.mnuToolsSiteManager.PerformClick())
         Dim astrShown() As String = Nothing
         WhileShown(Of frmSiteManager)(
             Sub(dlg)
