@@ -15,6 +15,7 @@ Namespace Aldenor.Data
         ''' <summary>Turns a path as the code spells it (backslashes, any case) into one this machine opens.</summary>
         Friend Shared Function LocalPath(ByVal strPath As String) As String
             If Path.DirectorySeparatorChar = "\"c OrElse strPath Is Nothing Then Return strPath
+            strPath = Aldenor.IO.SwFile.NativePath(strPath)
             ' Each part is matched to the name on disk, exactly or else without regard to case, as on Windows.
             Dim strFound As String = If(strPath.StartsWith("/") OrElse strPath.StartsWith("\"), "/", "")
             For Each strPart As String In strPath.Replace("\"c, "/"c).Split("/"c)

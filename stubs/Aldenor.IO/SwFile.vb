@@ -49,9 +49,11 @@ Namespace Aldenor.IO
             Return strSpec.LastIndexOfAny(New Char() {"\"c, "/"c})
         End Function
 
-        ' The path as this system's file calls take it.
+        ' The path as this system's file calls take it; off Windows a drive-letter path (C:\Temp\x.csv) is
+        ' taken under the application folder (<app>/C:/Temp/x.csv), whatever the current folder.
         Friend Shared Function NativePath(ByVal strSpec As String) As String
             If strSpec Is Nothing Then Return Nothing
+            If strSpec Like "[A-Za-z]:[\/]*" AndAlso System.IO.Path.DirectorySeparatorChar = "/"c Then strSpec = ApplicationPath(1) & strSpec
             Return strSpec.Replace("\"c, System.IO.Path.DirectorySeparatorChar)
         End Function
 

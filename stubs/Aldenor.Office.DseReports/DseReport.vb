@@ -297,7 +297,7 @@ Namespace Aldenor.Office.DseReports
 
         ' Beside the template, named after it and the time.
         Private Function NewReportFileName() As String
-            Dim strTemplate As String = System.IO.Path.GetFullPath(TemplateFileName.Replace("\"c, "/"c))
+            Dim strTemplate As String = System.IO.Path.GetFullPath(Aldenor.IO.SwFile.NativePath(TemplateFileName))
             Dim strBase As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(strTemplate), _
                 System.IO.Path.GetFileNameWithoutExtension(strTemplate) & " " & Now.ToString("yyyy-MM-dd HH-mm-ss"))
             Dim strFile As String = strBase & ".xls"

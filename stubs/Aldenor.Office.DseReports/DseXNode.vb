@@ -32,7 +32,7 @@ Namespace Aldenor.Office.DseReports
         Public Shared Function LoadFromXmlFile(ByVal strFileName As String, ByRef strErrMsg As String) As DseXNode
             strErrMsg = ""
             Try
-                Return FromXml(File.ReadAllText(strFileName.Replace("\"c, "/"c)))
+                Return FromXml(File.ReadAllText(Aldenor.IO.SwFile.NativePath(strFileName)))
             Catch ex As Exception
                 strErrMsg = ex.Message
                 Return Nothing
@@ -43,7 +43,7 @@ Namespace Aldenor.Office.DseReports
         Public Function WriteToXmlFile(ByVal strFileName As String) As String
             Try
                 Dim xDoc As New XDocument(ToXElement())
-                xDoc.Save(strFileName.Replace("\"c, "/"c))
+                xDoc.Save(Aldenor.IO.SwFile.NativePath(strFileName))
                 Return ""
             Catch ex As Exception
                 Return ex.Message

@@ -31,7 +31,7 @@ Namespace Aldenor.Office
             ' Writes the text to strCsvFullPath and opens that file as a workbook.
             Public Shared Function OpenCsvFromString(ByVal strCsvText As String, ByVal strCsvFullPath As String, ByRef strError As String) As Excel.Workbook
                 Try
-                    File.WriteAllText(strCsvFullPath.Replace("\"c, "/"c), strCsvText)
+                    File.WriteAllText(Aldenor.IO.SwFile.NativePath(strCsvFullPath), strCsvText)
                 Catch ex As Exception
                     strError = "Unable to write '" & strCsvFullPath & "': " & ex.Message
                     Return Nothing
@@ -76,9 +76,9 @@ Namespace Aldenor.Office
             ' Saves under a new name; an existing file is replaced only when blnOverwrite.
             Public Shared Function SaveAs(ByVal wb As Excel.Workbook, ByVal strFileName As String, ByVal blnOverwrite As Boolean) As String
                 Try
-                    If File.Exists(strFileName.Replace("\"c, "/"c)) Then
+                    If File.Exists(Aldenor.IO.SwFile.NativePath(strFileName)) Then
                         If Not blnOverwrite Then Return "The file '" & strFileName & "' already exists."
-                        File.Delete(strFileName.Replace("\"c, "/"c))
+                        File.Delete(Aldenor.IO.SwFile.NativePath(strFileName))
                     End If
                     wb.SaveAs(strFileName)
                     Return ""

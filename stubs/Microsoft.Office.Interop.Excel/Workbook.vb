@@ -106,7 +106,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Friend Sub LoadFromFile(ByVal strFile As String)
-            strFile = System.IO.Path.GetFullPath(strFile.Replace("\"c, "/"c))
+            strFile = System.IO.Path.GetFullPath(Aldenor.IO.SwFile.NativePath(strFile))
             If Not File.Exists(strFile) Then Throw New FileNotFoundException("'" & strFile & "' could not be found.", strFile)
             mobjSheets.Clear()
             If System.IO.Path.GetExtension(strFile).ToLower = ".csv" Then
@@ -154,7 +154,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         Private Sub WriteToFile(ByVal strFile As String)
-            strFile = System.IO.Path.GetFullPath(strFile.Replace("\"c, "/"c))
+            strFile = System.IO.Path.GetFullPath(Aldenor.IO.SwFile.NativePath(strFile))
             If System.IO.Path.GetExtension(strFile).ToLower = ".csv" Then
                 File.WriteAllText(strFile, ActiveSheet.ToCsv())
             Else

@@ -9,7 +9,8 @@ Imports Visio = Microsoft.Office.Interop.Visio
 ' Tools > Diagnostic (J45-J58) and Help > About (J59), run as a user runs them: the main window
 ' behind the licence (set by the test's own call) with [misc] DeveloperMode=True, the menu item's
 ' handler, then the buttons of the form it opens. The reports go to the code's own paths; C:\Temp\
-' is the folder C:/Temp under the current directory, which is the application folder as in Main.
+' is the folder C:/Temp under the application folder (made here as the build makes it in the program's
+' output folder), which is the current folder until a project is opened.
 Public Class DiagnosticTests
     Implements IDisposable
 
@@ -369,23 +370,24 @@ Public Class DiagnosticTests
         Assert.Contains("2 statement(s) run, 1 failed.", frm.txtResults.Text)
     End Sub
 
-    ' J50: Valve Description Update Reports writes old and generated descriptions to three CSVs; a
-    ' parts database that is not there gives its error and no file.
+    ' J50: Valve Description Update Reports writes old and generated descriptions to three CSVs, under
+    ' the application folder though the open project moved the current folder; a parts database that
+    ' is not there gives its error and no file.
     <Fact>
     Public Sub J50_ValveDescriptionUpdateReports()
-        Dim frmMain As frmProjectExplorer = MainWindow()
-        File.Delete("C:/Temp/Valve Body Descriptions.csv")
+        Dim frmMain As frmProjectExplorer = MainWindow(ProjectWithOneController())
+        File.Delete(AppPath() & "C:/Temp/Valve Body Descriptions.csv")
         gDsGlobals.Application.PartsDatabasePath = AppPath() & "Db\NoSuch.mdb"
         frmMain.mnuToolsDescriptionUpdateReport.PerformClick()
         Assert.Contains("NoSuch.mdb", mlstMessages.Last())
-        Assert.False(File.Exists("C:/Temp/Valve Body Descriptions.csv"))
+        Assert.False(File.Exists(AppPath() & "C:/Temp/Valve Body Descriptions.csv"))
 
         gDsGlobals.Application.PartsDatabasePath = AppPath() & "Db\Parts.mdb"
         frmMain.mnuToolsDescriptionUpdateReport.PerformClick()
         Assert.Equal("File written to C:\Temp\Valve Assemblies Descriptions.csv", mlstMessages.Last())
-        Assert.Contains("VB-7213-0-4-04, Valve body  3/4 in.  2-way  NPT  Cv 4.0, 3/4"" VALVE CV=4, 3/4"" 2W STR SCREWED GLOB VALVE BODY CV=4, 3/4"" 2W STR GLOB CV=4", File.ReadAllText("C:/Temp/Valve Body Descriptions.csv"))
-        Assert.Contains("LF24-SR, Actuator  modulating  2-10 V  spring return, ACT 24V MOD SR, DURADRIVE LINEAR ACTUATOR MOD SR 2-10#, DURADRIVE ACT MOD SR 2-10#", File.ReadAllText("C:/Temp/Valve Actuator Descriptions.csv"))
-        Assert.Contains("B215+LF24-SR, Valve assembly  1/2 in. with LF24-SR, 1/2"" W/LF24-SR CV=4.7, 1/2"" 2W STR BALL CV=4.7 W/ DURADRIVE ACT MOD SR 2-10#, 1/2"" W/LF24-SR CV=4.7", File.ReadAllText("C:/Temp/Valve Assemblies Descriptions.csv"))
+        Assert.Contains("VB-7213-0-4-04, Valve body  3/4 in.  2-way  NPT  Cv 4.0, 3/4"" VALVE CV=4, 3/4"" 2W STR SCREWED GLOB VALVE BODY CV=4, 3/4"" 2W STR GLOB CV=4", File.ReadAllText(AppPath() & "C:/Temp/Valve Body Descriptions.csv"))
+        Assert.Contains("LF24-SR, Actuator  modulating  2-10 V  spring return, ACT 24V MOD SR, DURADRIVE LINEAR ACTUATOR MOD SR 2-10#, DURADRIVE ACT MOD SR 2-10#", File.ReadAllText(AppPath() & "C:/Temp/Valve Actuator Descriptions.csv"))
+        Assert.Contains("B215+LF24-SR, Valve assembly  1/2 in. with LF24-SR, 1/2"" W/LF24-SR CV=4.7, 1/2"" 2W STR BALL CV=4.7 W/ DURADRIVE ACT MOD SR 2-10#, 1/2"" W/LF24-SR CV=4.7", File.ReadAllText(AppPath() & "C:/Temp/Valve Assemblies Descriptions.csv"))
     End Sub
 
     ' A project made from the Default Profile with one drawing: a controller with two points, the

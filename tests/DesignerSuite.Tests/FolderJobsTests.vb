@@ -192,17 +192,22 @@ Public Class FolderJobsTests
         frm.Close()
     End Sub
 
+    ' The shipped System Library (App\Library\) offers its systems by title; the Pumps category's is copied.
     <Fact>
     Public Sub J19_InsertStandardSystemCopiesTheLibraryDrawing()
         Dim frm As frmProjectExplorer = OpenOn("J19", "Drawings")
-        gDsGlobals.Application.LibraryPath = NewFolder("J19Library")
-        File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(gDsGlobals.Application.LibraryPath, "AHU.vsd"))
+        Dim lstTitles As New List(Of String)
         WhileShown(Of frmLibrarySystemSelect)(Sub(frmSelect)
+                                                  lstTitles.AddRange(frmSelect.lvSystems.Items.Cast(Of ListViewItem).Select(Function(lvi) lvi.Text))
+                                                  frmSelect.cbxCategory.SelectedIndex = 2
+                                                  lstTitles.Add(frmSelect.lvSystems.Items.Cast(Of ListViewItem).Single().Text)
                                                   frmSelect.lvSystems.Items(0).Selected = True
                                                   frmSelect.btnOK.PerformClick()
                                               End Sub, Sub() frm.mnuFolderInsertStandardSystem.PerformClick())
-        Assert.True(File.Exists(Path.Combine(Root(), "01Drawings", "AHU.vsd")))
-        Assert.Equal("AHU.vsd", frm.lvFileList.Items(0).Text)
+        Assert.Superset(New HashSet(Of String)({"Air Handler, Supply and Return Fans, Hot Water Heating", "Air Handler, Supply Fan, Electric Heating", "Pump, Large"}), New HashSet(Of String)(lstTitles))
+        Assert.Equal("Pump, Large", lstTitles.Last())
+        Assert.Equal(File.ReadAllBytes(AppPath() & "Library/Pump.vsd"), File.ReadAllBytes(Path.Combine(Root(), "01Drawings", "Pump.vsd")))
+        Assert.Equal("Pump.vsd", frm.lvFileList.Items(0).Text)
         frm.Close()
     End Sub
 
@@ -224,10 +229,11 @@ Public Class FolderJobsTests
         frm.Close()
     End Sub
 
+    ' The save dialog opens in the shipped App\Library\, so the name alone saves there.
     <Fact>
     Public Sub J27_SendToLibraryAsksForTheCategoryFirstThenCopiesTheDrawing()
         Dim frm As frmProjectExplorer = OpenOn("J27", "Schedules")
-        Dim strLibrary As String = NewFolder("J27Library")
+        Dim strLibrary As String = AppPath() & "Library"
         File.Copy(gDsGlobals.Application.GetTemplateFileName("BlankDrawing", False), Path.Combine(Root(), "01Drawings", "Boiler.vsd"))
         SelectFolder(frm, "Drawings")
         frm.lvFileList.Items(0).Selected = True
@@ -242,13 +248,14 @@ Public Class FolderJobsTests
                                                  frmProps.btnOK.PerformClick()
                                              End Sub,
                                              Sub()
-                                                 Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(Path.Combine(strLibrary, "Boiler.vsd"))
+                                                 Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer("Boiler.vsd")
                                                      frm.mnuFileListSendToLibrary.PerformClick()
                                                      lstTexts.AddRange(objAnswer.Texts)
                                                  End Using
                                              End Sub)
         Assert.Equal(New String() {"Please choose the system's category before sending it to the library.", "System 'Boiler.vsd' copied into Library"}, lstTexts.ToArray())
         Assert.Equal(File.ReadAllBytes(Path.Combine(Root(), "01Drawings", "Boiler.vsd")), File.ReadAllBytes(Path.Combine(strLibrary, "Boiler.vsd")))
+        File.Delete(Path.Combine(strLibrary, "Boiler.vsd"))
         frm.Close()
     End Sub
 

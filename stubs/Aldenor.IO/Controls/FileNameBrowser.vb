@@ -42,10 +42,10 @@ Namespace Aldenor.IO
                 dlg.Filter = OpenDialogFilter
                 dlg.CheckFileExists = CheckFileExists
                 If strCurrent <> "" Then
-                    dlg.InitialDirectory = Path.GetDirectoryName(strCurrent)
-                    dlg.FileName = Path.GetFileName(strCurrent)
+                    dlg.InitialDirectory = Path.GetDirectoryName(SwFile.NativePath(strCurrent))
+                    dlg.FileName = Path.GetFileName(SwFile.NativePath(strCurrent))
                 ElseIf FolderName <> "" Then
-                    dlg.InitialDirectory = FolderName
+                    dlg.InitialDirectory = SwFile.NativePath(FolderName)
                 End If
                 If dlg.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
                 Return dlg.FileName

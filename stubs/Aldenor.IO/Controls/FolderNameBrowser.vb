@@ -34,7 +34,7 @@ Namespace Aldenor.IO
         Protected Overrides Function Browse(ByVal strCurrent As String) As String
             Using dlg As New FolderBrowserDialog
                 dlg.Description = OpenDialogTitle
-                dlg.SelectedPath = If(strCurrent <> "", strCurrent, DefaultRootFolderName)
+                dlg.SelectedPath = SwFile.NativePath(If(strCurrent <> "", strCurrent, DefaultRootFolderName))
                 If dlg.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
                 Return dlg.SelectedPath
             End Using
