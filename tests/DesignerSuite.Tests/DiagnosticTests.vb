@@ -163,9 +163,9 @@ Public Class DiagnosticTests
         Assert.DoesNotContain(mlstMessages, Function(s) s.StartsWith("Error"))
     End Sub
 
-    ' J47: the DS vs. TAC reports on the TAC catalog stand-in, then the two imports, which clear their
-    ' table and read the price workbook before SqlBulkCopy, which only a real SQL Server takes, ends
-    ' them with the code's own error text. A price workbook that is not there clears nothing.
+    ' J47: the DS vs. TAC reports on the TAC catalog stand-in, then the two imports, which replace their
+    ' table's rows with the price workbook's and the parts database's, and the merged report on them.
+    ' A price workbook that is not there clears nothing.
     <Fact>
     Public Sub J47_DsVsTacPricing()
         Dim strTac As String = CopyOf(AppPath() & "TAC.db")
@@ -191,18 +191,18 @@ Public Class DiagnosticTests
             frm.fnbTacPricingToolXls.FileName = strPricingTool
             frm.btnTacPricingToolImport.PerformClick()
             Assert.Equal("Importing from Worksheet 'Actuators'", frm.lblTacPricingStatus.Text)
-            Assert.Contains("Cannot import table 'PartsPricingTool'", mlstMessages.Last())
-            Assert.Empty(TacRows("PartsPricingTool"))
+            Assert.Equal({"Actuator, 2-position"}, TacRows("PartsPricingTool"))
             frm.btnImportDsPartsToSql.PerformClick()
-            Assert.Contains("Cannot import table 'PartsDs'", mlstMessages.Last())
-            Assert.Empty(TacRows("PartsDs"))
+            Assert.Equal({"VB-7213-0-4-04", "VB-7213-0-4-06", "MA-418", "VF-7213-418-4-04", "TS-5711-850", "TS-5721-850", "B215", "LF24-SR", "B215+LF24-SR"}, TacRows("PartsDs"))
+            frm.btnRunDsTacMergedReport.PerformClick()
+            Assert.Equal("B215", Sheet(AppPath() & "Temp\PartsMergedTacAndDs (All Parts).xls").Cells(2, 1).Value)
+            Assert.DoesNotContain(mlstMessages, Function(strText) strText.StartsWith("Cannot import"))
         Finally
             File.Copy(strTac, AppPath() & "TAC.db", True)
         End Try
     End Sub
 
-    ' J48: the Pelco price list goes as far as SqlBulkCopy: its old rows are deleted from the TAC
-    ' catalog stand-in and the code's own error text ends the import. A missing workbook deletes nothing.
+    ' J48: the Pelco price list replaces its rows in the TAC catalog stand-in. A missing workbook deletes nothing.
     <Fact>
     Public Sub J48_ImportPriceListsToSql()
         Dim strTac As String = CopyOf(AppPath() & "TAC.db")
@@ -216,8 +216,7 @@ Public Class DiagnosticTests
             SaveBook(frm.fnbPelcoPriceList.FileName, "Cameras;|Part|Description||List|||||Type||Category|Family;|CC3701H-2X|Camera, day/night||465|||||Camera||Video|Spectra")
             frm.btnPelcoPriceListImport.PerformClick()
             Assert.Equal("Importing from Worksheet 'Cameras'", frm.lblStatus.Text)
-            Assert.Contains("Cannot import table 'PartsSecurity'", mlstMessages.Last())
-            Assert.Empty(TacRows("PartsSecurity"))
+            Assert.Equal({"CC3701H-2X"}, TacRows("PartsSecurity"))
         Finally
             File.Copy(strTac, AppPath() & "TAC.db", True)
         End Try

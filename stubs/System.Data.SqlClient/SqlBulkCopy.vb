@@ -1,0 +1,45 @@
+' Stand-in for SQL Server's client bulk copy (System.Data.SqlClient.SqlBulkCopy), which speaks only to a
+' real SQL Server: it writes into the SQLite catalog Aldenor.Data opens for the same connection string.
+' It is in the global namespace, so the program's New SqlBulkCopy(...) binds here ahead of the imported
+' System.Data.SqlClient.
+Imports Aldenor.Data
+Imports Mono.Data.Sqlite
+
+Public Class SqlBulkCopy
+
+    Private ReadOnly mstrConnectionString As String
+
+    ''' <summary>Source column name to destination column name.</summary>
+    Public ReadOnly Property ColumnMappings As New Dictionary(Of String, String)
+    Public Property DestinationTableName As String = ""
+
+    Public Sub New(ByVal connectionString As String)
+        mstrConnectionString = connectionString
+    End Sub
+
+    ''' <summary>Inserts every row through the mapped columns, values as parameters, in one transaction.</summary>
+    Public Sub WriteToServer(ByVal table As DataTable)
+        Dim objConnection As New SwDbConnection(mstrConnectionString)
+        Dim strError As String = ""
+        If objConnection.Open(strError) Is Nothing Then Throw New InvalidOperationException(strError)
+        Try
+            Dim cn As SqliteConnection = objConnection.SqliteConnection
+            Using trn As SqliteTransaction = cn.BeginTransaction(), cmd As SqliteCommand = cn.CreateCommand()
+                cmd.Transaction = trn
+                cmd.CommandText = "INSERT INTO [" & DestinationTableName & "] ([" & String.Join("], [", ColumnMappings.Values) & "]) VALUES (" & _
+                    String.Join(", ", ColumnMappings.Keys.Select(Function(strSource, intIndex) "@p" & intIndex)) & ")"
+                For Each dr As DataRow In table.Rows
+                    cmd.Parameters.Clear()
+                    For Each strSource As String In ColumnMappings.Keys
+                        cmd.Parameters.AddWithValue("@p" & cmd.Parameters.Count, dr(strSource))
+                    Next
+                    cmd.ExecuteNonQuery()
+                Next
+                trn.Commit()
+            End Using
+        Finally
+            objConnection.Close()
+        End Try
+    End Sub
+
+End Class
