@@ -196,6 +196,11 @@ Imports Aldenor.IO.SwFile
     ' A message from this load is returned to the caller without a message box.
     g.tblFolderTypeTable = LoadFolderTypeTable(g.GetDs2Connection, strResult, Nothing)
     Dim nameParts As String() = strFunctionName.Split("."c)
+    ' The property features edit the selected shape; with none selected they change nothing.
+    If shpColdStart Is Nothing AndAlso Array.IndexOf(New String() {"BomShapeProperties", "PartProperties", "AutoOvProperties", "PanelDeviceProperties"}, nameParts(0)) >= 0 Then
+      MessageBox.Show("Please select a shape to edit its properties.", "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.None)
+      GoTo ExitCallDs5
+    End If
     Select Case nameParts(0)
       Case "BomShapeProperties"
         Dim bomForm As New frmBillOfMaterials
@@ -281,7 +286,8 @@ Imports Aldenor.IO.SwFile
         MessageBox.Show("The following feature was not found: '" & strFunctionName & "'", "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Select
 
-' A cancelled Smart Clone jumps here, so it still collects and returns strResult.
+' A cancelled Smart Clone or a property feature with nothing selected jumps here, so it still
+' collects and returns strResult.
 ExitCallDs5:
     GC.Collect()
     Return strResult

@@ -1,6 +1,7 @@
 ' Stand-in for the Visio viewer control (AxVisioViewer.AxViewer, an ActiveX host): a plain
 ' Control that loads a stand-in drawing file (see Microsoft.Office.Interop.Visio.Document) when
-' SRC is set and paints the file name, the first page's name and the names of its shapes.
+' SRC is set and paints the file name, the first page's name and the names of its shapes. The
+' Visio stand-in's window draws the pages of its open drawings with it (ShowPage).
 Imports System.ComponentModel
 Imports Visio = Microsoft.Office.Interop.Visio
 
@@ -11,7 +12,8 @@ Namespace AxVisioViewer
         Implements ISupportInitialize
 
         Private mstrSRC As String = ""
-        Private mlstLines As New List(Of String)
+        Private mvisDocument As Visio.Document
+        Private mintPage As Integer = 1
         Private mctlContainingControl As ContainerControl
         Private mstrToolbarButtons As String = "Home,ZoomIn,ZoomOut,Pan,Sep,Properties,Help,Sep,OpenInVisio"
         Private mintZoom As Integer = -1
@@ -31,23 +33,20 @@ Namespace AxVisioViewer
                 Return mstrSRC
             End Get
             Set(ByVal value As String)
-                Dim lstLines As New List(Of String)
-                If Not String.IsNullOrEmpty(value) Then
-                    Dim visDoc As Visio.Document = Visio.Document.Load(Nothing, value, True)
-                    lstLines.Add(visDoc.Name)
-                    If visDoc.Pages.Count > 0 Then
-                        Dim visPage As Visio.Page = visDoc.Pages.Item(1)
-                        lstLines.Add("Page " & visPage.Name & " (1 of " & visDoc.Pages.Count & ")")
-                        For Each visShape As Visio.Shape In visPage.Shapes
-                            lstLines.Add("  " & visShape.Name & If(visShape.Text <> "", ": " & visShape.Text, ""))
-                        Next
-                    End If
-                End If
+                Dim visDoc As Visio.Document = Nothing
+                If Not String.IsNullOrEmpty(value) Then visDoc = Visio.Document.Load(Nothing, value, True)
                 mstrSRC = If(value, "")
-                mlstLines = lstLines
-                Invalidate()
+                ShowPage(visDoc, 1)
             End Set
         End Property
+
+        ' Draws page intPage of visDoc (the file loaded, or a drawing open in the Visio stand-in's
+        ' window) as it is at each paint; Nothing draws nothing.
+        Friend Sub ShowPage(ByVal visDoc As Visio.Document, ByVal intPage As Integer)
+            mvisDocument = visDoc
+            mintPage = intPage
+            Invalidate()
+        End Sub
 
         Public Property ContainingControl() As ContainerControl
             Get
@@ -137,9 +136,20 @@ Namespace AxVisioViewer
                     Next
                 End Using
             End If
+            Dim lstLines As New List(Of String)
+            If mvisDocument IsNot Nothing Then
+                lstLines.Add(mvisDocument.Name)
+                If mvisDocument.Pages.Count >= mintPage Then
+                    Dim visPage As Visio.Page = mvisDocument.Pages.Item(mintPage)
+                    lstLines.Add("Page " & visPage.Name & " (" & mintPage & " of " & mvisDocument.Pages.Count & ")")
+                    For Each visShape As Visio.Shape In visPage.Shapes
+                        lstLines.Add("  " & visShape.Name & If(visShape.Text <> "", ": " & visShape.Text, ""))
+                    Next
+                End If
+            End If
             Dim sngY As Single = 4
             Dim sngLine As Single = Font.GetHeight(e.Graphics)
-            For Each strLine As String In mlstLines
+            For Each strLine As String In lstLines
                 e.Graphics.DrawString(strLine, Font, Brushes.Black, 4, sngY)
                 sngY += sngLine
             Next

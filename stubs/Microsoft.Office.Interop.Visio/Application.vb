@@ -1,6 +1,7 @@
 ' Stand-in for the Visio host program's type library (Microsoft.Office.Interop.Visio): the
 ' application (found by CreateObject through its ProgId), its windows and a window's selection.
-' There is no screen: a window only records its document, page, state and selected shapes.
+' A drawing's window only records its document, page, state and selected shapes; a visible
+' application shows its open drawings in one plain window (ApplicationWindow.vb).
 Imports System.Runtime.InteropServices
 
 Namespace Microsoft.Office.Interop.Visio
@@ -10,6 +11,7 @@ Namespace Microsoft.Office.Interop.Visio
         Private mdocsDocuments As Documents
         Private mwinActive As Window
         Private mblnVisible As Boolean = True
+        Private mfrmWindow As ApplicationWindow
 
         Public Sub New()
             mdocsDocuments = New Documents(Me)
@@ -44,20 +46,35 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
+        ' Setting it True shows the window of the drawings open (see ApplicationWindow); an instance
+        ' never made visible has no window.
         Public Property Visible() As Boolean
             Get
                 Return mblnVisible
             End Get
             Set(ByVal value As Boolean)
                 mblnVisible = value
+                If value AndAlso (mfrmWindow Is Nothing OrElse mfrmWindow.IsDisposed) Then mfrmWindow = New ApplicationWindow(Me)
+                DocumentsChanged()
             End Set
         End Property
 
-        ' Closes every document without saving.
+        ' Brings the window up to date after drawings open or close.
+        Friend Sub DocumentsChanged()
+            If mfrmWindow IsNot Nothing AndAlso Not mfrmWindow.IsDisposed Then mfrmWindow.ShowDrawings()
+        End Sub
+
+        ' Closes every document without saving, and the window.
         Public Sub Quit()
+            Dim frmWindow As ApplicationWindow = mfrmWindow
+            mfrmWindow = Nothing
             Do While mdocsDocuments.Count > 0
                 mdocsDocuments.Item(1).Close()
             Loop
+            If frmWindow IsNot Nothing AndAlso Not frmWindow.Quitting Then
+                frmWindow.Quitting = True
+                frmWindow.Close()
+            End If
         End Sub
 
     End Class
@@ -152,13 +169,28 @@ Namespace Microsoft.Office.Interop.Visio
             End Get
         End Property
 
-        ' Moves the selected shapes into a new group shape on the page, selects and returns it.
+        ' Moves the selected shapes into a new group shape on the page, selects and returns it. As in
+        ' Visio, the group takes its members' bounding box (a shape's pin is its centre here) and the
+        ' members' pins become the group's own coordinates, from its lower left corner.
         Public Function Group() As Shape
             If mlstShapes.Count = 0 Then Throw New COMException("There is nothing selected to group.")
             Dim pg As Page = CType(mwinWindow.Page, Page)
             Dim shpGroup As New Shape(pg.Document, pg.Shapes.MaxID() + 1, "")
             shpGroup.Name = "Sheet." & shpGroup.ID
+            Dim dblLeft As Double = Double.MaxValue, dblRight As Double = Double.MinValue, dblBottom As Double = Double.MaxValue, dblTop As Double = Double.MinValue
             For Each shp As Shape In mlstShapes
+                dblLeft = Math.Min(dblLeft, shp.Cells("PinX").ResultIU - shp.Cells("Width").ResultIU / 2)
+                dblRight = Math.Max(dblRight, shp.Cells("PinX").ResultIU + shp.Cells("Width").ResultIU / 2)
+                dblBottom = Math.Min(dblBottom, shp.Cells("PinY").ResultIU - shp.Cells("Height").ResultIU / 2)
+                dblTop = Math.Max(dblTop, shp.Cells("PinY").ResultIU + shp.Cells("Height").ResultIU / 2)
+            Next
+            shpGroup.Cells("Width").ResultIU = dblRight - dblLeft
+            shpGroup.Cells("Height").ResultIU = dblTop - dblBottom
+            shpGroup.Cells("PinX").ResultIU = (dblLeft + dblRight) / 2
+            shpGroup.Cells("PinY").ResultIU = (dblBottom + dblTop) / 2
+            For Each shp As Shape In mlstShapes
+                shp.Cells("PinX").ResultIU -= dblLeft
+                shp.Cells("PinY").ResultIU -= dblBottom
                 shp.ParentShapes.Remove(shp)
                 shpGroup.Shapes.Add(shp)
             Next

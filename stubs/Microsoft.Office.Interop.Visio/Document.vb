@@ -248,6 +248,7 @@ Namespace Microsoft.Office.Interop.Visio
             doc.Window = New Window(mappApplication, doc)
             If doc.Pages.Count > 0 Then doc.Window.Page = doc.Pages.Item(1)
             If blnActivate Then mappApplication.ActiveWindow = doc.Window
+            mappApplication.DocumentsChanged()
         End Sub
 
         Friend Sub Remove(ByVal doc As Document)
@@ -258,6 +259,7 @@ Namespace Microsoft.Office.Interop.Visio
                     If mlstItems(intIndex).Pages.Count > 0 Then mappApplication.ActiveWindow = mlstItems(intIndex).Window : Exit For
                 Next
             End If
+            mappApplication.DocumentsChanged()
         End Sub
 
     End Class

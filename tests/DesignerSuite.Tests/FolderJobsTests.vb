@@ -179,6 +179,7 @@ Public Class FolderJobsTests
         frm.lvFileList.Items(0).Selected = True
         DsVisioDrawing.RemoveDs2005StencilPath()
         frm.mnuFileListOpen.PerformClick()
+        Assert.True(Application.OpenForms.Cast(Of Form).Single(Function(f) f.Text = "Plan.vsd - Visio").Visible)
         Using rk As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Office\Visio\Application")
             Assert.Contains(AppPath() & "Stencils", CStr(rk.GetValue("StencilPath")).Split(";"c))
         End Using

@@ -158,7 +158,8 @@ Public Class HostJobsTests
         Assert.Equal({2.0, 1.5}, {visShapes(5).Cells("PinX").ResultIU, visShapes(5).Cells("PinY").ResultIU})
     End Sub
 
-    ' No selection gives a message; a multiple selection is grouped (after the question) and the group cloned.
+    ' No selection gives a message; a multiple selection is grouped (after the question), the group
+    ' takes its members' bounding box and is cloned one box height (+0.25) above.
     <Fact>
     Public Sub J68_SmartCloneNeedsASelectionAndGroupsSeveralShapes()
         Dim strDs2 As String = NewProject("HostJ68Group")
@@ -176,6 +177,26 @@ Public Class HostJobsTests
         Assert.Equal(3, visShapes.Count)
         Assert.Equal(2, visShapes(2).Shapes.Count)
         Assert.Equal(2, visShapes(3).Shapes.Count)
+        Assert.Equal({2.5, 3.25}, {visShapes(2).Cells("Width").ResultIU, visShapes(2).Cells("Height").ResultIU})
+        Assert.Equal({1.25, 5.125}, {visShapes(3).Cells("PinX").ResultIU, visShapes(3).Cells("PinY").ResultIU})
+    End Sub
+
+    ' J64, J65, J69, J70 with nothing selected ask for a shape and leave the drawing as it was.
+    <Fact>
+    Public Sub ShapePropertyFeaturesWithNothingSelectedAskForAShape()
+        Dim strDs2 As String = NewProject("HostNoSelection")
+        Dim strFile As String = Drawing(strDs2)
+        Dim visDoc As Visio.Document = Open(strFile)
+        visDoc.Save()
+        Dim strBefore As String = File.ReadAllText(strFile)
+        Using objBoxes As New MessageBoxAnswer("OK")
+            For Each strFeature As String In {"BomShapeProperties", "PartProperties", "AutoOvProperties", "PanelDeviceProperties"}
+                Assert.Equal("", CallDs5(visDoc, strFeature, strDs2))
+            Next
+            Assert.Equal(Enumerable.Repeat("Please select a shape to edit its properties.", 4), objBoxes.Texts)
+        End Using
+        visDoc.Save()
+        Assert.Equal(strBefore, File.ReadAllText(strFile))
     End Sub
 
     ' As written, the workbook host's drawing entry points do nothing, and a workbook that is not a
