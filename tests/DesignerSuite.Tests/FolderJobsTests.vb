@@ -148,13 +148,6 @@ Public Class FolderJobsTests
         Return frm.tbrToolbar.Buttons.Cast(Of ToolBarButton).Single(Function(btn) btn.ToolTipText = strToolTip)
     End Function
 
-    ' A click on a toolbar button: a toggle flips, then the toolbar raises ButtonClick.
-    Private Shared Sub Click(ByVal frm As frmProjectExplorer, ByVal btn As ToolBarButton)
-        If btn.Style = ToolBarButtonStyle.ToggleButton Then btn.Pushed = Not btn.Pushed
-        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.tbrToolbar, New Object() {New ToolBarButtonClickEventArgs(btn)})
-        Application.DoEvents()
-    End Sub
-
     Private Shared Sub WaitFor(ByVal fnDone As Func(Of Boolean))
         Dim dtEnd As Date = Now.AddSeconds(5)
         Do While Not fnDone() AndAlso Now < dtEnd
@@ -174,7 +167,7 @@ Public Class FolderJobsTests
         frm.mnuViewAllFiles.PerformClick()
         Assert.Equal(2, frm.lvFileList.Items.Count)
         Assert.True(Button(frm, "Show All Files").Pushed)
-        Click(frm, Button(frm, "Show All Files"))
+        ClickToolbar(frm.tbrToolbar, Button(frm, "Show All Files"))
         Assert.Equal(1, frm.lvFileList.Items.Count)
         Assert.False(frm.mnuViewAllFiles.Checked)
         File.Copy(Path.Combine(Root(), "01Drawings", "Plan.vsd"), Path.Combine(Root(), "01Drawings", "Riser.vsd"))
@@ -183,7 +176,7 @@ Public Class FolderJobsTests
         frm.lvFileList.Items.Cast(Of ListViewItem).First(Function(lvi) lvi.Text = "Plan.vsd").Selected = True
         WaitFor(Function() frm.msVisioViewer IsNot Nothing AndAlso frm.msVisioViewer.Visible)
         Assert.Equal(Root() & "\01Drawings\Plan.vsd", frm.msVisioViewer.SRC)
-        Click(frm, Button(frm, "Show Preview"))
+        ClickToolbar(frm.tbrToolbar, Button(frm, "Show Preview"))
         Assert.False(frm.msVisioViewer.Visible Or frm.mnuViewFilePreview.Checked)
         frm.mnuViewFilePreview.PerformClick()
         Assert.True(frm.msVisioViewer.Visible And Button(frm, "Show Preview").Pushed)
@@ -199,7 +192,7 @@ Public Class FolderJobsTests
         WhileShown(Of frmDsreReporting)(Sub(frmReports)
                                             blnShown = True
                                             frmReports.Close()
-                                        End Sub, Sub() Click(frm, Button(frm, "Start Reporting Engine")))
+                                        End Sub, Sub() ClickToolbar(frm.tbrToolbar, Button(frm, "Start Reporting Engine")))
         Assert.True(blnShown)
         frm.mnuFileCloseProject.PerformClick()
         Assert.All(strTips, Sub(strTip) Assert.False(Button(frm, strTip).Enabled))

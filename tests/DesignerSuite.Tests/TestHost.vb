@@ -122,6 +122,13 @@ Friend Module TestHost
         Return objServer
     End Function
 
+    ' A click on a toolbar button as the user's click does it: a toggle flips, then the toolbar raises ButtonClick.
+    Public Sub ClickToolbar(ByVal tbr As ToolBar, ByVal btn As ToolBarButton)
+        If btn.Style = ToolBarButtonStyle.ToggleButton Then btn.Pushed = Not btn.Pushed
+        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tbr, New Object() {New ToolBarButtonClickEventArgs(btn)})
+        Application.DoEvents()
+    End Sub
+
     ' Calls a handler of the form that no menu item can reach (label edits, key presses) as the control raises it.
     Public Sub Raise(ByVal frm As Form, ByVal strHandler As String, ByVal e As EventArgs)
         frm.GetType().GetMethod(strHandler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {frm, e})

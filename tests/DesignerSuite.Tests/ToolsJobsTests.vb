@@ -71,10 +71,9 @@ Public Class ToolsJobsTests
         Return dt.Rows.Cast(Of DataRow).ToArray
     End Function
 
-    ' Raises a toolbar button's click as the user's click does.
+    ' Clicks the toolbar's button intIndex.
     Private Shared Sub ClickToolbar(ByVal tbr As ToolBar, ByVal intIndex As Integer)
-        GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-            .Invoke(tbr, New Object() {New ToolBarButtonClickEventArgs(tbr.Buttons(intIndex))})
+        TestHost.ClickToolbar(tbr, tbr.Buttons(intIndex))
     End Sub
 
     ' J29: the scan runs, Site Manager shows both systems; a new area gets AHU-2 (cut and pasted
