@@ -381,7 +381,7 @@ Module modMain
 
 			sf = st.GetFrame(iFrame)
 			strStackMargin = SwString.StrRepeat("  ", iFrame)
-			sb.AppendLine(strStackMargin & "Method: " & sf.GetMethod().ToString)
+			sb.AppendLine(strStackMargin & "Method: " & sf.GetMethod()?.ToString)
 			sb.AppendLine(strStackMargin & "Line Number: " & sf.GetFileLineNumber())
 			sb.AppendLine(strStackMargin & "sf.ToString(): " & sf.ToString)
 			sb.AppendLine()

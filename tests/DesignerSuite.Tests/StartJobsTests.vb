@@ -178,12 +178,15 @@ Public Class StartJobsTests
         End Try
     End Sub
 
-    ' J9: what a handler throws while the main window runs is written to Core Dump.txt and shown.
+    ' J9: what a handler throws while the main window runs is written to Core Dump.txt and shown. The
+    ' event has two handlers, as the program's own events do; Mono's trace then holds a frame with no method.
     <Fact>
     Public Sub J9_CrashReportIsWrittenAndShown()
         StartBehindLicence()
         Dim frm As New frmProjectExplorer
         Dim blnThrown As Boolean
+        AddHandler frm.Paint, Sub()
+                              End Sub
         AddHandler frm.Paint, Sub()
                                   If blnThrown Then Exit Sub
                                   blnThrown = True
