@@ -448,7 +448,7 @@ Cleanup:
 
                 ' The values are matched to the columns by position, so their order must follow
                 ' the Columns.Add order above.
-                dtTac.Rows.Add(New Object() {"Pelco", strPartNumber, strDescription, dblListPrice, strWorksheetName, strSupplier, strProductType, strProductCategory, strProductFamily})
+                dtTac.Rows.Add(New Object() {"Pelco", strPartNumber, strDescription, dblListPrice, strWorksheetName, strSupplier, strProductCategory, strProductType, strProductFamily})
 
             Next
 

@@ -315,7 +315,7 @@ Module modProjectFunctions
 		End If
 
 		' Change the project's path to match the new root
-		strProjectFileName = strProjectRootPath & "\" & FileSpecFileName(strProjectFileName)
+		strProjectFileName = Path.Combine(strProjectRootPath, FileSpecFileName(strProjectFileName))
 
 		' Copy new project database and blank folders from project template
 		frm.Cursor = Cursors.WaitCursor

@@ -56,6 +56,7 @@ Namespace Aldenor.Windows.Forms
         Private mcurDropOk As Cursor
         Private mcurDropNotOk As Cursor
         Private mblnDropOk As Boolean
+        Private mstrTextBeforeEdit As String
 
         Public ReadOnly MenuItemAddNode As New MenuItem("Add")
         Public ReadOnly MenuItemCut As New MenuItem("Cut")
@@ -370,6 +371,7 @@ Namespace Aldenor.Windows.Forms
 
         ' The label editor starts with the text the BeforeLabelEdit handler gives.
         Private Sub mtvwTreeView_BeforeLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs) Handles mtvwTreeView.BeforeLabelEdit
+            mstrTextBeforeEdit = e.Node.Text
             Dim eEdit As New SwTreeViewWrapperLabelEditEventArgs(e.Node, e.Node.Text)
             RaiseEvent BeforeLabelEdit(Me, eEdit)
             If eEdit.Cancel Then
@@ -379,13 +381,19 @@ Namespace Aldenor.Windows.Forms
             End If
         End Sub
 
-        ' A handler may refuse the new text (Cancel) or change it (CurrentLabelText).
+        ' A handler may refuse the new text (Cancel) or change it (CurrentLabelText). A cancelled edit, or one
+        ' refused while the node still holds the edit text, puts back the node's text from before the edit.
         Private Sub mtvwTreeView_AfterLabelEdit(ByVal sender As Object, ByVal e As NodeLabelEditEventArgs) Handles mtvwTreeView.AfterLabelEdit
-            If e.Label Is Nothing Then Exit Sub
+            Dim strEditText As String = e.Node.Text
+            If e.Label Is Nothing Then
+                e.Node.Text = mstrTextBeforeEdit
+                Exit Sub
+            End If
             Dim eEdit As New SwTreeViewWrapperLabelEditEventArgs(e.Node, e.Label)
             RaiseEvent AfterLabelEdit(Me, eEdit)
             If eEdit.Cancel Then
                 e.CancelEdit = True
+                If e.Node.Text = strEditText Then e.Node.Text = mstrTextBeforeEdit
             ElseIf eEdit.CurrentLabelText <> e.Label Then
                 e.CancelEdit = True
                 e.Node.Text = eEdit.CurrentLabelText

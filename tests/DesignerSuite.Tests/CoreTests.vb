@@ -110,19 +110,42 @@ Public Class CoreTests
         End Try
     End Sub
 
-    ' J15: File > Open shows a profile's folder tree with the folders' type codes.
+    ' J15: File > Open shows a profile's folder tree with the folders' type codes. A rename the editor
+    ' refuses, or Esc, leaves the node's text as it was; an accepted one keeps the code.
     <Fact>
     Public Sub TheProfileEditorOpensAProfilesFolderTree()
         StartBehindLicence()
         Dim strProfile As String = AppPath() & "Profiles/Core Test Profile.mdb"
         File.Copy(AppPath() & "Profiles/Default Profile.mdb", strProfile, True)
-        Using objFile As New FileDialogAnswer(strProfile), objAnswer As New MessageBoxAnswer("Yes"), frm As New frmProfileEditor
-            frm.Show()
-            frm.mnuFileOpen.PerformClick()
-            Assert.Equal("Drawings [01]", frm.TreeView1.Nodes(0).Nodes(0).Text)
-            frm.Close()
-        End Using
-        File.Delete(strProfile)
+        Try
+            Using objFile As New FileDialogAnswer(strProfile), frm As New frmProfileEditor
+                frm.Show()
+                frm.mnuFileOpen.PerformClick()
+                Dim tn As TreeNode = frm.TreeView1.Nodes(0).Nodes(0)
+                Assert.Equal("Drawings [01]", tn.Text)
+                frm.TreeView1.SelectedNode = tn
+                frm.mnuEditRename.PerformClick()
+                frm.TreeView1.Controls.OfType(Of TextBox).Single().Text = "Bad.Name"
+                Using objAnswer As New MessageBoxAnswer("OK")
+                    tn.EndEdit(False)
+                    Assert.StartsWith("The folder name cannot contain", objAnswer.Texts.Single())
+                End Using
+                Assert.Equal("Drawings [01]", tn.Text)
+                frm.mnuEditRename.PerformClick()
+                ' Esc in the label editor.
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.TreeView1.Controls.OfType(Of TextBox).Single(), {New KeyEventArgs(Keys.Escape)})
+                Assert.Equal("Drawings [01]", tn.Text)
+                frm.mnuEditRename.PerformClick()
+                frm.TreeView1.Controls.OfType(Of TextBox).Single().Text = "Plans"
+                tn.EndEdit(False)
+                Assert.Equal("Plans [01]", tn.Text)
+                Using New MessageBoxAnswer("Yes")
+                    frm.Close()
+                End Using
+            End Using
+        Finally
+            File.Delete(strProfile)
+        End Try
     End Sub
 
     <Fact>

@@ -217,6 +217,7 @@ Public Class DiagnosticTests
             frm.btnPelcoPriceListImport.PerformClick()
             Assert.Equal("Importing from Worksheet 'Cameras'", frm.lblStatus.Text)
             Assert.Equal({"CC3701H-2X"}, TacRows("PartsSecurity"))
+            Assert.Equal(New Object() {"Video", "Camera"}, Rows(AppPath() & "TAC.db", "SELECT ProductCategory, ProductType FROM PartsSecurity").Rows(0).ItemArray)
         Finally
             File.Copy(strTac, AppPath() & "TAC.db", True)
         End Try

@@ -37,17 +37,28 @@ Public Class ProjectJobsTests
         frm.Close()
     End Sub
 
+    ' J12, after File > New Project: the project opened through the dialog stands once in the MRU list.
     <Fact>
     Public Sub J12_OpenProjectFromTheDialogAndAgainFromTheMruList()
         StartBehindLicence()
-        Dim strDs2 As String = NewProject("J12")
+        Dim strFolder As String = NewFolder("J12")
+        Dim strDs2 As String = Path.Combine(strFolder, "J12", "J12.ds2")
+        File.Delete(AppPath() & "MRU.ini")
         gDsGlobals.Application.IniFile.WriteEntry("misc", "mrucount", "4")
         Dim frm As frmProjectExplorer = OpenMainWindow()
+        WhileShown(Of frmProjectProperties)(Sub(frmProps) frmProps.btnOk.PerformClick(),
+                                             Sub()
+                                                 Using New FileDialogAnswer(Path.Combine(strFolder, "J12.ds2"))
+                                                     frm.mnuFileNewProject.PerformClick()
+                                                 End Using
+                                             End Sub)
+        frm.mnuFileCloseProject.PerformClick()
         Using New FileDialogAnswer(strDs2)
             frm.mnuFileOpenProject.PerformClick()
         End Using
         Assert.Equal("Designer Suite 2005 - J12", frm.Text)
         Assert.Equal(strDs2, frm.MruRetrieveFile(1))
+        Assert.Equal(1, Enumerable.Range(1, 4).Count(Function(i) frm.MruRetrieveFile(i).Replace("\", "/") = strDs2))
         frm.mnuFileCloseProject.PerformClick()
         Dim mnuMru As MenuItem = frm.mnuFile.MenuItems(frm.mnuFileMruSeparator.Index + 1)
         Assert.Equal("&1 J12.ds2", mnuMru.Text)
