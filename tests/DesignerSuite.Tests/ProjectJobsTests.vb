@@ -5,6 +5,16 @@ Imports System.Windows.Forms
 ' J10-J15: project jobs from the main window's File and View menus.
 Public Class ProjectJobsTests
 
+    ' File > New Project saved as strDs2, its properties taken as they come.
+    Private Shared Sub FileNewProject(ByVal frm As frmProjectExplorer, ByVal strDs2 As String)
+        WhileShown(Of frmProjectProperties)(Sub(frmProps) frmProps.btnOk.PerformClick(),
+                                             Sub()
+                                                 Using New FileDialogAnswer(strDs2)
+                                                     frm.mnuFileNewProject.PerformClick()
+                                                 End Using
+                                             End Sub)
+    End Sub
+
     <Fact>
     Public Sub J11_NewProjectFromTheProfileMakesTheDs2AndFoldersAndOpensIt()
         StartBehindLicence()
@@ -26,12 +36,7 @@ Public Class ProjectJobsTests
         Assert.Equal("City Hall", gDsGlobals.Project.ProjectOwner)
         ' The second New Project of the session, with the current folder moved by open and close,
         ' still gets the profile's files.
-        WhileShown(Of frmProjectProperties)(Sub(frmProps) frmProps.btnOk.PerformClick(),
-                                             Sub()
-                                                 Using New FileDialogAnswer(Path.Combine(strFolder, "Beta.ds2"))
-                                                     frm.mnuFileNewProject.PerformClick()
-                                                 End Using
-                                             End Sub)
+        FileNewProject(frm, Path.Combine(strFolder, "Beta.ds2"))
         Assert.True(File.Exists(Path.Combine(strFolder, "Beta", "02Schedules", "BlankExcel.xls")))
         Assert.True(File.Exists(Path.Combine(strFolder, "Beta", "03Documents", "BlankWord.doc")))
         frm.Close()
@@ -46,12 +51,7 @@ Public Class ProjectJobsTests
         File.Delete(AppPath() & "MRU.ini")
         gDsGlobals.Application.IniFile.WriteEntry("misc", "mrucount", "4")
         Dim frm As frmProjectExplorer = OpenMainWindow()
-        WhileShown(Of frmProjectProperties)(Sub(frmProps) frmProps.btnOk.PerformClick(),
-                                             Sub()
-                                                 Using New FileDialogAnswer(Path.Combine(strFolder, "J12.ds2"))
-                                                     frm.mnuFileNewProject.PerformClick()
-                                                 End Using
-                                             End Sub)
+        FileNewProject(frm, Path.Combine(strFolder, "J12.ds2"))
         frm.mnuFileCloseProject.PerformClick()
         Using New FileDialogAnswer(strDs2)
             frm.mnuFileOpenProject.PerformClick()
