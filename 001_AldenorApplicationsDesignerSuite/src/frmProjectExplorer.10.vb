@@ -200,7 +200,7 @@ Partial Public Class frmProjectExplorer
 
             ' The .ds2 path is rebuilt from the moved folder, because the file was renamed while
             ' it was still inside the old folder.
-            strNewDs2FileFullPath = strNewDir & "\" & SwFile.FileSpecFileName(strNewDs2FileFullPath)
+            strNewDs2FileFullPath = Path.Combine(strNewDir, SwFile.FileSpecFileName(strNewDs2FileFullPath))
 
             gDsGlobals.Project.Ds2FileFullPath = strNewDs2FileFullPath
             tn.FolderActualName = e.Label

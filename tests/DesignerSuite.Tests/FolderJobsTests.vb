@@ -115,7 +115,7 @@ Public Class FolderJobsTests
             RenameFolder(frm, frm.tvProjectTree.Nodes(0), "J22 Renamed")
         End Using
         Assert.True(File.Exists(Path.Combine(strRenamed, "J22 Renamed.ds2")))
-        Assert.Equal(Path.Combine(strRenamed, "J22 Renamed.ds2"), gDsGlobals.Project.Ds2FileFullPath.Replace("\", "/"))
+        Assert.Equal(Path.Combine(strRenamed, "J22 Renamed.ds2"), gDsGlobals.Project.Ds2FileFullPath)
         frm.Close()
     End Sub
 
