@@ -143,7 +143,8 @@ Partial Public Class frmAreaSystemSelector
 
             ' The order matters. LoadSystems looks up area nodes by ID, and LoadDeviceParts looks
             ' up system nodes, so each step needs the nodes built by the step before it.
-            LoadAreaTree()
+            ErrorMessage = LoadAreaTree()
+            If ErrorMessage <> "" Then MessageBox.Show(ErrorMessage)
             LoadSystems()
             If AddDevicePartsToSystemNodes Then
                 LoadDeviceParts()
@@ -188,7 +189,7 @@ Partial Public Class frmAreaSystemSelector
             Dim swCmdProjectDb As SwDbCommand = gDsGlobals.GetProjectDbCommand(strError)
             If swCmdProjectDb IsNot Nothing Then
                 Dim intSelectedSystemCount As Integer
-                SetIsDsreSelected(swCmdProjectDb, intSelectedSystemCount)
+                strError = SetIsDsreSelected(swCmdProjectDb, intSelectedSystemCount)
                 swCmdProjectDb.CloseConnection()
                 ' Caching the saved count here stops the property getter from recounting.
                 SelectedSystemCount = intSelectedSystemCount
