@@ -66,7 +66,8 @@ Public Class frmCheckForJustUpdated
         ' that any parts database changes will have "Parts_DiscountMultipliers.csv".
         ' If not, the LoadDefaultDiscountMultipliers() will not have anything to read
         ' and will do nothing.
-        LoadDefaultDiscountMultipliers()
+        Dim strLoadError As String = LoadDefaultDiscountMultipliers()
+        If strLoadError <> "" Then MessageBox.Show(strLoadError, "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
 
         ' Populate the discount multipliers table
@@ -190,14 +191,19 @@ Public Class frmCheckForJustUpdated
                 ' Start the action...
                 mdbConnectionString = New SwDbConnection(txtDefaultDatabase.Text)
                 command = mdbConnectionString.Open(strError)
-                If strError <> "" Then Exit Sub
+                If strError <> "" Then e.Cancel = True : Exit Sub
 
                 ' This matches on vendor and discount code only. Every row with that pair is
                 ' updated, whatever its DatabaseName.
-                sql = "UPDATE DiscountMultipliers SET DiscountMultiplier = " & dblDiscountMultipler.ToString & " " & _
+                sql = "UPDATE DiscountMultipliers SET DiscountMultiplier = " & dblDiscountMultipler.ToString(System.Globalization.CultureInfo.InvariantCulture) & " " & _
                       "WHERE VendorID = " & SwString.StrSql(e.Item.Text) & " " & _
                       "AND DiscountCode = " & SwString.StrSql(e.Item.SubItems(1).Text)
                 command.ExecuteNonQuery(sql, strError)
+                If strError <> "" Then
+                    e.Cancel = True
+                    mdbConnectionString.Close()
+                    Exit Sub
+                End If
 
                 ' The cell is reformatted to four decimals, so "1.5" becomes "1.5000".
                 e.Item.SubItems(2).Text = SwDouble.Format(dblDiscountMultipler, "0.0000")
