@@ -54,7 +54,10 @@ Partial Public Class frmDatabaseValidation
         Dim db As Aldenor.Data.SwDbConnection = New Aldenor.Data.SwDbConnection(fnbPartsDatabase.FileName)
         Dim cmd As Aldenor.Data.SwDbCommand = db.Open(strError)
 
-        If cmd Is Nothing Then Exit Sub
+        If cmd Is Nothing Then
+            MessageBox.Show(strError, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
 
         ' LookupKey joins MfgID and part number, so the same part number from two manufacturers
         ' stays distinct. Every FindRow below builds the key in the same "MfgID:PartNumber" form.
@@ -269,6 +272,7 @@ Done:
         ' The workbook is opened only to read the name of its first worksheet. Excel is then
         ' closed, and the sheet is read as a table through SwDbConnection on the same file.
         Dim wb As Microsoft.Office.Interop.Excel.Workbook = Aldenor.Office.SwExcel.Application.OpenWorkbook(strFn, True, strError)
+        If wb Is Nothing Then GoTo Done
         Dim strWs As String = Aldenor.Office.SwExcel.Workbook.GetWorksheetList(wb)(0)
         Aldenor.Office.SwExcel.Application.Quit(wb)
         Aldenor.Office.SwExcel.Application.KillAllDeadInstances()
@@ -281,17 +285,17 @@ Done:
         ' non-blank MfgPartNumber and one PartType, giving a separate lookup for each kind of
         ' part.
         Dim bodiesTable As DataTable = dbObsolete.ExecuteDataTable(sql, "Parts", strError)
-        If bodiesTable Is Nothing Then Exit Sub
+        If bodiesTable Is Nothing Then GoTo Done
         Dim bodiesLookupTable As Aldenor.Data.SwLookupTable = New Data.SwLookupTable(bodiesTable)
 
         sql = "SELECT MfgPartNumber FROM [" & strWs & "$] WHERE MfgPartNumber <> '' AND PartType = 'Actuator'"
         Dim actuatorsTable As DataTable = dbObsolete.ExecuteDataTable(sql, "Parts", strError)
-        If actuatorsTable Is Nothing Then Exit Sub
+        If actuatorsTable Is Nothing Then GoTo Done
         Dim actuatorsLookupTable As Aldenor.Data.SwLookupTable = New Data.SwLookupTable(actuatorsTable)
 
         sql = "SELECT MfgPartNumber FROM [" & strWs & "$] WHERE MfgPartNumber <> '' AND PartType = 'Assembly'"
         Dim assembliesTable As DataTable = dbObsolete.ExecuteDataTable(sql, "Parts", strError)
-        If assembliesTable Is Nothing Then Exit Sub
+        If assembliesTable Is Nothing Then GoTo Done
         Dim assembliesLookupTable As Aldenor.Data.SwLookupTable = New Data.SwLookupTable(assembliesTable)
         ' Shows how many obsolete parts of each kind were read, before the assemblies are checked.
         MessageBox.Show("Obsolete Bodies: " & bodiesTable.Rows.Count.ToString & vbCrLf & "Obsolete Actuators: " & actuatorsTable.Rows.Count.ToString & vbCrLf & "Obsolete Assemblies: " & assembliesTable.Rows.Count.ToString)
@@ -302,7 +306,7 @@ Done:
         ' alone.
         sql = "SELECT *, MfgID & ':' & MfgPartNumber AS LookupKey FROM Parts_ValveAssemblies ORDER BY MfgPartNumber"
         Dim dt As DataTable = db.ExecuteDataTable(sql, "Assemblies", strError)
-        If dt Is Nothing Then Exit Sub
+        If dt Is Nothing Then GoTo Done
 
         Dim sb As System.Text.StringBuilder = New System.Text.StringBuilder
         sb.Append("Assembly, Assembly Obsolete, Body, Body Obsolete, Actuator, Actuator Obsolete" & vbCrLf)
@@ -321,7 +325,7 @@ Done:
 
             Dim blnAssemblyObsolete As Boolean
 
-            If AssemblyPartNumber = "VF-7213-505-4-10" Then Stop
+            If AssemblyPartNumber = "VF-7213-505-4-10" AndAlso System.Diagnostics.Debugger.IsAttached Then Stop
 
             ' The sheet supplies only MfgPartNumber, so these matches ignore MfgID. The same part
             ' number from any manufacturer counts as obsolete.
