@@ -148,7 +148,7 @@ Partial Public Class frmDatabaseValidation
             ' Sizes stored with a 100 offset share the size letter of the inch size at the
             ' same index. For example, 102 gives index 2 and "C", the same letter as 1/2".
             ' _actuatorSizeCode has the same 27 entries as _actuatorSizes.
-            If actuatorSizeCodeVavleSizeCode > 100 Then
+            If actuatorSizeCodeVavleSizeCode >= 100 Then
                 actuatorSizeCodeVavleSizeCode -= 100
             End If
 
@@ -329,7 +329,7 @@ Partial Public Class frmDatabaseValidation
             Dim bIsDamper As Boolean = SwDataRow.GetBooleanValue(row2, "ActuatorDeviceDamper")
             Dim deviceString As String
             ' An actuator that is neither valve nor damper stops the whole run here, jumping
-            ' past Cleanup. No actuator or assembly file is written.
+            ' to Cleanup. No actuator or assembly file is written.
             If bIsIsValve AndAlso bIsDamper Then
                 deviceString = "VLV/DMP"
             ElseIf bIsIsValve Then
@@ -338,7 +338,7 @@ Partial Public Class frmDatabaseValidation
                 deviceString = "DMP"
             Else
                 MessageBox.Show("Actuator is neither Valve nor damper: '" & mfgPartNumber)
-                Exit Sub
+                GoTo Cleanup
             End If
 
             'POWER SOURCE 
@@ -532,7 +532,7 @@ Partial Public Class frmDatabaseValidation
             End If
 
             Dim actuatorSizeCodeVavleSizeCode As Integer = SwDataRow.GetIntegerValue(dBody, "ValveBodySize", 0, 0)
-            If actuatorSizeCodeVavleSizeCode > 100 Then
+            If actuatorSizeCodeVavleSizeCode >= 100 Then
                 actuatorSizeCodeVavleSizeCode -= 100
             End If
 
