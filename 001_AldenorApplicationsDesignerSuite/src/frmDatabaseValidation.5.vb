@@ -62,7 +62,7 @@ Partial Public Class frmDatabaseValidation
             Case "110 VAC; 120 VAC" : strPowerSource = "110/120 VAC"
             Case "277 VAC" : strPowerSource = "277 VAC"
             Case Else
-                MessageBox.Show("Unknown mapping for Actuator Power Source '" & strActuatorPowerSource & "': " & SwDataRow.GetStringValue(drActuator, "strMfgPartNumber"))
+                MessageBox.Show("Unknown mapping for Actuator Power Source '" & strActuatorPowerSource & "': " & SwDataRow.GetStringValue(drActuator, "MfgPartNumber"))
                 Return Nothing
         End Select
         Return strPowerSource
