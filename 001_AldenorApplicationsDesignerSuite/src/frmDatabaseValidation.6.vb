@@ -30,8 +30,9 @@ Partial Public Class frmDatabaseValidation
     ''' </summary>
     Public Function PerformBulkImport(ByVal dtSource As DataTable, ByVal strDestinationTableName As String, ByVal strConnectionString As String) As String
         Dim strError As String
+        Dim oBulkCopy As SqlBulkCopy = Nothing
         Try
-        Dim oBulkCopy As New SqlBulkCopy(strConnectionString)
+        oBulkCopy = New SqlBulkCopy(strConnectionString)
 
         For Each oColumn As DataColumn In dtSource.Columns
             oBulkCopy.ColumnMappings.Add(oColumn.ColumnName, oColumn.ColumnName)
@@ -45,6 +46,8 @@ Partial Public Class frmDatabaseValidation
             oBulkCopy.WriteToServer(dtSource)
         Catch ex As Exception
             strError = "Cannot import table '" & strDestinationTableName & "': " & ex.Message
+        Finally
+            If oBulkCopy IsNot Nothing Then oBulkCopy.Close()
         End Try
 
         Return strError
