@@ -164,6 +164,7 @@ Partial Public Class frmDatabaseValidation
 
 
             Dim intRowCount As Integer = dvParts.Count
+            If intRowCount = 0 Then Continue For
             For Each drvParts As DataRowView In dvParts
                 Dim drParts As DataRow = drvParts.Row
 
@@ -186,8 +187,8 @@ Partial Public Class frmDatabaseValidation
 
             'Set the average
             For intTaskNum As Integer = 1 To 19
-                ' Double division, so a category with no matching rows gives NaN here rather
-                ' than raising an error. The average must be set before the standard
+                ' Double division; a category with no matching rows is skipped above, so the
+                ' count here is never zero. The average must be set before the standard
                 ' deviation, which is passed it.
                 arrTaskAvg(intTaskNum) = arrTaskSum(intTaskNum) / intRowCount
                 arrTaskSd(intTaskNum) = Aldenor.Types.SwDouble.StandardDeviation(arrTaskList(intTaskNum), arrTaskAvg(intTaskNum))
