@@ -23,6 +23,7 @@ Partial Friend Class frmDsreReporting
     Private mboolDialogBom As Boolean = False
     Private mboolExternalTablesCopied As Boolean = False
     Private mfrmBom As frmBillOfMaterials
+    Private mboolLoadQueriesFailed As Boolean = False
 
 
 	Private Sub frmReporting_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
@@ -341,6 +342,7 @@ NormalExit:
         Dim strComboSQL As String
         Dim strDefaultValue As String
         Dim strSourceType As String
+        Dim strMask As String
 
         Dim nFilterLeft As Integer
         Dim nFilterWidth As Integer
@@ -371,7 +373,7 @@ NormalExit:
                 Case "ValueType" : strValueType = xnFieldProperty.Value
                 Case "ComboSQL" : strComboSQL = xnFieldProperty.Value
                 Case "SourceType" : strSourceType = xnFieldProperty.Value
-                Case "Mask" : strSourceType = xnFieldProperty.Value
+                Case "Mask" : strMask = xnFieldProperty.Value
                 Case "DefaultValue"
                     strDefaultValue = xnFieldProperty.Value
                     bHaveDefaultValue = True
@@ -394,6 +396,7 @@ NormalExit:
 
             Case "VB.CheckBox", "CheckBox"
                 Dim swFilterControl As New CheckBox
+                swFilterControl.Name = "Filter" & CStr(intFilterID)
                 swControl = swFilterControl
         End Select
 
@@ -610,7 +613,13 @@ NormalExit:
                 gDsGlobals.Application.DsreReportPath & lbxReports.Text & ".xls")
         Dim strView As String
         Dim alQueriesAdded As New ArrayList
+        If xnXNodeTree Is Nothing Then
+            RunReport = "The report template could not be loaded."
+            GoTo CloseConnection
+        End If
+        mboolLoadQueriesFailed = False
         LoadQueries(xnXNodeTree.Children, False, cat, alQueriesAdded)
+        If mboolLoadQueriesFailed Then GoTo CleanupAfterReport
         LoadRecordsource(xnXNodeTree.Children, False, strSqlSelect, strSqlFrom, strSqlGroup, strSqlWhere)
         strSqlWhere = buildSQLWhere(strSqlWhere)
 
@@ -628,7 +637,7 @@ NormalExit:
             xlRpt.DataRecordset = rs
 
             xlWb = xlRpt.RunReport(DseReports.DseReportFlags.Default Or DseReports.DseReportFlags.UseCurrentValueList)
-            If xlWb Is Nothing Then GoTo CloseConnection
+            If xlWb Is Nothing Then GoTo CleanupAfterReport
 
             ' Check to see if the automate node exists.
             Dim tmpXNode As Dictionary(Of String, String)
@@ -760,6 +769,7 @@ LoadQueriesError:
                 Err.Clear()
                 Resume
             Case Else
+                mboolLoadQueriesFailed = True
                 MsgBox(Err.Description, MsgBoxStyle.Information, CStr(Err.Number))
                 Exit Sub
         End Select
@@ -896,11 +906,13 @@ LoadRecordsourceError:
         End If
         If swFileSelector.ErrorMessage <> "" Then
             MessageBox.Show(swFileSelector.ErrorMessage, "Reporting Engine", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            swFileSelector.Dispose()
             Return
         End If
 
         UpdateIsDsreInReport()
         lblSelectFiles.Text = "There " & SwString.StrIsArePlural(swFileSelector.SelectedFileCount, "file") & " selected"
+        swFileSelector.Dispose()
     End Sub
 
 
@@ -1093,9 +1105,11 @@ NormalExit:
         Next
 
         'Write the last line
-        swMsg = UpdatePartIndexEmitLine(swCmdProjectDb, strCurrentPartNumber, _
-            strPageNumberList, strDescription, strMfg, strVendor)
-        If swMsg <> "" Then GoTo NormalExit
+        If strCurrentPartNumber <> "" Then
+            swMsg = UpdatePartIndexEmitLine(swCmdProjectDb, strCurrentPartNumber, _
+                strPageNumberList, strDescription, strMfg, strVendor)
+            If swMsg <> "" Then GoTo NormalExit
+        End If
 
 NormalExit:
         swDsMdi.DbClose(swOpen)
