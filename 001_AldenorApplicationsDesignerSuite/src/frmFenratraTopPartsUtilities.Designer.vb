@@ -89,7 +89,7 @@ Partial Class frmFenratraTopPartsUtilities
         '
         Me.fnbOutputCsv.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.fnbOutputCsv.CheckFileExists = True
+        Me.fnbOutputCsv.CheckFileExists = False
         Me.fnbOutputCsv.FileName = ""
         Me.fnbOutputCsv.FolderName = ""
         Me.fnbOutputCsv.LabelText = "Output Csv File:"
