@@ -131,8 +131,8 @@ Public Class frmFenratraTopPartsUtilities
             ' Values must stay in the same order as the header written at 254.
             sbValidate.AppendLine(strMfgPartNumber & "," & _
                                   SwString.IIf(Not rowDs Is Nothing, "X", "") & "," & _
-                                  strMfgName & "," & _
-                                  strVendorName & "," & _
+                                  """" & strMfgName.Replace("""", """""") & """," & _
+                                  """" & strVendorName.Replace("""", """""") & """," & _
                                   dblMfgListPrice & "," & _
                                   dblVendorMultiplier & "," & _
                                   dblVendorPriceDs & "," & _

@@ -262,8 +262,8 @@ Public Class DiagnosticTests
                             End Sub)
         MainWindow().mnuToolsFenratraTopParts.PerformClick()
 
-        Assert.Contains("MA-418,X,TAC,TAC,150,0.5,75,7.5,X,60,7.5,", strValidate)
-        Assert.Contains("MA-999,,,,0,0,0,10,,0,10,", strValidate)
+        Assert.Contains("MA-418,X,""TAC"",""TAC"",150,0.5,75,7.5,X,60,7.5,", strValidate)
+        Assert.Contains("MA-999,,"""","""",0,0,0,10,,0,10,", strValidate)
         Assert.StartsWith("MA-418, TAC,TAC,3,", strSocc)
     End Sub
 
