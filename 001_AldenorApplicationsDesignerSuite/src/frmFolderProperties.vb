@@ -109,7 +109,8 @@ Public Class frmFolderProperties
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
         'Get the selected folder type from the list
-        Dim strNewFolderType As String = CType(lbxFolderType.SelectedItem, SwListBoxItem).ValueText
+        Dim strNewFolderType As String = mtnFolder.FolderType
+        If lbxFolderType.SelectedItem IsNot Nothing Then strNewFolderType = CType(lbxFolderType.SelectedItem, SwListBoxItem).ValueText
 
         'If they are the same, there is nothing to change
         If strNewFolderType <> mtnFolder.FolderType Then
