@@ -329,14 +329,22 @@ Cleanup:
         Dim strError As String
         Dim cmd As SwDbCommand = PartsDb.Open(strError)
         If strError <> "" Then
+            e.Cancel = True
+            MessageBox.Show(strError, "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
         Dim sSQL As String
         ' The row is matched on VendorID plus DiscountCode, which is the pair shown in the first
         ' two columns, so that pair must identify a single row.
-        sSQL = "UPDATE DiscountMultipliers SET DiscountMultiplier = " & dblNewValue.ToString() & " WHERE VendorID = " & Types.SwString.StrSql(e.Item.Text) & " AND DiscountCode = " & Types.SwString.StrSql(e.Item.SubItems(1).Text)
+        sSQL = "UPDATE DiscountMultipliers SET DiscountMultiplier = " & dblNewValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE VendorID = " & Types.SwString.StrSql(e.Item.Text) & " AND DiscountCode = " & Types.SwString.StrSql(e.Item.SubItems(1).Text)
         cmd.ExecuteNonQuery(sSQL, strError)
+        If strError <> "" Then
+            PartsDb.Close()
+            e.Cancel = True
+            MessageBox.Show(strError, "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
 
         ' Reformats the cell to four decimals, so 1.5 shows as "1.5000".
         e.Item.SubItems(2).Text = Types.SwDouble.Format(dblNewValue, "0.0000", False)

@@ -79,22 +79,25 @@ Public Class OptionsJobsTests
     End Sub
 
     ' J43: a multiplier edited in the list is stored in the parts database; one out of range
-    ' (above 2) is refused.
+    ' (above 2) is refused, and one typed with a decimal comma under de-DE is stored too.
     <Fact>
     Public Sub J43_DiscountMultiplierEditIsStoredInThePartsDatabase()
         Dim strSql As String = "SELECT DiscountMultiplier FROM DiscountMultipliers WHERE VendorID = 'TAC' AND DiscountCode = 'B'"
         Dim astrSeen() As String = Nothing
         InOptions(Sub(dlg)
                       Dim lvi As ListViewItem = dlg.lvxDiscountMultipliers.Items.Cast(Of ListViewItem).Single(Function(x) x.Text = "TAC" AndAlso x.SubItems(1).Text = "B")
-                      For Each strValue As String In {"2.5", "0.6", "0.5"}
-                          dlg.lvxDiscountMultipliers.StartEditing(dlg.txtDiscountMultiplierListViewEditField, lvi, 2)
-                          dlg.txtDiscountMultiplierListViewEditField.Text = strValue
-                          dlg.lvxDiscountMultipliers.EndEditing(True)
+                      For Each strValue As String In {"2.5", "0.6", "0,5"}
+                          WithCulture(If(strValue.Contains(","), "de-DE", ""),
+                                      Sub()
+                                          dlg.lvxDiscountMultipliers.StartEditing(dlg.txtDiscountMultiplierListViewEditField, lvi, 2)
+                                          dlg.txtDiscountMultiplierListViewEditField.Text = strValue
+                                          dlg.lvxDiscountMultipliers.EndEditing(True)
+                                      End Sub)
                           astrSeen = If(astrSeen, {}).Concat(Column(gDsGlobals.Application.PartsDatabasePath, strSql)).Concat({lvi.SubItems(2).Text}).ToArray
                       Next
                       dlg.Close()
                   End Sub)
-        Assert.Equal({"0.5", "0.5000", "0.6", "0.6000", "0.5", "0.5000"}, astrSeen)
+        Assert.Equal({"0.5", "0.5000", "0.6", "0.6000", "0.5", "0,5000"}, astrSeen)
     End Sub
 
     ' J44: Find All saves the PDF folder, looks up every PDF the parts database names there and

@@ -75,6 +75,17 @@ Friend Module TestHost
         Return frm
     End Function
 
+    ' Runs actCall with the thread's culture set to strCulture, such as de-DE with its decimal comma.
+    Public Sub WithCulture(ByVal strCulture As String, ByVal actCall As Action)
+        Dim ciSaved As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(strCulture)
+        Try
+            actCall()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = ciSaved
+        End Try
+    End Sub
+
     ' Raises a menu's Popup, which sets the items' Enabled and Visible as the user would see them.
     Public Sub Popup(ByVal mnu As Menu)
         mnu.GetType().GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mnu, New Object() {EventArgs.Empty})
