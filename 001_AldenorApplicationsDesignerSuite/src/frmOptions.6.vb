@@ -153,7 +153,7 @@ Partial Public Class frmOptions
 
 	Private Sub btnSoftwareTagEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSoftwareTagEdit.Click
 		If lvSoftwareTags.SelectedItems.Count = 0 Then
-			btnSoftwareTagRemove.Enabled = False
+			btnSoftwareTagEdit.Enabled = False
 		Else
 			Dim selected As ListViewItem = lvSoftwareTags.SelectedItems(0)
 
