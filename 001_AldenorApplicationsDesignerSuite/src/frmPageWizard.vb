@@ -409,6 +409,7 @@ Cleanup:
 
 
         frmStatus.Close()
+        frmStatus.Dispose()
 
         If strError <> "" Then
             MessageBox.Show(strError, "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -545,7 +546,7 @@ Cleanup:
 
     ''' <summary>
     ''' Saves each document as it is closed and rescans it into the project database. Nothing means
-    ''' there is nothing left to save. A non-empty return reports the error from the rescan.
+    ''' there is nothing left to save. A non-empty return reports the error from the save or the rescan.
     ''' </summary>
     Private Function UpdatePagesOnDocumentCloseCallback(ByVal visDoc As Microsoft.Office.Interop.Visio.Document) As String
 
@@ -560,6 +561,7 @@ Cleanup:
                 visDoc.Save()
             Catch ex As Exception
                 strError = "Unable to save " & visDoc.Name & ": " & ex.Message
+                Return strError
             End Try
 
             dbProject = New ProjectDb(gDsGlobals)
