@@ -90,7 +90,7 @@ Public Class frmPdfDownload
         Dim strPath As String
 
         For Each strPath In objPdfView.LocalPaths
-            cbxDestinationPdfPath.Items.Add(IO.SwFile.FileSpecFitControlWidth(strPath, cbxDestinationPdfPath, "", -1))
+            cbxDestinationPdfPath.Items.Add(strPath)
         Next
         ' SelectedIndex 0 below needs at least one item, so the application's PDF folder is the
         ' fallback when no local paths exist.

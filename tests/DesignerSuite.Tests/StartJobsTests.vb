@@ -261,7 +261,8 @@ Public Class StartJobsTests
 
     <Fact>
     Public Sub J5_BelimoCutSheetsAreOfferedAndFetchedWhenThePartsDatabaseHasBelimo()
-        Dim strPdfFolder As String = NewFolder("J5Pdf")
+        ' A path too long for the destination box is still the folder the files go to.
+        Dim strPdfFolder As String = NewFolder("J5 Belimo cut sheets for the air handling units of the north plant room")
         StartBehindLicence()
         Dim objServer As Process = StartDownloadServer()
         Try
