@@ -150,6 +150,7 @@ Cleanup:
         If objFileSelector.ErrorMessage <> "" Then
             MessageBox.Show(objFileSelector.ErrorMessage, "Reporting Engine", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
+            objFileSelector.Dispose()
             Exit Sub
         End If
 
@@ -159,8 +160,9 @@ Cleanup:
 
         lblSelectFiles.Text = "There " & StrIsArePlural(objFileSelector.SelectedFileCount, "file") _
             & " selected"
-        If objFileSelector.SelectedFileCount = 0 Then Exit Sub
+        If objFileSelector.SelectedFileCount = 0 Then objFileSelector.Dispose() : Exit Sub
 
+        objFileSelector.Dispose()
     End Sub
 
     Private Sub btnSelectAreaSystems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -177,6 +179,7 @@ Cleanup:
         If objSystemSelector.ErrorMessage <> "" Then
             MessageBox.Show(objSystemSelector.ErrorMessage, "Reporting Engine", _
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
+            objSystemSelector.Dispose()
             Exit Sub
         End If
 
@@ -184,6 +187,7 @@ Cleanup:
 
         lblSelectSystems.Text = "There " & StrIsArePlural(objSystemSelector.SelectedSystemCount, "system") _
             & " selected"
+        objSystemSelector.Dispose()
     End Sub
 
     Private Sub optSelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
