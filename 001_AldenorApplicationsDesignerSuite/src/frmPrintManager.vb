@@ -112,7 +112,7 @@ Public Class frmPrintManager
 
       imgVisioFile = SwImage.LoadImageFromAssembly("VisioFile.bmp", strError)
       If imgVisioFile Is Nothing Then
-        Exit Function
+        Return strError
       End If
       Me.imlImageList.Images.Add(imgVisioFile)
       ' Add appends to the end, so the new image's index is Count - 1, after the images loaded
@@ -121,7 +121,7 @@ Public Class frmPrintManager
 
       imgVisioPage = SwImage.LoadImageFromAssembly("VisioPage.bmp", strError)
       If imgVisioPage Is Nothing Then
-        Exit Function
+        Return strError
       End If
       Me.imlImageList.Images.Add(imgVisioPage)
       mintVisioPageImageIndex = Me.imlImageList.Images.Count - 1
@@ -137,7 +137,7 @@ Public Class frmPrintManager
       strSQL = ProjectDb.qryPrintManager_Pages
       strError = tblProjectDbVsdPage.LoadFromDatabase(strSQL, ProjectDbVsdPageTable.LoadFromDatabaseFlags.FromForeignKeys)
       If strError <> "" Then
-        Exit Function
+        Return strError
       End If
 
       ' Min starts high and max low so the first positive page number sets both. Pages numbered 0
@@ -330,6 +330,9 @@ Public Class frmPrintManager
   '======================================================================
   Private Sub btnSelectPageRange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectPageRange.Click
 
+    If tvPrintManager.Nodes.Count = 0 Then
+      Exit Sub
+    End If
     Dim frmRange As New frmPrintManagerRange
 
     frmRange.PageStart = mintPageNumberMin
@@ -371,6 +374,9 @@ Public Class frmPrintManager
   End Sub
 
   Private Sub btnUnselectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnselectAll.Click
+    If tvPrintManager.Nodes.Count = 0 Then
+      Exit Sub
+    End If
     UnselectAll(tvPrintManager_Root)
   End Sub
   Private Sub UnselectAll(ByVal tnNode As VsdSelectorTreeNode)
@@ -437,7 +443,9 @@ Public Class frmPrintManager
 
     Dim alPages As New ArrayList
 
-    GetCheckedPageList(tvPrintManager_Root, alPages)
+    If tvPrintManager.Nodes.Count > 0 Then
+      GetCheckedPageList(tvPrintManager_Root, alPages)
+    End If
 
     If alPages.Count = 0 Then
       MessageBox.Show("There are no pages selected to print", "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -478,6 +486,7 @@ Public Class frmPrintManager
     strError = ds2frmStatus.ErrorMessage
 
     ds2frmStatus.Close()
+    ds2frmStatus.Dispose()
 
     MessageBox.Show("Printing Complete.", "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
