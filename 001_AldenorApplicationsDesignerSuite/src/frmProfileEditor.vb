@@ -397,7 +397,10 @@ Partial Public Class frmProfileEditor
 
         dlgNew.Initialize(varProfileNames)
 
-        If dlgNew.ShowDialog() = DialogResult.Cancel Then Exit Sub
+        If dlgNew.ShowDialog() = DialogResult.Cancel Then
+            dlgNew.Dispose()
+            Exit Sub
+        End If
 
         ' Get the name of the profile to copy the settings from
         strProfileTemplateSource = dlgNew.SelectedProfile
@@ -595,6 +598,7 @@ Cleanup:
     Private Sub mnuEditFolderTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEditFolderTypes.Click
         Dim dlgFolderTypes As frmProfileEditorFolderTypes
         Dim colProfileEditorNodes As Collection, treNode As ProfileEditorTreeNode
+        Dim strError As String
 
         dlgFolderTypes = New frmProfileEditorFolderTypes
         dlgFolderTypes.Initialize(Me.FolderTypeTable)
@@ -602,7 +606,12 @@ Cleanup:
 
         If dlgFolderTypes.FolderTypesHaveChanged Then
             ' Reload the folder type table and labels
-            LoadProfileDatabase(SwConnProfile.FileName)
+            strError = LoadProfileDatabase(SwConnProfile.FileName)
+            If strError <> "" Then
+                MessageBox.Show("Unable to reload folder types: " & strError, "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                dlgFolderTypes.Dispose()
+                Exit Sub
+            End If
             ' LoadProfileDatabase rebuilds the folder type table and refills imlProfile, so image
             ' indexes held by existing nodes may no longer match. Every node, root included, has
             ' its indexes looked up again from its code.
@@ -1235,7 +1244,7 @@ Cleanup:
         Dim tnParent As ProfileEditorTreeNode
 
         tnNewFolder = CType(e.SelectedNode, ProfileEditorTreeNode)
-        If tnNewFolder Is Nothing AndAlso Not tnNewFolder.Parent Is Nothing Then Exit Sub
+        If tnNewFolder Is Nothing OrElse tnNewFolder.Parent Is Nothing Then Exit Sub
 
         tnParent = CType(tnNewFolder.Parent, ProfileEditorTreeNode)
         ' The parent's children are reordered by code and name first, and duplicate sibling names
