@@ -420,6 +420,7 @@ Partial Public Class frmProjectExplorer
 			mfrmSelectProfile = New frmProjectNewSelectProfile
 			mfrmSelectProfile.Initialize(strProfiles)
 			If mfrmSelectProfile.ShowDialog = DialogResult.Cancel Then
+				mfrmSelectProfile.Dispose()
 				Exit Sub
 			Else
 				strProfileFullPath = gDsGlobals.Application.ApplicationPath & "Profiles\" & mfrmSelectProfile.SelectedProfile & ".mdb"
@@ -710,6 +711,7 @@ Partial Public Class frmProjectExplorer
 			' time of the copy.
 			tnParentNode = tvProjectTree_GetSelectedNode()
 			If tnParentNode Is Nothing Then
+				frmLibrarySelect.Dispose()
 				Exit Sub
 			End If
 
@@ -719,6 +721,7 @@ Partial Public Class frmProjectExplorer
 			'Check for an error
 			If strError <> "" Then
 				MessageBox.Show(strError, "Error Copying File", MessageBoxButtons.OK, MessageBoxIcon.Error)
+				frmLibrarySelect.Dispose()
 				Exit Sub
 			End If
 
