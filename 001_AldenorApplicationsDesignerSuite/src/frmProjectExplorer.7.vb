@@ -38,7 +38,7 @@ Partial Public Class frmProjectExplorer
         ' reloaded.
         strErr = SwDirectory.DirectoryCopy(strSourceFullPath, strDestFullPath, True)
         If strErr <> "" Then
-            MessageBox.Show(strErr, "Error Moving Folder", MessageBoxButtons.OKCancel, MessageBoxIcon.Error)
+            MessageBox.Show(strErr, "Error Moving Folder", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
@@ -123,13 +123,16 @@ Partial Public Class frmProjectExplorer
             Exit Sub
         End If
 
-        ' The result of deleting the source is not checked. Emptying the clipboard stops the same
-        ' cut from being pasted a second time.
+        ' If the source cannot be deleted, the user is told and the clipboard still reads FileCut.
+        ' Emptying the clipboard stops the same cut from being pasted a second time.
         If ClipboardStatus = ClipboardStatusType.FileCut Then
-            Call SwFile.FileDelete(strSourceFullFileName, False, "")
-            ' After a copy the clipboard is kept, so each further paste gets the next "Copy (n)
-            ' of" name.
-            ClipboardStatus = ClipboardStatusType.Empty
+            If SwFile.FileDelete(strSourceFullFileName, False, "") Then
+                ' After a copy the clipboard is kept, so each further paste gets the next "Copy (n)
+                ' of" name.
+                ClipboardStatus = ClipboardStatusType.Empty
+            Else
+                MessageBox.Show("Unable to delete '" & strSourceFullFileName & "'.", "Unable to Move File", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End If
 
         Call lvFileList_Refresh()
@@ -291,7 +294,10 @@ Partial Public Class frmProjectExplorer
         ' The folder is locked so the new file is always created in the selected tree folder.
         frmProjectFolderOpenSave.DontAllowUserToChangeFolder = True
 
-        If frmProjectFolderOpenSave.ShowDialog() = DialogResult.Cancel Then Exit Sub
+        If frmProjectFolderOpenSave.ShowDialog() = DialogResult.Cancel Then
+            frmProjectFolderOpenSave.Dispose()
+            Exit Sub
+        End If
 
         strSave = frmProjectFolderOpenSave.FileName
         ' FileName is read before Dispose because the form cannot be used afterwards.
