@@ -29,12 +29,13 @@ Partial Public Class frmProjectExplorer
                 strError = objSelector.ErrorMessage
             Else
                 ' With no files selected the routine ends silently, without the form or a message.
-                If objSelector.SelectedFileCount = 0 Then Exit Sub
+                If objSelector.SelectedFileCount = 0 Then objSelector.Dispose() : Exit Sub
 
                 objForm = New frmPageWizard
                 objForm.ShowDialog()
                 objForm.Dispose()
             End If
+            objSelector.Dispose()
 
             ' strError is only assigned from the selector, and in VB a string left at Nothing
             ' compares equal to "", so no message appears after a normal run.
@@ -274,6 +275,7 @@ Partial Public Class frmProjectExplorer
             objForm = New frmWptIntegration
             Call objForm.Initialize(gDsGlobals)
             objForm.ShowDialog()
+            objForm.Dispose()
         End If
 
         If (strError <> "") Then MessageBox.Show("Unable to start WorkPlace Tech Generation Utility: " & strError, "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -438,6 +440,8 @@ Partial Public Class frmProjectExplorer
         Next
 
 ExitSub:
+        Call ConnectionDs2000.Close()
+        If ConnectionExcel IsNot Nothing Then Call ConnectionExcel.Close()
         If strError <> "" Then
             MessageBox.Show(strError)
         Else
@@ -468,6 +472,7 @@ ExitSub:
 
         ConnectionStd = New SwDbConnection("C:\Program Files\Designer SUite 2005\db\System Library.mdb")
         CommandStd = ConnectionStd.Open(strError)
+        If (CommandStd Is Nothing) Then GoTo ExitSub
 
         ' All three targets are emptied first, so a rerun does not duplicate rows.
         strSql = "DELETE FROM tblSystemLibraryCategories"
@@ -626,6 +631,7 @@ ExitSub:
 
         If (objVisioApp Is Nothing) Then
             MessageBox.Show("There is no current instance of Visio available")
+            Exit Sub
         End If
 
         strFunctionName = strStaticFunctionName
