@@ -146,10 +146,11 @@ Public Class frmSensorV4Tester
                     ' Filled fields T2, T3 and T5 give "T2-T5", and the loop below adds "(Missing
                     ' T4)".
                     Dim strTerm As String = "T" & intMinT.ToString & "-T" & intMaxT.ToString
+                    If intMinT = 0 Then strTerm = "None"
 
                     'Check for empties within the range
                     Dim strMissingTerms As String = String.Empty
-                    For count As Integer = intMinT To intMaxT
+                    For count As Integer = Math.Max(intMinT, 1) To intMaxT
                         If strTermText(count) = String.Empty Then
                             If strMissingTerms <> String.Empty Then strMissingTerms &= ", "
                             strMissingTerms &= "T" & count.ToString
