@@ -97,7 +97,11 @@ TypicalOfTextboxWrapper.RangeErrorTitle = "Site Manager"
 ' Values below 1 are rejected with this message.
 TypicalOfTextboxWrapper.RangeErrorMessage = "Typical Of Value must be at least 1"
 
-LoadAreaTree()
+Dim strLoadErrMsg As String = LoadAreaTree()
+If strLoadErrMsg <> "" Then
+MessageBox.Show("Unable to load areas: " + strLoadErrMsg, "Site Manager", MessageBoxButtons.OK, MessageBoxIcon.Error)
+btnOK.Enabled = False
+End If
 LoadSystems()
 
 ' BeginUpdate suppresses repainting while the whole tree is expanded.
@@ -466,7 +470,10 @@ Select Case tnChild.NodeType
 		End If
 		intNextDisplayOrder += 1
 
-		SaveAreaTreeChildren(swCmdProjectDb, tnChild, intNextDisplayOrder)
+		strErrMsg = SaveAreaTreeChildren(swCmdProjectDb, tnChild, intNextDisplayOrder)
+		If strErrMsg <> "" Then
+			Return strErrMsg
+		End If
 
 	Case SiteManagerTreeNodeType.VisioSystem, SiteManagerTreeNodeType.ExcelSystem
 		strSystemCmd = "UPDATE VsdSystems SET " _
@@ -480,7 +487,10 @@ Select Case tnChild.NodeType
 		End If
 		intNextDisplayOrder += 1
 
-		SaveAreaTreeChildren(swCmdProjectDb, tnChild, intNextDisplayOrder)
+		strErrMsg = SaveAreaTreeChildren(swCmdProjectDb, tnChild, intNextDisplayOrder)
+		If strErrMsg <> "" Then
+			Return strErrMsg
+		End If
 
 	Case SiteManagerTreeNodeType.VisioSubSystem, SiteManagerTreeNodeType.ExcelSubSystem
 		strSubSystemCmd = "UPDATE VsdSystems SET " _
