@@ -51,7 +51,7 @@ Partial Class frmSystemCategoryTreeUtilities
         '
         Me.fnbCsvOutput.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.fnbCsvOutput.CheckFileExists = True
+        Me.fnbCsvOutput.CheckFileExists = False
         Me.fnbCsvOutput.FileName = ""
         Me.fnbCsvOutput.FolderName = ""
         Me.fnbCsvOutput.LabelText = "Save As Csv File Name:"
