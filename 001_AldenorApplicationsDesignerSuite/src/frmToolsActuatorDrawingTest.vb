@@ -131,6 +131,10 @@ Public Class frmToolsActuatorDrawingTest
             vsoWindow.Activate()
 
             Dim strMfgID As String = SwComboBox.GetSelectedSwListBoxItemValue(cbxManufacturer)
+            If strMfgID = String.Empty Then
+                strReturn = "No manufacturer selected"
+                GoTo METHODEXIT
+            End If
             Dim conn As New SwDbConnection(gDsGlobals.Application.PartsDatabasePath)
             Dim strSql As String _
                 = "SELECT * FROM Parts_Actuators" _
@@ -145,7 +149,7 @@ Public Class frmToolsActuatorDrawingTest
             Dim intEnd As Integer = Convert.ToInt32(nudEnd.Value)
             pbStatus.Value = 0
             ' One step per part. For example, Start 3 and End 7 gives 5.
-            pbStatus.Maximum = intEnd - intStart + 1
+            pbStatus.Maximum = Math.Max(0, intEnd - intStart + 1)
             btnCancel.Enabled = True
             ' A cancel from an earlier run must not stop this one.
             Abort = False
