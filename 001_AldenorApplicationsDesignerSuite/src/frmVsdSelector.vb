@@ -138,8 +138,8 @@ Public Class frmVsdSelector
             cmdProjectDb = gDsGlobals.GetProjectDbCommand(strError)
 
             If Not cmdProjectDb Is Nothing Then
-                If AutoSetVsdFilesIsSelected Then SetVsdFilesIsSelected(cmdProjectDb, intSelectedFileCount)
-                If AutoSetIsDsreSelected Then SetIsDsreSelected(cmdProjectDb, intSelectedFileCount)
+                If AutoSetVsdFilesIsSelected Then strError = SetVsdFilesIsSelected(cmdProjectDb, intSelectedFileCount)
+                If AutoSetIsDsreSelected AndAlso strError = "" Then strError = SetIsDsreSelected(cmdProjectDb, intSelectedFileCount)
                 cmdProjectDb.CloseConnection()
                 SelectedFileCount = intSelectedFileCount
             End If
@@ -287,8 +287,8 @@ Public Class frmVsdSelector
 
     Private Sub frmVsdSelector_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' A Static local in an instance method lasts for the life of this form instance. Later
-        ' Load events therefore keep the existing tree and only reset its expansion.
+        ' A Static local in an instance method lasts for the life of this form instance. Load
+        ' events after a successful load therefore keep the existing tree and only reset its expansion.
         Static boolLoaded As Boolean
         Dim boolIsProjectDbNew As Boolean
         Dim strError As String
@@ -308,8 +308,9 @@ Public Class frmVsdSelector
             End If
         End If
 
-        boolLoaded = True
+        If strError = "" Then boolLoaded = True
         If strError <> "" Then
+            If tvVsdFiles.Nodes.Count = 0 Then tvVsdFiles.Nodes.Add(New VsdSelectorTreeNode(Nothing, "00" & gDsGlobals.Project.ProjectName))
             MessageBox.Show("Unable to start Print Manager: " & strError, _
                 "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
