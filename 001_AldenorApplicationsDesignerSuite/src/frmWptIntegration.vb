@@ -372,13 +372,13 @@ Public Class frmWptIntegration
                                 Dim dblCheckHighValue As Double
                                 ' Runs the point-type mapping before the address is set, so an
                                 ' analog point with an unmapped type skips its location and range.
-                                ' The message is logged at Information level, and only error and
-                                ' warning counts are checked below. The GoTo resumes at
+                                ' The message is logged as a warning, so the user is asked before
+                                ' anything is saved or sent. The GoTo resumes at
                                 ' ErrorOccurred with the next point.
                                 If DsPointTypeToAiType(intPointType, dblCheckLowValue, dblCheckHighValue) = -1 Then
                                     ' this is not an Analog Input or Analog Output point
                                     objMessageLogList.AddMessage(strBomTag & "." & strPointName & " (" & strPointSoftwareTag & "): " _
-                                        & "The Point Type is Unknown", SwMessageType.Information, 0, 0)
+                                        & "The Point Type is Unknown", SwMessageType.Warning, 0, 0)
                                     GoTo ErrorOccurred
                                 End If
 
@@ -725,7 +725,7 @@ Cleanup:
     End Function
 
     ''' <summary>
-    ''' Only AI, AO, DI and DO map; anything else returns 0.
+    ''' Only AI, AO, DI and DO map; anything else returns WPTControlObjectTypeNull.
     ''' </summary>
     Private Function IoTypeToControlObjectType(ByVal strIoType As String) As WPTApImp.WPTControlObjectType
         Select Case strIoType
@@ -738,7 +738,7 @@ Cleanup:
             Case "DO"
                 Return WPTApImp.WPTControlObjectType.ctBinaryOutput
             Case Else
-                Return 0
+                Return WPTControlObjectTypeNull
         End Select
     End Function
 

@@ -392,7 +392,13 @@ Public Class ToolsJobsTests
         File.WriteAllText(Path.Combine(DrawingsFolder(), "Controls.vsd"), "<VisioDocument><DocumentProperties/><Masters/><Pages><Page ID=""0"" Name=""Controls"">" & _
             "<Shape ID=""1"" Name=""Part""><Cell N=""Prop.PartNumber"" F=""&quot;MNL-800-101&quot;""/><Cell N=""Prop.BomTag"" F=""&quot;C1&quot;""/>" & strPoints & "</Shape></Page></Pages></VisioDocument>")
         Dim strWxp As String = Path.Combine(mstrRoot, "WptImport.wxp")
-        Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(strWxp)
+        Dim lstLogs As New List(Of String)
+        Using objAnswer As New MessageBoxAnswer("OK"), objFile As New FileDialogAnswer(strWxp), tmrLog As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler tmrLog.Tick, Sub()
+                                        For Each frmLog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "Display Messages").ToList()
+                                            lstLogs.Add(frmLog.Controls(0).Text) : frmLog.Close()
+                                        Next
+                                    End Sub
             WhileShown(Of frmWptIntegration)(
                 Sub(dlg)
                     dlg.optSelectAll.Checked = True
@@ -403,8 +409,12 @@ Public Class ToolsJobsTests
                     dlg.btnGenerateApp.PerformClick()
                     dlg.btnCancelClose.PerformClick()
                 End Sub, Sub() frm.mnuToolsWorkPlaceTech.PerformClick())
-            Assert.Equal({"File Saved to '" & strWxp & "'.  You can now have WorkPlace Tech run the import script by clicking the Import button in the WorkPlace Tech Open Project dialog and browsing to this file.", _
-                "Unable to Launch WorkPlace Tech:  It is not installed in an expected location.  Please contact Aldenor Technologies."}, objAnswer.Texts.ToArray)
+            ' The analog point has no point type, so each run warns and asks before going on.
+            Dim strContinue As String = "There were warnings generated while creating the WorkPlace Tech Application.  Continue anyway?"
+            Assert.Equal({strContinue, "File Saved to '" & strWxp & "'.  You can now have WorkPlace Tech run the import script by clicking the Import button in the WorkPlace Tech Open Project dialog and browsing to this file.", _
+                strContinue, "Unable to Launch WorkPlace Tech:  It is not installed in an expected location.  Please contact Aldenor Technologies."}, objAnswer.Texts.ToArray)
+            Assert.All(lstLogs, Sub(strLog) Assert.Contains("Warning: C1.UI1 (ZN-T): The Point Type is Unknown", strLog))
+            Assert.Equal(2, lstLogs.Count)
         End Using
         Dim xApplication As Xml.Linq.XElement = Xml.Linq.XDocument.Load(strWxp).Root.Elements.Single
         Assert.Contains("C1", xApplication.ToString)
