@@ -331,10 +331,11 @@ Module modMain
 			objZip.Open(strZipFilespec)
 			' This extraction runs on every launch while the zip is present.
 			objZip.Entries.Extract("DS2005.MDB", strDs2005MdbFilespec)
-			objZip.Close()
 			UnzipDs2005Mdb = String.Empty
 		Catch ex
 			UnzipDs2005Mdb = ex.Message
+		Finally
+			objZip.Close()
 		End Try
 	End Function
 
