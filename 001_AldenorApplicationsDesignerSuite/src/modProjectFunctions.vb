@@ -80,9 +80,10 @@ Module modProjectFunctions
 		' The folder-type table must be loaded before any tree node is built, because the root
 		' image indexes below come from it.
 		ProjectLoadFolderTypeAndImageTable(frm)
-		' Every early return in this function comes before BeginUpdate, so painting is never left
+		' Any early return after BeginUpdate calls EndUpdate first, so painting is never left
 		' suspended on exit.
 		frm.tvProjectTree.BeginUpdate()
+		Try
 		' With a DsLauncher the tree comes from its folder list with fixed paths. Otherwise it is
 		' built by scanning the disk under the project root.
 		If Not gDsGlobals.Project.DsLauncher Is Nothing Then
@@ -98,6 +99,14 @@ Module modProjectFunctions
 			frm.tvProjectTree.Nodes.Add(tnRoot)
 			ProjectLoadSubTree(tnRoot)
 		End If
+		Catch ex As Exception
+			frm.tvProjectTree.Nodes.Clear()
+			frm.tvProjectTree.EndUpdate()
+			MessageBox.Show("Unable to read Project Folders: " & ex.Message, "Unable to Load Project", _
+				MessageBoxButtons.OK, MessageBoxIcon.Error)
+			frm.Cursor = Cursors.Default
+			Return False
+		End Try
 		gDsGlobals.Project.RootTreeNode = tnRoot
 
 		tblProfile = New ProjectDbParameterTable(gDsGlobals)
@@ -280,7 +289,7 @@ Module modProjectFunctions
 					MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
 				' Usability187.PeriodChar
-			ElseIf InStr(StrChopRight(strProjectFileName, 4), ".") > 0 Then
+			ElseIf InStr(StrChopRight(FileSpecFileName(strProjectFileName), 4), ".") > 0 Then
 				MessageBox.Show("The Project Name cannot contain any periods.", "Designer Suite 2005", _
 					MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -299,6 +308,7 @@ Module modProjectFunctions
 					= DialogResult.Cancel Then Return String.Empty
 			' The confirmation above is the only guard before the existing folder and everything
 			' in it is deleted.
+			ProjectClose(frm)
 			DirectoryDelete(strProjectRootPath, True)
 		End If
 
@@ -425,7 +435,11 @@ Module modProjectFunctions
 				' The folder on disk is named with the type code in front of the name. For
 				' example, code "01" and name "Plans" give "01Plans".
 				strFolderPath = strParentPath & "\" & strFolderTypeCode & strFolderName
-				strErr = DirectoryCreate(strFolderPath)
+				If strParentPath = "" Then
+					strErr = "No parent folder"
+				Else
+					strErr = DirectoryCreate(strFolderPath)
+				End If
 				If strErr <> "" Then
 					' A folder that cannot be created is skipped and its error dropped. Its PNID
 					' slot stays unset, so its children get no parent path.
@@ -596,6 +610,7 @@ Module modProjectFunctions
 		' passes a literal, so there the value is dropped.
 		boolFolderTypesHaveChanged = fpp.FolderTypesHaveChanged
 		fpp.Close()
+		fpp.Dispose()
 	End Function
 #End Region ' Project Properties
 End Module

@@ -39,6 +39,10 @@ Public Class ProjectJobsTests
         FileNewProject(frm, Path.Combine(strFolder, "Beta.ds2"))
         Assert.True(File.Exists(Path.Combine(strFolder, "Beta", "02Schedules", "BlankExcel.xls")))
         Assert.True(File.Exists(Path.Combine(strFolder, "Beta", "03Documents", "BlankWord.doc")))
+        ' A period in a folder above the project is no period in the project's name.
+        Dim strDotted As String = NewFolder("J11 Site 1.2")
+        FileNewProject(frm, Path.Combine(strDotted, "Gamma.ds2"))
+        Assert.True(File.Exists(Path.Combine(strDotted, "Gamma", "Gamma.ds2")))
         frm.Close()
     End Sub
 
