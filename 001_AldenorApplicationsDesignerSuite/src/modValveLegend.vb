@@ -104,7 +104,7 @@ Module modValveLegend
                 Dim pdY As Double = 10
                 Dim pdX As Double = 0.6
 
-                sysNameMaster = visStencil.Masters.Item("System Text")
+                sysNameMaster = Nothing
 
                 Try
                     sysNameMaster = visStencil.Masters.Item("System Text")
