@@ -20,9 +20,10 @@ Public Class uctProjectPropertiesFolderIcon
   ' ***********************************************************************
   '
   Private Sub uctProjectPropertiesFolderIcon_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    ' Reset clears only the label and image, so a relative path set before Load stays stored but
-    ' is no longer shown.
+    ' Reset clears only the label and image, so the label is shown again from any relative path
+    ' stored before Load.
     Reset()
+    lblRelativePath.Text = mvarIconFileRelativePath
   End Sub
 
   ' ************************************************************************
@@ -103,10 +104,16 @@ Public Class uctProjectPropertiesFolderIcon
     ' Returns an empty string on success and the exception message on failure. A failed load
     ' leaves no image.
     Try
-      Dim bmp As New Bitmap(IconFileFullPath)
-      imgIcon.Image = bmp
+      Using src As New Bitmap(IconFileFullPath)
+        Dim bmp As New Bitmap(src)
+        Dim oldImage As Image = imgIcon.Image
+        imgIcon.Image = bmp
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+      End Using
     Catch exc As Exception
+      Dim oldFailed As Image = imgIcon.Image
       imgIcon.Image = Nothing
+      If oldFailed IsNot Nothing Then oldFailed.Dispose()
       Return exc.Message
     End Try
     Return String.Empty
