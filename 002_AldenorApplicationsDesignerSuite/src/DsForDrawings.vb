@@ -229,7 +229,11 @@ Imports Aldenor.IO.SwFile
       Case "SxwModuleOrder"
         Dim ds As New DsShape(shpColdStart)
         Dim dlg As New DsUcFormSxwModuleOrder
-        dlg.Initialize(shpColdStart.Document)
+        If shpColdStart Is Nothing Then
+          dlg.Initialize(visDoc)
+        Else
+          dlg.Initialize(shpColdStart.Document)
+        End If
         dlg.ShowDialog()
         dlg.Dispose()
         GC.Collect()
@@ -262,12 +266,17 @@ Imports Aldenor.IO.SwFile
         Dim frm As New frmDsSmartClone
         ' An empty return means success. Only the Generic form is shown, modeless. For other types
         ' the form is disposed without being shown.
-        If frm.Initialize(shpColdStart, g, strCloneType) = String.Empty Then
+        Dim strCloneResult As String = frm.Initialize(shpColdStart, g, strCloneType)
+        If strCloneResult = String.Empty Then
           If strCloneType = "Generic" Then
             frm.Show()
           Else
             frm.Dispose()
           End If
+        Else
+          frm.Dispose()
+          strResult = strCloneResult
+          MessageBox.Show(strResult, "Designer Suite 2005", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
 
       Case "AutoOvProperties"
