@@ -299,7 +299,7 @@ Module modMain
 			sb.Append(SwDataRow.GetStringValue(row, "DatabaseName", "", "") & "," & _
 				SwDataRow.GetStringValue(row, "VendorID", "", "") & "," & _
 				SwDataRow.GetStringValue(row, "DiscountCode", "", "") & "," & _
-				SwDataRow.GetDoubleValue(row, "DiscountMultiplier", 0.0, 0.0) & vbNewLine)
+				SwDataRow.GetDoubleValue(row, "DiscountMultiplier", 0.0, 0.0).ToString(System.Globalization.CultureInfo.InvariantCulture) & vbNewLine)
 		Next
 
 		strPath = SwFile.ApplicationPathWithTrailingSlash() & "Db\Parts_DiscountMultipliers.csv"

@@ -168,6 +168,9 @@ Public Class StartJobsTests
             Assert.False(gDsGlobals.Project.IsProjectOpen)
             Assert.Equal(700, gDsGlobals.Application.IniFile.ReadInteger("window", "MainWidth", 0))
             Assert.Contains("TAC,TAC,A,0.25", File.ReadAllText(strCsv))
+            ' A decimal comma in the backup would split the multiplier into two fields.
+            WithCulture("de-DE", AddressOf SaveDefaultDiscountMultipliers)
+            Assert.Contains("TAC,TAC,A,0.25", File.ReadAllText(strCsv))
             Dim strValue As String = ""
             modRegistry.RegistryRead(modRegistry.HKEY_LOCAL_MACHINE, "Software\Microsoft\Jet\3.5\Engines\", "SystemDB", strValue)
             Assert.Equal("System.mdw", strValue)
