@@ -71,10 +71,10 @@ Public Class frmDatabaseImportToSql
         Dim lstWorksheetNames As List(Of String)
         Dim strWorksheetName As String
         Dim owsOurSite As Worksheet
-        Dim intTopRow As Int32
-        Dim intLeftColumn As Int32
-        Dim intBottomRow As Int32
-        Dim intLastUsedColumn As Int32
+        Dim intFirstColumn As Int32
+        Dim intLastColumn As Int32
+        Dim intLastRow As Int32
+        Dim intFirstRow As Int32
         Dim intExcelRow As Int32
         Dim strPartNumber As String
         Dim strDescription As String
@@ -135,13 +135,13 @@ Public Class frmDatabaseImportToSql
             ' Lets the label repaint while the long row loop runs.
             System.Windows.Forms.Application.DoEvents()
 
-            SwExcel.Worksheet.GetUsedArea(owsOurSite, intTopRow, intLeftColumn, intLastUsedColumn, intBottomRow)
+            SwExcel.Worksheet.GetUsedArea(owsOurSite, intFirstColumn, intLastColumn, intFirstRow, intLastRow)
 
             ' The bar maximum is the bottom row, so setting Value to the row number stays in
             ' range.
-            SwProgressBar.Reset(pbStatus, intBottomRow)
+            SwProgressBar.Reset(pbStatus, intLastRow)
 
-            For intExcelRow = intLastUsedColumn To intBottomRow
+            For intExcelRow = intFirstRow To intLastRow
 
                 pbStatus.Value = intExcelRow
                 System.Windows.Forms.Application.DoEvents()
@@ -217,10 +217,10 @@ Cleanup:
         Dim strWorksheetName As String
         Dim astrWorksheetsToExclude() As String
         Dim owsWorksheet As Worksheet
-        Dim intTopRow As Int32
-        Dim intLeftColumn As Int32
-        Dim intBottomRow As Int32
-        Dim intLastUsedColumn As Int32
+        Dim intFirstColumn As Int32
+        Dim intLastColumn As Int32
+        Dim intLastRow As Int32
+        Dim intFirstRow As Int32
         Dim intExcelRow As Int32
         Dim strPartNumber As String
         Dim strDescription As String
@@ -277,11 +277,11 @@ Cleanup:
             lblStatus.Text = "Importing from Worksheet '" & strWorksheetName & "'"
             System.Windows.Forms.Application.DoEvents()
 
-            SwExcel.Worksheet.GetUsedArea(owsWorksheet, intTopRow, intLeftColumn, intLastUsedColumn, intBottomRow)
+            SwExcel.Worksheet.GetUsedArea(owsWorksheet, intFirstColumn, intLastColumn, intFirstRow, intLastRow)
 
-            SwProgressBar.Reset(pbStatus, intBottomRow)
+            SwProgressBar.Reset(pbStatus, intLastRow)
 
-            For intExcelRow = intLastUsedColumn To intBottomRow
+            For intExcelRow = intFirstRow To intLastRow
 
                 pbStatus.Value = intExcelRow
                 System.Windows.Forms.Application.DoEvents()
@@ -354,10 +354,10 @@ Cleanup:
         Dim lstWorksheetNames As List(Of String)
         Dim strWorksheetName As String
         Dim owsWorksheet As Worksheet
-        Dim intTopRow As Int32
-        Dim intLeftColumn As Int32
-        Dim intBottomRow As Int32
-        Dim intLastUsedColumn As Int32
+        Dim intFirstColumn As Int32
+        Dim intLastColumn As Int32
+        Dim intLastRow As Int32
+        Dim intFirstRow As Int32
         Dim intExcelRow As Int32
         Dim strPartNumber As String
         Dim strDescription As String
@@ -411,11 +411,11 @@ Cleanup:
             lblStatus.Text = "Importing from Worksheet '" & strWorksheetName & "'"
             System.Windows.Forms.Application.DoEvents()
 
-            SwExcel.Worksheet.GetUsedArea(owsWorksheet, intTopRow, intLeftColumn, intLastUsedColumn, intBottomRow)
+            SwExcel.Worksheet.GetUsedArea(owsWorksheet, intFirstColumn, intLastColumn, intFirstRow, intLastRow)
 
-            SwProgressBar.Reset(pbStatus, intBottomRow)
+            SwProgressBar.Reset(pbStatus, intLastRow)
 
-            For intExcelRow = intLastUsedColumn To intBottomRow
+            For intExcelRow = intFirstRow To intLastRow
 
                 pbStatus.Value = intExcelRow
                 System.Windows.Forms.Application.DoEvents()

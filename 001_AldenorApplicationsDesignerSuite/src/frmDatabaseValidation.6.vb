@@ -102,13 +102,13 @@ Partial Public Class frmDatabaseValidation
                 ' thread.
                 Application.DoEvents()
 
-                Dim intX1, intY1, intX2, intY2 As Integer
+                Dim intLastColumn, intFirstColumn, intLastRow, intFirstRow As Integer
                 Dim dblPrice As Double
-                SwExcel.Worksheet.GetUsedArea(objWorksheet, intY1, intX1, intY2, intX2)
-                SwProgressBar.Reset(pbTacPricingImport, intX2)
+                SwExcel.Worksheet.GetUsedArea(objWorksheet, intFirstColumn, intLastColumn, intFirstRow, intLastRow)
+                SwProgressBar.Reset(pbTacPricingImport, intLastRow)
 
                 Dim iRow As Integer
-                For iRow = intY2 To intX2
+                For iRow = intFirstRow To intLastRow
                     pbTacPricingImport.Value = iRow
                     Application.DoEvents()
 
