@@ -75,7 +75,7 @@ Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As S
     Me.Hide()
 End Sub
 
-    Private Sub tbcProjectProperties_TabIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbcProjectProperties.SelectedIndexChanged
+    Private Sub tbcProjectProperties_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbcProjectProperties.SelectedIndexChanged
         ' First, complete the current folder type dialog task by saving its edit. If this open task
         ' is not complete at this time the control will not update the folder types control's table
         ' The dialog box changes don't properly show up in the folder types control.
