@@ -283,12 +283,10 @@ Module modProjectFunctions
 				"NewProject.ds2", "Create Project in...", "Designer Suite Projects (*.ds2)|*.ds2", ".ds2")
 			If strProjectFileName = "" Then Return String.Empty
 
-			' Usability187.ApostropheChar
 			If InStr(strProjectFileName, "'") > 0 Then
 				MessageBox.Show("The Project Name cannot contain any apostrophes.", "Designer Suite 2005", _
 					MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
-				' Usability187.PeriodChar
 			ElseIf InStr(StrChopRight(FileSpecFileName(strProjectFileName), 4), ".") > 0 Then
 				MessageBox.Show("The Project Name cannot contain any periods.", "Designer Suite 2005", _
 					MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
