@@ -104,7 +104,7 @@ Partial Class frmFenratraTopPartsUtilities
         '
         Me.fnbSoccCsv.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.fnbSoccCsv.CheckFileExists = True
+        Me.fnbSoccCsv.CheckFileExists = False
         Me.fnbSoccCsv.FileName = ""
         Me.fnbSoccCsv.FolderName = ""
         Me.fnbSoccCsv.LabelText = "SOCC Csv File:"
