@@ -103,18 +103,18 @@ Public Class uctProjectPropertiesFolderIcon
   Public Function LoadIconImage() As String
     ' Returns an empty string on success and the exception message on failure. A failed load
     ' leaves no image.
+    Dim imgOld As Image = imgIcon.Image
     Try
-      Using src As New Bitmap(IconFileFullPath)
-        Dim bmp As New Bitmap(src)
-        Dim oldImage As Image = imgIcon.Image
-        imgIcon.Image = bmp
-        If oldImage IsNot Nothing Then oldImage.Dispose()
+      ' The bitmap is copied, so the file is not held open while it is shown.
+      Using bmpFile As New Bitmap(IconFileFullPath)
+        imgIcon.Image = New Bitmap(bmpFile)
       End Using
     Catch exc As Exception
-      Dim oldFailed As Image = imgIcon.Image
       imgIcon.Image = Nothing
-      If oldFailed IsNot Nothing Then oldFailed.Dispose()
       Return exc.Message
+    Finally
+      ' The replaced image is released on both paths.
+      If imgOld IsNot Nothing Then imgOld.Dispose()
     End Try
     Return String.Empty
   End Function
