@@ -193,10 +193,14 @@ Partial Public Class frmProjectExplorer
             ' The process's current directory is moved to the parent first, because Windows will
             ' not rename a folder that is some process's current directory.
             Directory.SetCurrentDirectory(SwFile.FileSpecGetParent(strOldDir, 1, False))
-            ' If the move fails, only the message is shown, and the .ds2 file keeps the name it
-            ' was given above.
+            ' If the move fails, the .ds2 file gets its old name back and the current directory
+            ' returns to the project folder before the message is shown.
             strMsg = SwDirectory.DirectoryMove(strOldDir, strNewDir)
-            If (strMsg) <> "" Then GoTo RenameNonSubFolderXIT
+            If (strMsg) <> "" Then
+                SwFile.FileRename(strNewDs2FileFullPath, strOldDs2FileFullPath, False)
+                Directory.SetCurrentDirectory(strOldDir)
+                GoTo RenameNonSubFolderXIT
+            End If
 
             ' The .ds2 path is rebuilt from the moved folder, because the file was renamed while
             ' it was still inside the old folder.

@@ -111,6 +111,14 @@ Public Class FolderJobsTests
         Assert.Equal("Tables", frm.tvProjectTree.SelectedNode.Text)
         Dim strRenamed As String = NewFolder("J22 Renamed")
         Directory.Delete(strRenamed)
+        File.WriteAllText(strRenamed, "")
+        Using objAnswer As New MessageBoxAnswer("OK")
+            RenameFolder(frm, frm.tvProjectTree.Nodes(0), "J22 Renamed")
+            Assert.Equal(2, objAnswer.Texts.Count)
+        End Using
+        Assert.True(File.Exists(gDsGlobals.Project.Ds2FileFullPath))
+        Assert.Equal(Root().TrimEnd("\"c, "/"c), Directory.GetCurrentDirectory())
+        File.Delete(strRenamed)
         Using New MessageBoxAnswer("OK")
             RenameFolder(frm, frm.tvProjectTree.Nodes(0), "J22 Renamed")
         End Using
