@@ -141,8 +141,9 @@ Public Class frmFenratraTopPartsUtilities
                                   dblVendorPriceMax & "," & _
                                   dblVendorPriceDeltaMax & ",")
 
-            ' Only rows marked "X" in IsNewPart, in either case, go into the SOCC import file.
-            If SwDataRow.GetStringValue(row, "IsNewPart", "", "").ToUpper = "X" Then
+            ' Only rows marked "X" in IsNewPart, in either case, go into the SOCC import file, and
+            ' only when the part is in DS, which gives the vendor, descriptions and list price.
+            If SwDataRow.GetStringValue(row, "IsNewPart", "", "").ToUpper = "X" AndAlso rowDs IsNot Nothing Then
                 Dim blnRhFab As Boolean = StrStringInSet(strVendorId, New String() {"INVS", "PS3", "STOK"}, True)
                 ' always calculate list price for vendor discount type = 3.
                 ' do not use vendor discount type = 30, it does not work correctly -- cust_price doesn't decrement

@@ -250,7 +250,7 @@ Public Class DiagnosticTests
         Dim strValidate As String = "", strSocc As String = ""
         mqueDialogs.Enqueue(Sub(f)
                                 Dim frm As frmFenratraTopPartsUtilities = CType(f, frmFenratraTopPartsUtilities)
-                                SaveBook(frm.fnbFenratraTopPartsXls.FileName.Replace("\", "/"), "FENRATRA Top Parts;MfgID|MfgPartNumber|VendorPrice|IsNewPart;TAC|MA-418|67.5|x;TAC|MA-999|10|")
+                                SaveBook(frm.fnbFenratraTopPartsXls.FileName.Replace("\", "/"), "FENRATRA Top Parts;MfgID|MfgPartNumber|VendorPrice|IsNewPart;TAC|MA-418|67.5|x;TAC|MA-999|10|x")
                                 File.Copy(AppPath() & "Db\Parts.mdb", frm.fnbDsPartsDatabase.FileName.Replace("\", "/"), True)
                                 Directory.CreateDirectory(Path.GetDirectoryName(frm.fnbMaxExport.FileName.Replace("\", "/")))
                                 File.Copy(AppPath() & "Db\Parts.mdb", frm.fnbMaxExport.FileName.Replace("\", "/"), True)
@@ -265,6 +265,7 @@ Public Class DiagnosticTests
         Assert.Contains("MA-418,X,""TAC"",""TAC"",150,0.5,75,7.5,X,60,7.5,", strValidate)
         Assert.Contains("MA-999,,"""","""",0,0,0,10,,0,10,", strValidate)
         Assert.StartsWith("MA-418, TAC,TAC,3,", strSocc)
+        Assert.DoesNotContain("MA-999", strSocc)
     End Sub
 
     ' J51: License Account Reports on the licence-accounts database at the path the form gives: the
