@@ -293,7 +293,7 @@ Cleanup:
                     Continue For
                 End If
 
-                If strPartNumber.StartsWith("DSX168080") Then
+                If strPartNumber.StartsWith("DSX168080") AndAlso System.Diagnostics.Debugger.IsAttached Then
                     Stop
                 End If
 
