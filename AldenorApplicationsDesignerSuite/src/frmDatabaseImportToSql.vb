@@ -87,7 +87,7 @@ Public Class frmDatabaseImportToSql
         strErrorMsg = String.Empty
         strSql = String.Empty
 
-        cnxTac = New SwDbConnection(SwDbNetProvider.SqlClient, "Data Source=icsql.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=icsqluser;Password=<password>;")
+        cnxTac = New SwDbConnection(SwDbNetProvider.SqlClient, gDsGlobals.Application.IniFile.ReadEntry("database", "TacImportToSql", "", False))
 
         owb = SwExcel.Application.OpenWorkbook(fnbTacPricingToolXls.FileName, True, strErrorMsg)
 
@@ -233,7 +233,7 @@ Cleanup:
         strErrorMsg = String.Empty
         strSql = String.Empty
 
-        cnxTac = New SwDbConnection(SwDbNetProvider.SqlClient, "Data Source=icsql.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=icsqluser;Password=<password>;")
+        cnxTac = New SwDbConnection(SwDbNetProvider.SqlClient, gDsGlobals.Application.IniFile.ReadEntry("database", "TacImportToSql", "", False))
 
         owb = SwExcel.Application.OpenWorkbook(fnbIntegralPricingWorkbook.FileName, True, strErrorMsg)
 
@@ -372,7 +372,7 @@ Cleanup:
         strErrorMsg = String.Empty
         strSql = String.Empty
 
-        cnxTac = New SwDbConnection(SwDbNetProvider.SqlClient, "Data Source=icsql.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=icsqluser;Password=<password>;")
+        cnxTac = New SwDbConnection(SwDbNetProvider.SqlClient, gDsGlobals.Application.IniFile.ReadEntry("database", "TacImportToSql", "", False))
 
         owb = SwExcel.Application.OpenWorkbook(fnbPelcoPriceList.FileName, True, strErrorMsg)
 

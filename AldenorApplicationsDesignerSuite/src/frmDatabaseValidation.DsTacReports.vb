@@ -58,7 +58,7 @@ Partial Public Class frmDatabaseValidation
         Dim strErrorMsg As String = String.Empty
 
         ' Retrieve data
-        Dim swDb As New SwDbConnection(SwDbNetProvider.ApplicationSqlConnection, "Data Source=dbserver.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=<user id>;Password=<password>;")
+        Dim swDb As New SwDbConnection(SwDbNetProvider.ApplicationSqlConnection, gDsGlobals.Application.IniFile.ReadEntry("database", "TacReports", "", False))
         dt = swDb.ExecuteDataTable(strCmd, "Data", strErrorMsg)
         ' Returns before any Excel work, so no workbook is created when the query fails.
         If dt Is Nothing Then
@@ -106,7 +106,7 @@ Partial Public Class frmDatabaseValidation
         Dim strCmd As String = String.Empty
 
         HourglassOn(Me)
-        Dim swDbDs As New SwDbConnection(SwDbNetProvider.ApplicationSqlConnection, "Data Source=dbserver.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=<user id>;Password=<password>;")
+        Dim swDbDs As New SwDbConnection(SwDbNetProvider.ApplicationSqlConnection, gDsGlobals.Application.IniFile.ReadEntry("database", "TacReports", "", False))
 
         strCmd = "SELECT DISTINCT Category FROM PartsDs ORDER BY Category"
 

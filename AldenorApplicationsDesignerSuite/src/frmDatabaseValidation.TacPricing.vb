@@ -58,7 +58,7 @@ Partial Public Class frmDatabaseValidation
     Private Sub btnTacPricingToolImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTacPricingToolImport.Click
         Dim strError As String = String.Empty
         Dim strSql As String = String.Empty
-        Dim oSourceConnection As New SwDbConnection(SwDbNetProvider.SqlServer, "Data Source=sqlserver.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=YOUR_USER;Password=YOUR_PASSWORD;")
+        Dim oSourceConnection As New SwDbConnection(SwDbNetProvider.SqlServer, gDsGlobals.Application.IniFile.ReadEntry("database", "TacValidation", "", False))
         Dim objWorkbook As Microsoft.Office.Interop.Excel.Workbook
         Dim objWorksheet As Microsoft.Office.Interop.Excel.Worksheet
 
@@ -174,7 +174,7 @@ Cleanup:
         Dim strError As String = String.Empty
         Dim strSql As String = String.Empty
         Dim oSourceConnection As New SwDbConnection(fnbPartsDatabase.FileName)
-        Dim oDestinationConnection As New SwDbConnection(SwDbNetProvider.SqlServer, "Data Source=sqlserver.example,1433;Network Library=DBMSSOCN;Initial Catalog=TAC;User ID=YOUR_USER;Password=YOUR_PASSWORD;")
+        Dim oDestinationConnection As New SwDbConnection(SwDbNetProvider.SqlServer, gDsGlobals.Application.IniFile.ReadEntry("database", "TacValidation", "", False))
 
         ' *** Get parts from Access database
         strSql = "SELECT * FROM Parts"

@@ -7,8 +7,9 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Imports Visio = Microsoft.Office.Interop.Visio
 
 ' Tools > Diagnostic (J45-J58) and Help > About (J59), run as a user runs them: the main window
-' behind the licence (set by the test's own call) with [misc] DeveloperMode=True, the menu item's
-' handler, then the buttons of the form it opens. The reports go to the code's own paths; C:\Temp\
+' behind the licence (set by the test's own call) with [misc] DeveloperMode=True and the TAC
+' catalog's connection strings under [database], the menu item's handler, then the buttons of the
+' form it opens. The reports go to the code's own paths; C:\Temp\
 ' is the folder C:/Temp under the application folder (made here as the build makes it in the program's
 ' output folder), which is the current folder until a project is opened.
 Public Class DiagnosticTests
@@ -56,6 +57,9 @@ Public Class DiagnosticTests
     Private Function MainWindow(ByVal ParamArray strCmdArgs() As String) As frmProjectExplorer
         gstrCmdArgs = strCmdArgs
         gDsGlobals.Application.IniFile.WriteEntry("misc", "DeveloperMode", "True")
+        For Each strKey As String In {"TacImportToSql", "TacValidation", "TacReports"}
+            gDsGlobals.Application.IniFile.WriteEntry("database", strKey, "Data Source=sqlserver.example,1433;Initial Catalog=TAC")
+        Next
         Dim frm As frmProjectExplorer = OpenMainWindow()
         Popup(frm.mnuTools)
         Assert.True(frm.mnuToolsDiagnostic.Visible)
