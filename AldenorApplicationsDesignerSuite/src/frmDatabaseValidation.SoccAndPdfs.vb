@@ -361,7 +361,7 @@ CloseConnection:
         Dim boolNeedComma As Boolean
 
         System.Windows.Forms.MessageBox.Show("You need to update this to handle P_REFCOD1, P_TYPE, P_CUSCODE and P_ITEM_NR (which are given by TAC).  THe values generated here are bogus")
-        System.Diagnostics.Debugger.Break()
+        If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
 
         Dim strFileSpecWithTrailingSlash As String = SwFile.FileSpecWithTrailingSlash(fnbInvensysDbManager.FolderName)
         Dim oValveBodyRows As DataTable
@@ -455,7 +455,7 @@ CloseConnection:
             Dim drBodyPart As DataRow = oSwDataTableAccessorValveBodies.FindRow("MfgPartNumber", strValvePartBody, strReturn)
             ' The flow rate problem was solved by adding about 150 new body parts.
             ' So there should no longer be a need to find part numbers here
-            If drBodyPart Is Nothing Then System.Diagnostics.Debugger.Break()
+            If drBodyPart Is Nothing AndAlso System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
             oParameters.SetSoccValveSize(SwDataRow.GetIntegerValue(drBodyPart, "ValveBodySize"))
             oParameters.strP_VLVCV = SwDataRow.GetDoubleValue(drBodyPart, "ValveCvRating").ToString
             oParameters.strP_VLVbodPN = strValvePartBody
